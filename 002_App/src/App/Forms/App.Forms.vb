@@ -1,0 +1,194 @@
+Namespace App.Forms
+Partial Friend Class SearchReplaceForm
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Restores every option from the "Cell" section of the user's saved settings. A key that was
+    ''' never saved falls back to the default given here, so on a first run only cell text is
+    ''' searched.
+    ''' </summary>
+    Private Sub LoadSettings(ByVal o As Object, ByVal p As System.EventArgs)
+
+        Me.txtSearch.Text = GetSetting(AppTitle, "Cell", "txtSearch", "")
+        Me.txtReplace.Text = GetSetting(AppTitle, "Cell", "txtReplace", "")
+        Me.txtComment.Text = GetSetting(AppTitle, "Cell", "txtComment", "")
+        Me.txtDirectory.Text = GetSetting(AppTitle, "Cell", "txtDirectory", "")
+        ' Saved flags come back as text, so each must be a value CBool accepts, such as "True" or
+        ' "False". Any other stored text throws here.
+        Me.ckbCaseSensitive.Checked = CBool(GetSetting(AppTitle, "Cell", "CaseSensitive", False))
+        Me.ckbSearchPrintAreaOnly.Checked = CBool(GetSetting(AppTitle, "Cell", "SearchPrintAreaOnly", False))
+        Me.ckbSubDir.Checked = CBool(GetSetting(AppTitle, "Cell", "IncludeSubfolder", False))
+        Me.chkRegExp.Checked = CBool(GetSetting(AppTitle, "Cell", "RegularExpression", False))
+
+        Me.chkSelectAll.Checked = CBool(GetSetting(AppTitle, "Cell", "chkSelectAll", False))
+        Me.chkRegExp.Checked = CBool(GetSetting(AppTitle, "Cell", "RegularExpression", False))
+        Me.ckbSearchCells.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchCells", True))
+        Me.ckbSearchFormula.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchFormula", False))
+        Me.ckbSearchShape.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchShape", False))
+        Me.ckbSearchComment.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchComment", False))
+        Me.ckbSearchName.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchName", False))
+        Me.ckbSearchSheetName.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchSheetName", False))
+        Me.ckbSearchLink.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchLink", False))
+        Me.ckbSearchHeader.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchHeader", False))
+
+        Me.ckbSearchGraph.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchGraph", False))
+
+
+        Me.txtColumns.Text = GetSetting(AppTitle, "Cell", "Columns", "")
+        Me.txtRows.Text = GetSetting(AppTitle, "Cell", "Rows", "")
+        Me.txtPassword.Text = GetSetting(AppTitle, "Cell", "Password", "")
+
+        Dim targetitems As String() = {
+            "ظ¤ éûî┐",
+            "³ð¢ùÅfÅWé╠Å═¢╩¢û",
+            "ÅoÅ═é╬é½é╠Å­æ╠éð¢ùÅfÅWé╔Éfé½Åwé÷"
+        }
+        Dim outputitems As String() = {
+            "ð¢ùÅfÅW¢╝",
+            "ÅoÅ═é╬é½é╠Å­æ╠",
+            "Grepã╩ë₧Å¾",
+            "ÅoÅ═é╬é½é╠Å­æ╠é¿éµé┌Grepã╩ë₧Å¾"
+        }
+        ' Items must be added before the saved indexes below are applied, because setting
+        ' SelectedIndex beyond the item count throws.
+        cmbTarget.Items.Add(targetitems(0))
+        cmbTarget.Items.Add(targetitems(1))
+        cmbTarget.Items.Add(targetitems(2))
+        cmbOutput.Items.Add(outputitems(0))
+        cmbOutput.Items.Add(outputitems(1))
+        cmbOutput.Items.Add(outputitems(2))
+        cmbOutput.Items.Add(outputitems(3))
+
+        ' A saved index must lie in 0-2 for the target list and 0-3 for the output list.
+        Me.cmbTarget.SelectedIndex = CInt(GetSetting(AppTitle, "Cell", "cmbTarget", 0))
+        Me.cmbOutput.SelectedIndex = CInt(GetSetting(AppTitle, "Cell", "cmbOutput", 0))
+
+        Me.OptionSearchRange.Checked = CBool(GetSetting(AppTitle, "Cell", "OptionSearchRange", False))
+        Me.OptionSearchText.Checked = CBool(GetSetting(AppTitle, "Cell", "OptionSearchText", True))
+
+    End Sub
+
+    Private Structure ResultRow
+        Public SearchText As String
+        Public ReplaceText As String
+
+        Public SavedTicks As Long
+        Public Comment As String
+
+        Public Directory As String
+        Public Password As String
+        Public CaseSensitive As Boolean
+        Public Columns As String
+        Public Rows As String
+    End Structure
+
+    ''' <summary>
+    ''' Ctrl+A reaches KeyPress as character code 1. Marking it handled keeps the text box from
+    ''' treating that control character as typed input. The same handler body is repeated for each
+    ''' input box below.
+    ''' </summary>
+    Private Sub SelectAllOnCtrlA(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSearch.KeyPress
+
+        If (e.KeyChar = Convert.ToChar(1)) Then
+            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            e.Handled = True
+        End If
+    End Sub
+
+
+    Private Sub SelectAllOnCtrlA2(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtReplace.KeyPress
+
+        If (e.KeyChar = Convert.ToChar(1)) Then
+            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub SelectAllOnCtrlA3(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtComment.KeyPress
+
+        If (e.KeyChar = Convert.ToChar(1)) Then
+            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub SelectAllOnCtrlA4(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSheetName.KeyPress
+
+        If (e.KeyChar = Convert.ToChar(1)) Then
+            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub SelectAllOnCtrlA5(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtColumns.KeyPress
+
+        If (e.KeyChar = Convert.ToChar(1)) Then
+            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub SelectAllOnCtrlA6(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtRows.KeyPress
+
+        If (e.KeyChar = Convert.ToChar(1)) Then
+            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub SelectAllOnCtrlA7(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPassword.KeyPress
+
+        If (e.KeyChar = Convert.ToChar(1)) Then
+            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub SelectAllOnCtrlA8(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFileFilter.KeyPress
+
+        If (e.KeyChar = Convert.ToChar(1)) Then
+            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub SelectAllOnCtrlA9(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDirectory.KeyPress
+
+        If (e.KeyChar = Convert.ToChar(1)) Then
+            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub SelectAllOnCtrlA10(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFileSaveFolder.KeyPress
+
+        If (e.KeyChar = Convert.ToChar(1)) Then
+            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            e.Handled = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Only the third target choice, index 2, shows the save folder label, button and text box.
+    ''' Every other index hides them, including -1 when nothing is selected.
+    ''' </summary>
+    Private Sub UpdateFolderControlsVisibility(ByVal o As Object, ByVal p As System.EventArgs) Handles RadioButtonReplace.CheckedChanged
+
+        Select Case cmbTarget.SelectedIndex
+            Case 2
+                LabelColor.Visible = True
+                cmdSelectReplaceFolder.Visible = True
+                txtFileSaveFolder.Visible = True
+            Case Else
+                LabelColor.Visible = False
+                cmdSelectReplaceFolder.Visible = False
+                txtFileSaveFolder.Visible = False
+
+        End Select
+
+
+    End Sub
+
+
+End Class
+End Namespace

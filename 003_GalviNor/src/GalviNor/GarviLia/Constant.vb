@@ -1,0 +1,53 @@
+Namespace GalviNor.GarviLia
+Public Module Constant
+
+    ''' <summary>
+    ''' Both patterns anchor the whole string and need at least one character, so "" matches
+    ''' neither.
+    ''' </summary>
+    Public Const REGEX_NUMBER As String = "^([0-9]+)$"
+    Public Const REGEX_ALPHABET As String = "^([a-zA-Z]+)$"
+
+#Region "PowerKeyTools"
+    Public Const TRAIL_RUNS As Integer = 5000
+
+#End Region
+
+#Region "ToRightTool"
+    ' Process Action
+    Public Const ToRightAction_ToRightDelete As Integer = 0
+    Public Const ToRightAction_ToRightDeleteEntireColumn As Integer = 1
+    Public Const ToRightAction_ToRightInsert As Integer = 2
+    Public Const ToRightAction_ToRightInsertEntireColumn As Integer = 3
+    Public Const ToRightAction_ToRightClear As Integer = 4
+
+#End Region
+
+#Region "DigData"
+    ' Copy Range To Where
+    Public Const CopyRngToWhere_ToDigTempsheet As Integer = 0
+    Public Const CopyRngToWhere_ToNewSheet As Integer = 1
+    Public Const CopyRngToWhere_ToStartCel As Integer = 2
+
+    Public Const DigXlsTempWorksheet As String = "DigXlsTempWorksheet"
+
+#End Region
+
+#Region "Settings"
+
+    Public Const DefaultUserFormFontSize As Integer = 8
+
+    ''' <summary>
+    ''' Corner codes 1 to 4; no code is defined for 0.
+    ''' </summary>
+    Public Const RIGHT_BOTTOM As Integer = 1
+    Public Const RIGHT_TOP As Integer = 2
+    Public Const LEFT_TOP As Integer = 3
+    Public Const LEFT_BOTTOM As Integer = 4
+
+#End Region
+
+    Public Const APP_TITLE = "Excel GarviLia"
+
+End Module
+End Namespace

@@ -1,0 +1,191 @@
+Namespace GalviNor.GarviLia
+Partial Public Class FormDataInput
+    Inherits System.Windows.Forms.Form
+
+
+    ''' <summary>
+    ''' Copies one source sheet's entries into the summary sheet, starting at row. Because row is
+    ''' ByRef, on return it points at the next free result row. When omitSource is True, the
+    ''' workbook and sheet name columns are left blank.
+    ''' </summary>
+    Private Sub WriteSheetEntries(sheet As NetOffice.ExcelApi.Worksheet, ByRef row As Long, Optional omitSource As Boolean = False)
+        Dim rowEmpty As Boolean
+        ' Empty sheets add nothing, and row is left unchanged.
+        If Common.IsSheetEmpty(sheet) = False Then
+            ' The configured arrays are read from index 1, so an upper bound of 0 means no blocks
+            ' are set up. In that case only the fixed cells are copied, and each sheet gives at
+            ' most one row.
+            If UBound(AddinState.Session.ColumnBlocks) = 0 Then
+                rowEmpty = True
+                For item = 1 To UBound(AddinState.Session.CellTargets)
+                    Dim target = AddinState.Session.CellTargets(item)
+                    ' The check is split in two because calling ToString on a cell with no value
+                    ' would throw. Cells holding an empty string are also skipped.
+                    If sheet.Range(target.SourceAddress).Value Is Nothing = False Then
+                        If sheet.Range(target.SourceAddress).Value.ToString <> "" Then
+                            _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, target.TargetColumn).Value = sheet.Range(target.SourceAddress).Value
+                            rowEmpty = False
+                        End If
+                    End If
+                Next
+                ' The source columns sit just past the configured ones, at ColumnCount + 1
+                ' (workbook name) and ColumnCount + 2 (sheet name). The row only advances if some
+                ' cell was written.
+                If (rowEmpty = False) And (omitSource = False) Then
+                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 1).Value = sheet.Parent.Name
+                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 2).Value = sheet.Name
+                    row += 1
+                End If
+            Else
+                ' groupCount is declared once per call and is never reset between blocks. A group
+                ' left partly filled by one block therefore carries on into the next block.
+                Dim groupCount&
+                Dim block As AddinState.Session.ColumnBlock
+                For blockIndex = 1 To UBound(AddinState.Session.ColumnBlocks)
+                    block = AddinState.Session.ColumnBlocks(blockIndex)
+                    ' Orientation 0 walks down rows, so pos is a source row and each item has a
+                    ' fixed source column. Any other value walks across columns, using fixed
+                    ' source rows.
+                    If block.Orientation = 0 Then
+                        For pos As Integer = block.FirstIndex To block.LastIndex
+                            rowEmpty = True
+                            For item = 1 To UBound(block.TargetColumns)
+                                If block.GroupPositions(item) <> 0 Then
+                                    ' An item with a group position is read only at that offset
+                                    ' within each run of GroupSize rows, counted from FirstIndex.
+                                    ' For example, with FirstIndex 5 and GroupSize 3, row 7 gives
+                                    ' ((7 - 5) Mod 3) + 1 = 3, so only items at position 3 read
+                                    ' row 7.
+                                    If (((pos - block.FirstIndex) Mod block.GroupSize) + 1) = block.GroupPositions(item) Then
+                                        If sheet.Cells(pos, block.SourceColumns(item)).Value Is Nothing = False Then
+                                            If sheet.Cells(pos, block.SourceColumns(item)).Value.ToString <> "" Then
+                                                _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, block.TargetColumns(item)).Value = sheet.Cells(pos, block.SourceColumns(item)).Value
+                                                rowEmpty = False
+                                            End If
+                                        End If
+                                    End If
+                                Else
+                                    If sheet.Cells(pos, block.SourceColumns(item)).Value Is Nothing = False Then
+                                        If sheet.Cells(pos, block.SourceColumns(item)).Value.ToString <> "" Then
+                                            _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, block.TargetColumns(item)).Value = sheet.Cells(pos, block.SourceColumns(item)).Value
+                                            rowEmpty = False
+                                        End If
+                                    End If
+                                End If
+                            Next
+                            ' Fixed cells are added only to rows that received block data. They
+                            ' are rewritten for every position in a group, and all of them land on
+                            ' the same result row.
+                            If rowEmpty = False Then
+                                For item = 1 To UBound(AddinState.Session.CellTargets)
+                                    Dim target = AddinState.Session.CellTargets(item)
+                                    If sheet.Range(target.SourceAddress).Value Is Nothing = False Then
+                                        If sheet.Range(target.SourceAddress).Value.ToString <> "" Then
+                                            _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, target.TargetColumn).Value = sheet.Range(target.SourceAddress).Value
+                                            If rowEmpty = True Then rowEmpty = False
+                                        End If
+                                    End If
+                                Next
+                                If omitSource = False Then
+                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 1).Value = sheet.Parent.Name
+                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 2).Value = sheet.Name
+                                End If
+                                groupCount += 1
+                                ' Several source positions merge into one result row until
+                                ' GroupSize of them have been filled. A GroupSize of 0 gives one
+                                ' result row per non-empty position.
+                                If (groupCount = block.GroupSize) Or (block.GroupSize = 0) Then
+                                    row += 1
+                                    groupCount = 0
+                                End If
+                            End If
+                        Next
+                        ' At this point rowEmpty reflects only the last position of the block. If
+                        ' that position was empty, a row with the fixed cells and source names is
+                        ' still written and counted toward the group.
+                        If rowEmpty = True Then
+                            For item = 1 To UBound(AddinState.Session.CellTargets)
+                                Dim target = AddinState.Session.CellTargets(item)
+                                If sheet.Range(target.SourceAddress).Value Is Nothing = False Then
+                                    If sheet.Range(target.SourceAddress).Value.ToString <> "" Then
+                                        _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, target.TargetColumn).Value = sheet.Range(target.SourceAddress).Value
+                                    End If
+                                End If
+                            Next
+                            If omitSource = False Then
+                                _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 1).Value = sheet.Parent.Name
+                                _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 2).Value = sheet.Name
+                            End If
+                            groupCount += 1
+                            If (groupCount = block.GroupSize) Or (block.GroupSize = 0) Then
+                                row += 1
+                                groupCount = 0
+                            End If
+                        End If
+                    Else
+                        For pos As Integer = block.FirstIndex To block.LastIndex
+                            rowEmpty = True
+                            For item = 1 To UBound(block.TargetColumns)
+                                If block.GroupPositions(item) <> 0 Then
+                                    ' Column groups are counted from GroupStart, not FirstIndex.
+                                    ' For example, with GroupStart 2 and GroupSize 4, column 7
+                                    ' gives ((7 - 2) Mod 4) + 1 = 2.
+                                    If (((pos - block.GroupStart) Mod block.GroupSize) + 1) = block.GroupPositions(item) Then
+                                        If sheet.Cells(block.SourceRows(item), pos).Value Is Nothing = False Then
+                                            If sheet.Cells(block.SourceRows(item), pos).Value.ToString <> "" Then
+                                                _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, block.TargetColumns(item)).Value = sheet.Cells(block.SourceRows(item), pos).Value
+                                                rowEmpty = False
+                                            End If
+                                        End If
+                                    End If
+                                Else
+                                    If sheet.Cells(block.SourceRows(item), pos).Value Is Nothing = False Then
+                                        If sheet.Cells(block.SourceRows(item), pos).Value.ToString <> "" Then
+                                            _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, block.TargetColumns(item)).Value = sheet.Cells(block.SourceRows(item), pos).Value
+                                            rowEmpty = False
+                                        End If
+                                    End If
+                                End If
+                            Next
+                            If rowEmpty = False Then
+                                If omitSource = False Then
+                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 1).Value = sheet.Parent.Name
+                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 2).Value = sheet.Name
+                                End If
+                                groupCount += 1
+                                If (groupCount = block.GroupSize) Or (block.GroupSize = 0) Then
+                                    row += 1
+                                    groupCount = 0
+                                End If
+                            End If
+                            For item = 1 To UBound(AddinState.Session.CellTargets)
+                                Dim target = AddinState.Session.CellTargets(item)
+                                If sheet.Range(target.SourceAddress).Value Is Nothing = False Then
+                                    If sheet.Range(target.SourceAddress).Value.ToString <> "" Then
+                                        _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, target.TargetColumn).Value = sheet.Range(target.SourceAddress).Value
+                                        If rowEmpty = True Then rowEmpty = False
+                                    End If
+                                End If
+                            Next
+                            If rowEmpty = False Then
+                                If omitSource = False Then
+                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 1).Value = sheet.Parent.Name
+                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 2).Value = sheet.Name
+                                End If
+                                groupCount += 1
+                                If (groupCount = block.GroupSize) Or (block.GroupSize = 0) Then
+                                    row += 1
+                                    groupCount = 0
+                                End If
+                            End If
+                        Next
+                    End If
+
+                Next
+            End If
+
+        End If
+    End Sub
+
+End Class
+End Namespace
