@@ -10,8 +10,8 @@ namespace GalviNor.EnhancedFunction
         #region IsConditionMatch
 
         /// <summary>
-        /// Both value and condition must arrive as references, because they are cast to
-        /// ExcelReference and read through GetValue.
+        /// Value and condition may arrive as references (read through GetValue), as a worksheet
+        /// call passes them, or as plain values (used as they are), as VlookupByConditions passes them.
         /// </summary>
         [ExcelFunction(Description = "GalviNor Function: Match by condition. Ex: =IsConditionMatch(A1,\">\",1)")]
         public static bool IsConditionMatch([ExcelArgument(AllowReference = true, Name = "value", Description = "The value cell, Ex:A1")]object range,
@@ -23,11 +23,11 @@ namespace GalviNor.EnhancedFunction
             double double_cond_value = 0;
             double double_current_value = 0;
             //Get Current Value
-            ExcelReference current_excel_reference = (ExcelReference)range;
-            object CurrentValue = current_excel_reference.GetValue();
+            ExcelReference current_excel_reference = range as ExcelReference;
+            object CurrentValue = current_excel_reference != null ? current_excel_reference.GetValue() : range;
             //Get condition value
-            ExcelReference cond_excel_reference = (ExcelReference)conditionRange;
-            object CondValue = cond_excel_reference.GetValue();
+            ExcelReference cond_excel_reference = conditionRange as ExcelReference;
+            object CondValue = cond_excel_reference != null ? cond_excel_reference.GetValue() : conditionRange;
 
             // Returns false only when both values are null; if just one is null, the GetType calls
             // below throw.
