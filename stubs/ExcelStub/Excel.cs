@@ -38,6 +38,7 @@ namespace NetOffice.ExcelApi
         public string Name => "Microsoft Excel";
         public Workbooks Workbooks => new Workbooks(this);
         public Workbook ActiveWorkbook => S.ActiveBook;
+        public Workbook ThisWorkbook => S.ActiveBook;
         public Worksheet ActiveSheet => S.ActiveBook?.ActiveSheet;
         public Range ActiveCell => S.Selection?.Cells[1];
         public object Selection => S.Selection;

@@ -74,6 +74,7 @@ namespace NetOffice.ExcelApi
         public Application Application => Book.App;
         public int Index => Book.SheetList.IndexOf(this) + 1;
         public object Visible { get; set; } = XlSheetVisibility.xlSheetVisible;
+        public bool DisplayPageBreaks { get; set; }
         public PageSetup PageSetup { get; } = new PageSetup();
         public Tab Tab { get; } = new Tab();
         public Shapes Shapes { get; } = new Shapes();
@@ -374,6 +375,8 @@ namespace NetOffice.ExcelApi
         public object WrapText { get; set; } = false;
         public object MergeCells { get; set; } = false;
         public object AutoFit() => true;
+        public object ShowDetail { get; set; } = true;
+        public object Group(object Start = null, object End = null, object By = null, object Periods = null) => true;
 
         internal void Each(Action<Cell> act)
         {

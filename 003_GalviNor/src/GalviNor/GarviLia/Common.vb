@@ -2,6 +2,10 @@ Namespace GalviNor.GarviLia
 Public Module Common
 
     Public IsKeyAvailable As Boolean
+    Public Const REG_KEY_PREFIX As String = "GalviNor.GarviLia"
+    Public Const REG_KEY_SPLITBOOK As String = "FormSplitWorkbookToSheets"
+    Public Const REG_VAL_DEFAULT_TRUE As String = "True"
+    Public Const REG_VAL_DEFAULT_FALSE As String = "False"
 
 #Region "Utils for workbook and worksheet in workbook"
 

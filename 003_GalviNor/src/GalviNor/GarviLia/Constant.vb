@@ -48,6 +48,26 @@ Public Module Constant
 #End Region
 
     Public Const APP_TITLE = "Excel GarviLia"
+    Public Const g_ProductTitle As String = APP_TITLE
+    Public Const g_MyProductName As String = "GalviNor.GarviLia"
+    Public Const Const_TARGET_ALL As String = "*"
+    ' The data-input settings: GroupSettingsForm writes them and FormDataInput reads them.
+    Public Const APPNAME As String = "GalviNor.GarviLia"
+    Public Const REG_AppName As String = APPNAME
+    Public Const MESSAGE_TITLE_ERROR As String = APP_TITLE
+    Public Const CANCEL_MESSAGE As String = "Stop the process?"
+    Public Const INPUT_DATA_FILE_PATTERN As String = "*.xlsx,*.xlsm,*.xls"
+    ' The header cells A1 and B1 of a mapping sheet.
+    Public Const GRID_RangeSetting_Row As String = "Row"
+    Public Const GRID_RangeSetting_Column As String = "Column"
+    ' The COM class of an Excel 97 worksheet.
+    Public Const CLASS_MenuBarSubClient As String = "{00020820-0000-0000-C000-000000000046}"
+
+    Public Enum eDataType
+        IsText = 0
+        IsNumber = 1
+        IsDate = 2
+    End Enum
 
 End Module
 End Namespace

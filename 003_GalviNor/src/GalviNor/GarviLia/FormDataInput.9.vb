@@ -202,7 +202,7 @@ Namespace GalviNor.GarviLia
                     End If
                 ElseIf err_row = System.Windows.Forms.DialogResult.No Then
                     _cachedValue = _workbook.Application.Workbooks.Add()
-                    If InputDataToNewSheet(dataSheetIn, dataSheetOut, _cachedValue) = False Then
+                    If SearchNextMatch(dataSheetIn, dataSheetOut, _cachedValue) = False Then
                         Exit Sub
                     End If
                 End If

@@ -214,7 +214,7 @@ Partial Class FormRegisterEnterprise
         Me.txtVersion.ReadOnly = True
         Me.txtVersion.Size = New System.Drawing.Size(209, 16)
         Me.txtVersion.TabIndex = 87
-        Me.txtVersion.Text = Global.My.Resources.My_Resources.GalviNorVersion
+        Me.txtVersion.Text = Global.My.Resources.Resources.GalviNorVersion
         '
         'LabelMailDescription
         '

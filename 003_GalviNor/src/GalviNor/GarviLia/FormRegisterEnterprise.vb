@@ -79,7 +79,7 @@ Public Class FormRegisterEnterprise
         Dim version As String
         Try
             Dim vSerialChecker = New SerialValidation.SerialChecker
-            Dim exectime As Long = vSerialChecker.TYWepbonl()
+            Dim exectime As Long = vSerialChecker.GetMachineCode()
             regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(regPathRoot & regPathProduct, True)
             If regKey Is Nothing Then
                 regKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(regPathRoot & regPathProduct)

@@ -15,6 +15,12 @@ Public Class Globle
     Public Shared SPLIT_STR As String = "\@/"
     Public Shared SeperateChar As String = "@#S#@"
     Public Shared IsCanceled As Boolean
+    ' Registry names the forms keep their settings under, and the shared completion message.
+    Public Shared GalviNorSettingAppName As String = "GalviNor.GarviLia"
+    Public Shared RegistryApp As String = "GalviNor.GarviLia"
+    Public Shared RegistrySection As String = "FormImportSheetsFromWorkbooks"
+    Public Shared msgProcessComplete As String = "The process is complete."
+    Public Shared PROGRAM_NAME As String = "GalviNor.GrepAddin"
 
     Public Shared EnterpriseId As String = "EA7F012B-90A8-49a1-ACA6-1B78F268451C"
 

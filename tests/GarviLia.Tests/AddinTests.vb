@@ -1,0 +1,67 @@
+Imports GalviNor.GarviLia
+Imports NetOffice.ExcelApi
+Imports NetOffice.OfficeApi
+
+' The GarviLia add-in as Excel loads it: connected to the stand-in application, ribbon callbacks
+' called with the XML's control ids.
+Public Class AddinTests
+
+    Private ReadOnly _app As New Application()
+    Private ReadOnly _addin As New Addin()
+
+    Public Sub New()
+        _app.Workbooks.Add()
+        Dim custom As Array = New Object() {}
+        _addin.OnConnection(_app, Extensibility.ext_ConnectMode.ext_cm_Startup, Nothing, custom)
+    End Sub
+
+    <Fact>
+    Public Sub ConnectingWithoutAKeyKeepsTheTrialLimits()
+        Assert.Same(_app.ActiveWorkbook, Globle.ExcelApp.ActiveWorkbook)
+        Assert.Equal(1048576L, Globle.ExcelMaxRows)
+        Assert.Equal(".xlsx", Globle.ExcelDefaultExt)
+        Assert.False(Common.IsKeyAvailable)
+        Assert.Equal(1999L, Globle.MAX_PROCESS_ROWS)
+        Assert.Equal(50L, Globle.MAX_PROCESS_FILES)
+    End Sub
+
+    <Fact>
+    Public Sub TheRibbonNamesEveryActionWithImagesAndTips()
+        Dim xml = XDocument.Parse(_addin.GetCustomUI("Microsoft.Excel.Workbook"))
+        Dim ids = xml.Descendants().Where(Function(e) e.Attribute("onAction") IsNot Nothing).Select(Function(e) CStr(e.Attribute("id"))).ToList()
+        For Each id In {"btnInputData", "btnMultiSheetToOne", "btnTableMatching", "btnExcelOp", "btnTextSplit", "btnExportXls", "btnTableQuery", "btnTableGroupBy", "gqsgdklcdp", "btnHelp", "fzsliud"}
+            Assert.Contains(id, ids)
+        Next
+        Assert.NotNull(_addin.GetImage(New RibbonControl("btnInputData", Nothing)))
+        Assert.Equal("Make a new sheet for every name in a range.", _addin.GetScreenTip(New RibbonControl("btnTableQuery", Nothing)))
+    End Sub
+
+    <Fact>
+    Public Sub TheIndexSheetListsTheOtherSheetsWithOrWithoutLinks()
+        Dim book = _app.ActiveWorkbook
+        book.Worksheets.Add(After:=book.Worksheets(1)).Name = "Data"
+        Using answers As New DialogAnswers(DialogResult.Yes)
+            _addin.OnAction(New RibbonControl("gqsgdklcdp", Nothing))
+        End Using
+        Dim index = book.Worksheets("Index")
+        Assert.Equal(1, index.Index)
+        Assert.Equal("Sheet1", index.Cells(1, 1).Value)
+        Assert.Equal("Data", index.Cells(2, 1).Value)
+        Assert.Equal("'Data'!A1", index.Cells(2, 1).Hyperlinks(1).SubAddress)
+
+        ' Run again: keep the index sheet (No), list without links (No).
+        Using answers As New DialogAnswers(DialogResult.No, DialogResult.No)
+            _addin.OnAction(New RibbonControl("gqsgdklcdp", Nothing))
+        End Using
+        Assert.Equal(3, book.Worksheets.Count)
+    End Sub
+
+    <Fact>
+    Public Sub CancelingTheLinkQuestionLeavesTheIndexSheetEmpty()
+        Using answers As New DialogAnswers(DialogResult.Cancel)
+            _addin.OnAction(New RibbonControl("gqsgdklcdp", Nothing))
+            Assert.Single(answers.Texts)
+        End Using
+        Assert.Null(_app.ActiveWorkbook.Worksheets("Index").Cells(1, 1).Value)
+    End Sub
+End Class

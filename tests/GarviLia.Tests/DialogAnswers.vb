@@ -1,0 +1,31 @@
+''' <summary>Answers the add-in's message boxes in a test: each dialog that opens while a test
+''' runs is closed with the next answer queued (OK when none is left), and its text is kept.</summary>
+Public Class DialogAnswers
+    Implements IDisposable
+
+    Private ReadOnly _answers As New Queue(Of DialogResult)
+    Private ReadOnly _timer As New Timer With {.Interval = 50}
+    Public ReadOnly Texts As New List(Of String)
+
+    Public Sub New(ParamArray answers() As DialogResult)
+        For Each a In answers
+            _answers.Enqueue(a)
+        Next
+        AddHandler _timer.Tick, AddressOf CloseDialogs
+        _timer.Start()
+    End Sub
+
+    Private Sub CloseDialogs(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.Modal Then
+                Texts.Add(String.Join(" ", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)) & " " & f.Text)
+                f.DialogResult = If(_answers.Count > 0, _answers.Dequeue(), DialogResult.OK)
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _timer.Stop()
+        _timer.Dispose()
+    End Sub
+End Class
