@@ -64,4 +64,14 @@ Public Class AddinTests
         End Using
         Assert.Null(_app.ActiveWorkbook.Worksheets("Index").Cells(1, 1).Value)
     End Sub
+
+    <Fact>
+    Public Sub HelpOpensTheHelpWorkbookFromTheAddinFolder()
+        Using answers As New DialogAnswers()
+            _addin.OnAction(New RibbonControl("btnHelp", Nothing))
+            Assert.Empty(answers.Texts)
+        End Using
+        Assert.Equal("GarviLiaHelp.xlsx", _app.ActiveWorkbook.Name)
+        Assert.Equal("Button", _app.ActiveWorkbook.Worksheets(1).Cells(1, 1).Value)
+    End Sub
 End Class

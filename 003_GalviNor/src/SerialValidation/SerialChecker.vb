@@ -1,7 +1,7 @@
 Imports System.Management
 
 Namespace SerialValidation
-    Friend Class SerialChecker
+    Public Class SerialChecker
 
         Public Function GetMachineCode() As Long
             Dim position As Integer

@@ -35,9 +35,6 @@ Partial Class FormMakeDirs
         Me.ButtonNext = New System.Windows.Forms.Button()
         Me.ButtonCancel = New System.Windows.Forms.Button()
         Me.TextBoxRootFolder = New System.Windows.Forms.TextBox()
-        Me.ShapeContainer2 = New Microsoft.VisualBasic.PowerPacks.ShapeContainer()
-        Me.LineShape2 = New Microsoft.VisualBasic.PowerPacks.LineShape()
-        Me.LineShape1 = New Microsoft.VisualBasic.PowerPacks.LineShape()
         Me.FolderBrowserDialogRootFolder = New System.Windows.Forms.FolderBrowserDialog()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.CheckBoxErrorIfExists = New System.Windows.Forms.CheckBox()
@@ -69,7 +66,6 @@ Partial Class FormMakeDirs
         Me.Panel1.Controls.Add(Me.ButtonNext)
         Me.Panel1.Controls.Add(Me.ButtonCancel)
         Me.Panel1.Controls.Add(Me.TextBoxRootFolder)
-        Me.Panel1.Controls.Add(Me.ShapeContainer2)
         Me.Panel1.Location = New System.Drawing.Point(5, 5)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(493, 233)
@@ -179,35 +175,6 @@ Partial Class FormMakeDirs
         Me.TextBoxRootFolder.Name = "TextBoxRootFolder"
         Me.TextBoxRootFolder.Size = New System.Drawing.Size(292, 27)
         Me.TextBoxRootFolder.TabIndex = 0
-        '
-        'ShapeContainer2
-        '
-        Me.ShapeContainer2.Location = New System.Drawing.Point(0, 0)
-        Me.ShapeContainer2.Margin = New System.Windows.Forms.Padding(0)
-        Me.ShapeContainer2.Name = "ShapeContainer2"
-        Me.ShapeContainer2.Shapes.AddRange(New Microsoft.VisualBasic.PowerPacks.Shape() {Me.LineShape2, Me.LineShape1})
-        Me.ShapeContainer2.Size = New System.Drawing.Size(493, 233)
-        Me.ShapeContainer2.TabIndex = 8
-        Me.ShapeContainer2.TabStop = False
-        '
-        'LineShape2
-        '
-        Me.LineShape2.BorderColor = System.Drawing.Color.Red
-        Me.LineShape2.Name = "LineShape2"
-        Me.LineShape2.X1 = 31
-        Me.LineShape2.X2 = 74
-        Me.LineShape2.Y1 = 117
-        Me.LineShape2.Y2 = 132
-        '
-        'LineShape1
-        '
-        Me.LineShape1.BorderColor = System.Drawing.Color.Red
-        Me.LineShape1.Name = "LineShape1"
-        Me.LineShape1.X1 = 315
-        Me.LineShape1.X2 = 261
-        Me.LineShape1.Y1 = 67
-        Me.LineShape1.Y2 = 141
-        '
         'Panel2
         '
         Me.Panel2.Controls.Add(Me.CheckBoxErrorIfExists)
@@ -333,9 +300,6 @@ Partial Class FormMakeDirs
     Friend WithEvents ButtonOK As System.Windows.Forms.Button
     Friend WithEvents ButtonPre As System.Windows.Forms.Button
     Friend WithEvents DataGridViewPaths As System.Windows.Forms.DataGridView
-    Friend WithEvents ShapeContainer2 As Microsoft.VisualBasic.PowerPacks.ShapeContainer
-    Friend WithEvents LineShape2 As Microsoft.VisualBasic.PowerPacks.LineShape
-    Friend WithEvents LineShape1 As Microsoft.VisualBasic.PowerPacks.LineShape
     Friend WithEvents StatusStripMakeDirs As System.Windows.Forms.StatusStrip
     Friend WithEvents ToolStripProgressBarMakeDirs As System.Windows.Forms.ToolStripProgressBar
     Friend WithEvents CheckBoxErrorIfExists As System.Windows.Forms.CheckBox
