@@ -23,7 +23,6 @@ namespace NetOffice.ExcelApi
         public object ScreenUpdating = true, DisplayAlerts = true, EnableEvents = true, CutCopyMode = false;
         public XlCalculation Calculation = XlCalculation.xlCalculationAutomatic;
         public Range Clipboard;
-        public readonly List<string> PhoneticQueue = new List<string>();
     }
 
     public class Application : COMObject
@@ -110,8 +109,7 @@ namespace NetOffice.ExcelApi
         /// without arguments gives "" (as Excel does for text with no other reading).</summary>
         public string GetPhonetic(object Text = null)
         {
-            if (Text != null) { S.PhoneticQueue.Clear(); return Convert.ToString(Text); }
-            return "";
+            return Text != null ? Convert.ToString(Text) : "";
         }
 
         public void Quit() { }

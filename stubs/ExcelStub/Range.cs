@@ -141,7 +141,7 @@ namespace NetOffice.ExcelApi
         private Worksheet CloneInto(Workbook wb)
         {
             string name = _name;
-            for (int k = 2; wb.Worksheets.Find(name) != null && !(wb == Book && false); k++) name = _name + " (" + k + ")";
+            for (int k = 2; wb.Worksheets.Find(name) != null; k++) name = _name + " (" + k + ")";
             var ws = new Worksheet(wb, name);
             foreach (var kv in CellMap) ws.CellMap[kv.Key] = kv.Value.Clone();
             foreach (var kv in CellMap.Where(kv => kv.Value.Link != null))
@@ -269,15 +269,11 @@ namespace NetOffice.ExcelApi
 
         public IEnumerator GetEnumerator()
         {
+            if (_mode == RangeMode.Cells) { foreach (var (r, c) in Coords()) yield return new Range(Sheet, new Area(r, c, r, c)); yield break; }
             foreach (var a in AreaList)
             {
                 if (_mode == RangeMode.Rows) { for (int r = a.R1; r <= a.R2; r++) yield return new Range(Sheet, new Area(r, a.C1, r, a.C2), RangeMode.Rows); }
-                else if (_mode == RangeMode.Columns) { for (int c = a.C1; c <= a.C2; c++) yield return new Range(Sheet, new Area(a.R1, c, a.R2, c), RangeMode.Columns); }
-                else
-                {
-                    int r2 = Math.Min(a.R2, Math.Max(a.R1, Sheet.UsedRange.A.R2)), c2 = Math.Min(a.C2, Math.Max(a.C1, Sheet.UsedRange.A.C2));
-                    for (int r = a.R1; r <= r2; r++) for (int c = a.C1; c <= c2; c++) yield return new Range(Sheet, new Area(r, c, r, c));
-                }
+                else { for (int c = a.C1; c <= a.C2; c++) yield return new Range(Sheet, new Area(a.R1, c, a.R2, c), RangeMode.Columns); }
             }
         }
 
@@ -306,8 +302,6 @@ namespace NetOffice.ExcelApi
         public object FormulaR1C1 { get => Formula; set => Formula = value; }
         public object Text => GetValues(c => Format(c));
         public bool HasFormula => Sheet.Peek(A.R1, A.C1)?.Formula != null;
-
-        object get_Value(object RangeValueDataType) => Value;
 
         private object GetValues(Func<Cell, object> read)
         {
@@ -357,7 +351,7 @@ namespace NetOffice.ExcelApi
             if (c?.Value == null) return "";
             if (c.Value is bool b) return b ? "TRUE" : "FALSE";
             if (c.Value is double d) return c.NumberFormat == "General" || c.NumberFormat == "@" ? d.ToString(CultureInfo.CurrentCulture) : d.ToString(c.NumberFormat.Replace("\"", ""), CultureInfo.CurrentCulture);
-            if (c.Value is DateTime t) return c.NumberFormat == "General" ? t.ToString(CultureInfo.CurrentCulture) : t.ToString(c.NumberFormat.Replace("m", "M").Replace("h:MM", "h:mm").Replace("yyyy/MM/dd", "yyyy/MM/dd"), CultureInfo.CurrentCulture);
+            if (c.Value is DateTime t) return c.NumberFormat == "General" ? t.ToString(CultureInfo.CurrentCulture) : t.ToString(c.NumberFormat.Replace("m", "M").Replace("h:MM", "h:mm"), CultureInfo.CurrentCulture);
             return Convert.ToString(c.Value, CultureInfo.CurrentCulture);
         }
 
@@ -506,7 +500,8 @@ namespace NetOffice.ExcelApi
             if (cells.Count == 0) return null;
             int start = after == null ? (backwards ? 0 : cells.Count - 1) : cells.IndexOf((after.Row, after.Column));
             if (start < 0) start = backwards ? 0 : cells.Count - 1;
-            var rx = new Regex("^" + Regex.Escape(_find.What).Replace(@"\*", ".*").Replace(@"\?", ".").Replace("~.*", @"\*").Replace("~.", @"\?") + "$",
+            string core = Regex.Escape(_find.What).Replace(@"\*", ".*").Replace(@"\?", ".").Replace("~.*", @"\*").Replace("~.", @"\?");
+            var rx = new Regex(_find.LookAt == XlLookAt.xlWhole ? "^" + core + "$" : core,
                 (_find.MatchCase ? RegexOptions.None : RegexOptions.IgnoreCase) | RegexOptions.Singleline);
             for (int n = 1; n <= cells.Count; n++)
             {
@@ -515,11 +510,7 @@ namespace NetOffice.ExcelApi
                 if (cell == null) continue;
                 string text = _find.LookIn == XlFindLookIn.xlComments ? cell.Comment : _find.LookIn == XlFindLookIn.xlFormulas && cell.Formula != null ? cell.Formula : Format(cell);
                 if (string.IsNullOrEmpty(text)) continue;
-                if (_find.LookAt == XlLookAt.xlWhole ? rx.IsMatch(text) : Regex.IsMatch(text, rx.ToString().Trim('^', '$') == "" ? "" : rx.ToString().Substring(1, rx.ToString().Length - 2), rx.Options))
-                {
-                    var hit = new Range(Sheet, new Area(r, c, r, c)) { _find = _find };
-                    return hit;
-                }
+                if (rx.IsMatch(text)) return new Range(Sheet, new Area(r, c, r, c)) { _find = _find };
             }
             return null;
         }
@@ -561,7 +552,7 @@ namespace NetOffice.ExcelApi
                     snapshot.TryGetValue((r, c), out var s);
                     if (s == null && dest.Sheet.Peek(dr + r, dc + c) == null) continue;
                     var t = dest.Sheet.CellAt(dr + r, dc + c);
-                    if (all) { var link = t.Link; dest.Sheet.CellMap[Worksheet.Key(dr + r, dc + c)] = s?.Clone() ?? new Cell(); continue; }
+                    if (all) { dest.Sheet.CellMap[Worksheet.Key(dr + r, dc + c)] = s?.Clone() ?? new Cell(); continue; }
                     if (values || formulas) { t.Value = s?.Value; t.Formula = formulas ? s?.Formula : null; }
                     if (formats) { t.NumberFormat = s?.NumberFormat ?? "General"; t.FontColor = s?.FontColor; t.FillColor = s?.FillColor; t.Bold = s?.Bold ?? false; t.Border = s?.Border ?? XlLineStyle.xlLineStyleNone; t.BorderColor = s?.BorderColor; }
                 }
