@@ -77,7 +77,8 @@ namespace NetOffice.ExcelApi
         public bool DisplayPageBreaks { get; set; }
         public PageSetup PageSetup { get; } = new PageSetup();
         public Tab Tab { get; } = new Tab();
-        public Shapes Shapes { get; } = new Shapes();
+        public Shapes Shapes => _shapes ?? (_shapes = new Shapes(this));
+        private Shapes _shapes;
         internal readonly List<ChartObject> Charts = new List<ChartObject>();
         public Names Names => new Names(Book, this);
         public Hyperlinks Hyperlinks => new Hyperlinks(this, null);
@@ -150,7 +151,7 @@ namespace NetOffice.ExcelApi
             ws.HiddenCols.UnionWith(HiddenCols);
             ws.Tab.Color = Tab.Color;
             PageSetup.CopyTo(ws.PageSetup);
-            ws.Shapes.Items.AddRange(Shapes.Items);
+            ws.Shapes.Items.AddRange(Shapes.Items.Select(x => x.CopyTo(ws)));
             return ws;
         }
 
@@ -706,6 +707,9 @@ namespace NetOffice.ExcelApi
         public void Delete() { foreach (var h in List) h.Delete(); }
     }
 
+    /// <summary>A defined name (Excel's Name object; its members are on NameItem).</summary>
+    public class Name : NameItem { }
+
     public class NameItem : COMObject
     {
         internal Workbook Book; internal Worksheet Scope;
@@ -729,7 +733,7 @@ namespace NetOffice.ExcelApi
         public IEnumerator GetEnumerator() => List.ToList().GetEnumerator();
         public NameItem Add(object Name = null, object RefersTo = null, object Visible = null)
         {
-            var n = new NameItem { Book = _wb, Scope = _ws, Name = Convert.ToString(Name), RefersTo = RefersTo is Range r ? "=" + "'" + r.Sheet.Name + "'!" + r.Address : Convert.ToString(RefersTo) };
+            var n = new Name { Book = _wb, Scope = _ws, Name = Convert.ToString(Name), RefersTo = RefersTo is Range r ? "=" + "'" + r.Sheet.Name + "'!" + r.Address : Convert.ToString(RefersTo) };
             (_ws?.NameList ?? _wb.NameList).Add(n);
             return n;
         }
@@ -756,7 +760,10 @@ namespace NetOffice.ExcelApi
     /// <summary>Shapes live in memory only (the .xlsx files don't carry them here).</summary>
     public class Shape : COMObject
     {
+        internal Worksheet Sheet; internal int Row = 1, Col = 1;
+        internal Shape CopyTo(Worksheet ws) { var s = (Shape)MemberwiseClone(); s.Sheet = ws; return s; }
         public string Name { get; set; } = "";
+        public Range TopLeftCell => new Range(Sheet, new Area(Row, Col, Row, Col));
         public MsoShapeType Type { get; set; } = MsoShapeType.msoAutoShape;
         public string AlternativeText { get; set; } = "";
         public TextEffectFormat TextEffect { get; } = new TextEffectFormat();
@@ -768,7 +775,14 @@ namespace NetOffice.ExcelApi
         public void Delete() { }
     }
     public class TextEffectFormat : COMObject { public string Text { get; set; } = ""; }
-    public class Characters : COMObject { public string Text { get; set; } = ""; }
+    public class Characters : COMObject
+    {
+        private readonly Func<string> _get; private readonly Action<string> _set;
+        private string _own = "";
+        public Characters() { _get = () => _own; _set = v => _own = v; }
+        internal Characters(Func<string> get, Action<string> set) { _get = get; _set = set; }
+        public string Text { get => _get(); set => _set(value); }
+    }
     public class TextFrame : COMObject
     {
         private readonly Characters _chars = new Characters();
@@ -776,6 +790,8 @@ namespace NetOffice.ExcelApi
     }
     public class Shapes : COMObject, IEnumerable
     {
+        internal readonly Worksheet Sheet;
+        internal Shapes(Worksheet ws) { Sheet = ws; }
         internal readonly List<Shape> Items = new List<Shape>();
         public int Count => Items.Count;
         [IndexerName("Item")]
@@ -783,16 +799,22 @@ namespace NetOffice.ExcelApi
         public IEnumerator GetEnumerator() => Items.ToList().GetEnumerator();
         public Shape AddTextbox(object Orientation, object Left, object Top, object Width, object Height)
         {
-            var s = new Shape { Name = "TextBox " + (Items.Count + 1), Type = MsoShapeType.msoTextBox };
+            var s = new Shape { Sheet = Sheet, Name = "TextBox " + (Items.Count + 1), Type = MsoShapeType.msoTextBox,
+                Row = (int)(Convert.ToDouble(Top) / 15) + 1, Col = (int)(Convert.ToDouble(Left) / 48) + 1 };
             Items.Add(s);
             return s;
         }
         public ShapeRange Range(object Index) => new ShapeRange(Items);
     }
-    public class GroupShapes : Shapes { }
-    public class ShapeRange : Shapes { internal ShapeRange(List<Shape> items) { Items.AddRange(items); } }
+    public class GroupShapes : Shapes { internal GroupShapes() : base(null) { } }
+    public class ShapeRange : Shapes { internal ShapeRange(List<Shape> items) : base(null) { Items.AddRange(items); } }
 
-    public class ChartTitle : COMObject { public string Text { get; set; } = ""; public object Caption { get => Text; set => Text = Convert.ToString(value); } }
+    public class ChartTitle : COMObject
+    {
+        public string Text { get; set; } = "";
+        public object Caption { get => Text; set => Text = Convert.ToString(value); }
+        public Characters Characters => new Characters(() => Text, v => Text = v);
+    }
     public class Series : COMObject { public string Name { get; set; } = ""; }
     public class Chart : COMObject
     {

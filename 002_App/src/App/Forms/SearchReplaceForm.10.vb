@@ -43,7 +43,7 @@ Partial Friend Class SearchReplaceForm
             System.Windows.Forms.Application.DoEvents()
             Me.ToolStripStatusLabelSearch.Text = String.Format(My.Resources.I0 & My.Resources.I1 & My.Resources.I2 & My.Resources.I3 & My.Resources.I4 & My.Resources.I5 & My.Resources.I6 & My.Resources.I17, sheet.Parent.Name, sheet.Name)
 
-            SearchCells(sheet, rng, searchText, replaceText, commentText, matcher)
+            Range検索(sheet, rng, searchText, replaceText, commentText, matcher)
 
             SearchNamesAndSheets(sheet, rng, searchText, replaceText, commentText, matcher)
 
@@ -55,7 +55,7 @@ Partial Friend Class SearchReplaceForm
                 Next
             End If
 
-            ReplaceInPageSetupText(sheet, rng, searchText, replaceText, commentText, matcher)
+            ReplaceInPageSetupText(sheet, rng, searchText, commentText, replaceText, matcher)
 
             ReplaceInCharts(sheet, searchText, replaceText, matcher)
 

@@ -25,7 +25,7 @@ Partial Friend Class SearchReplaceForm
 
             'get
             If _workbook Is Nothing OrElse sheetCount = 0 Then
-                _workbook = GalviNor.GrepAddin.Globle.ExcelApp.Workbooks.Add()
+                _workbook = GalviNor.GarviLia.Globle.ExcelApp.Workbooks.Add()
                 _worksheet = CType(_workbook.Worksheets.Add, Worksheet)
                 ' For example, "Sheet1" becomes "搜索结果1".
                 _worksheet.Name = Replace(_worksheet.Name, "Sheet", "搜索结果")
@@ -71,7 +71,7 @@ Partial Friend Class SearchReplaceForm
                 For Each j In tAry
                     ' Empty, non-numeric and zero column entries are skipped.
                     If j <> "" AndAlso IsNumeric(j) AndAlso CLng(j) > 0 Then
-                        Dim tStr As String = IIf(_rangeItems(i).SavedTicks > 0, GalviNor.GrepAddin.Common.gfGetColIndexString(CInt(j)) & _rangeItems(i).SavedTicks, "")
+                        Dim tStr As String = IIf(_rangeItems(i).SavedTicks > 0, GalviNor.GarviLia.Common.gfGetColIndexString(CInt(j)) & _rangeItems(i).SavedTicks, "")
                         If _worksheet.Cells(rowIndex, 3).Value = "" Then
                             SetCellValue(_worksheet.Cells(rowIndex, 3), tStr)
                         Else

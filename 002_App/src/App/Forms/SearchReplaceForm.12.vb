@@ -144,7 +144,7 @@ Partial Friend Class SearchReplaceForm
             ExecuteSearchAndReplace(sender, e)
         Else
             'Replace
-            ButtonReplace_Click(sender, e)
+            ExecuteSearchAndReplace(sender, e)
 
         End If
         ' The flag is cleared again so a cancel made during this run does not carry into the next

@@ -68,9 +68,9 @@ Partial Class SearchReplaceForm
             ' Clear the shared cancel flag before each run so that a True value already stored
             ' there cannot carry into this run.
             Globle.IsCanceled = False
-            ' The completion message appears only when Exec returns True; a False result closes
+            ' The completion message appears only when ExecuteSearch returns True; a False result closes
             ' the dialog flow silently.
-            If Exec() Then
+            If ExecuteSearch() Then
                 System.Windows.Forms.MessageBox.Show(Me,
                                                      StringResources.ResourceStrings.GetString(18924),
                                                      StringResources.ResourceStrings.GetString(2916),

@@ -16,7 +16,7 @@ Partial Friend Class SearchReplaceForm
         ' The user's ScreenUpdating, Calculation and DisplayAlerts are read before anything
         ' changes. Finally restores the first and last on every exit, including early returns.
         Try
-            With GalviNor.GrepAddin.Globle.ExcelApp
+            With GalviNor.GarviLia.Globle.ExcelApp
                 ScreenUpdating = .ScreenUpdating
                 Calculation = .Calculation
                 DisplayAlerts = .DisplayAlerts
@@ -51,7 +51,7 @@ Partial Friend Class SearchReplaceForm
 
             Dim WorkBook As Object
             Try
-                WorkBook = GalviNor.GrepAddin.Globle.ExcelApp.ActiveWorkbook
+                WorkBook = GalviNor.GarviLia.Globle.ExcelApp.ActiveWorkbook
                 ' A missing active workbook and an error while reading it give the same message
                 ' and stop the run.
                 If WorkBook Is Nothing Then
@@ -70,7 +70,7 @@ Partial Friend Class SearchReplaceForm
             End Try
             Dim WorkBooks
             Try
-                WorkBooks = WorkBook.Workbooks
+                WorkBooks = WorkBook.ActiveSheet
             Catch ex As Exception
                 MessageBox.Show(Me, "複数のワークブックが開かれていません。",
                                     AppName,
@@ -111,7 +111,7 @@ Partial Friend Class SearchReplaceForm
                 Try
                     ' The address is upper-cased before Range resolves it. A malformed address
                     ' throws and is reported as invalid.
-                    SearchRange = GalviNor.GrepAddin.Globle.ExcelApp.Range(UCase(Me.txtSearchRange.Text))
+                    SearchRange = GalviNor.GarviLia.Globle.ExcelApp.Range(UCase(Me.txtSearchRange.Text))
                 Catch ex As Exception
                     MessageBox.Show(Me, "検索範囲の指定が不正です(Searchrange)", AppName,
                                     MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -137,7 +137,7 @@ Partial Friend Class SearchReplaceForm
                 ' neither empty nor "$A$1".
                 If Me.RadioButtonReplace.Checked AndAlso Trim(Me.txtReplaceRange.Text) <> "" And Trim(Me.txtReplaceRange.Text) <> "$A$1" Then
                     Try
-                        ReplaceRange = GalviNor.GrepAddin.Globle.ExcelApp.Range(UCase(Me.txtReplaceRange.Text))
+                        ReplaceRange = GalviNor.GarviLia.Globle.ExcelApp.Range(UCase(Me.txtReplaceRange.Text))
                     Catch ex As Exception
                         MessageBox.Show(Me, "置換文字列の範囲に指定が不正です(ReplaceRange)", AppName,
                                     MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -164,7 +164,7 @@ Partial Friend Class SearchReplaceForm
                 End If
                 If Trim(Me.txtCommentRange.Text) <> "" Then
                     Try
-                        CommentRange = GalviNor.GrepAddin.Globle.ExcelApp.Range(UCase(Me.txtCommentRange.Text))
+                        CommentRange = GalviNor.GarviLia.Globle.ExcelApp.Range(UCase(Me.txtCommentRange.Text))
                     Catch ex As Exception
                         MessageBox.Show(Me, "コメント範囲の指定が不正です(CommentRange)", AppName,
                                     MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -191,8 +191,8 @@ Partial Friend Class SearchReplaceForm
                 ReDim Searchs(0), Replaces(0), Comments(0)
                 ' More rows than MAX_PROCESS_FILES ends the run with the license message and no
                 ' search.
-                If SearchRange.Rows.Count > GalviNor.GrepAddin.Globle.MAX_PROCESS_FILES Then
-                    GalviNor.GrepAddin.Common.ShowLicenseMessage()
+                If SearchRange.Rows.Count > GalviNor.GarviLia.Globle.MAX_PROCESS_FILES Then
+                    GalviNor.GarviLia.Common.ShowLicenseMessage()
                     Return False
                 End If
                 ' 検索範囲から検索文字列、置換文字列、説明文字列を記録して行く
@@ -327,7 +327,7 @@ Partial Friend Class SearchReplaceForm
             Next Index
             ' Screen updates, recalculation and alerts are switched off only after all checks have
             ' passed. Returns before this point leave the user's Excel settings unchanged.
-            With GalviNor.GrepAddin.Globle.ExcelApp
+            With GalviNor.GarviLia.Globle.ExcelApp
                 .ScreenUpdating = False
                 .Calculation = XlCalculation.xlCalculationManual
                 .DisplayAlerts = False
@@ -384,7 +384,7 @@ Partial Friend Class SearchReplaceForm
                                 For Index = LBound(Searchs) To UBound(Searchs) - 1
                                     ' A cancel seen before a search starts returns at once, and
                                     ' that sheet's results are not exported.
-                                    If GalviNor.GrepAddin.Globle.IsCanceled Then
+                                    If GalviNor.GarviLia.Globle.IsCanceled Then
                                         Return False
                                     End If
                                     ' Same stripping as for the active sheet. The array entry is
@@ -400,7 +400,7 @@ Partial Friend Class SearchReplaceForm
                                     ' runs. Exit For leaves only the innermost loop, so the flag
                                     ' is tested again at the sheet level.
                                     System.Windows.Forms.Application.DoEvents()
-                                    If GalviNor.GrepAddin.Globle.IsCanceled Then
+                                    If GalviNor.GarviLia.Globle.IsCanceled Then
                                         Exit For
                                     End If
                                     If Me._lastRunTicks > 0 Then
@@ -409,13 +409,13 @@ Partial Friend Class SearchReplaceForm
                                     End If
                                 Next
                                 System.Windows.Forms.Application.DoEvents()
-                                If GalviNor.GrepAddin.Globle.IsCanceled Then
+                                If GalviNor.GarviLia.Globle.IsCanceled Then
                                     Exit For
                                 End If
                             End If
                         End If
                         System.Windows.Forms.Application.DoEvents()
-                        If GalviNor.GrepAddin.Globle.IsCanceled Then
+                        If GalviNor.GarviLia.Globle.IsCanceled Then
                             Exit For
                         End If
                     Next
@@ -500,7 +500,7 @@ Partial Friend Class SearchReplaceForm
                                 End If
                                 ' A cancel during the folder search returns False even after the
                                 ' books were processed and the status text was set.
-                                If GalviNor.GrepAddin.Globle.IsCanceled Then
+                                If GalviNor.GarviLia.Globle.IsCanceled Then
                                     Return False
                                 End If
                             Else
@@ -525,18 +525,18 @@ Partial Friend Class SearchReplaceForm
             End Select
             ' Calculation is only written back when the code gets this far. Excel rejects setting
             ' Calculation while no workbook is open, hence the count check.
-            If GalviNor.GrepAddin.Globle.ExcelApp.Workbooks.Count > 0 Then
-                GalviNor.GrepAddin.Globle.ExcelApp.Calculation = Calculation
+            If GalviNor.GarviLia.Globle.ExcelApp.Workbooks.Count > 0 Then
+                GalviNor.GarviLia.Globle.ExcelApp.Calculation = Calculation
             End If
             Return True
         Catch ex As Exception
-            GalviNor.GrepAddin.Globle.ShowMessage("", ex, False)
+            GalviNor.GarviLia.Globle.ShowMessage("", ex, False)
             Return False
         Finally
             ' Runs on every exit, success, failure or early return, and puts back the two values
             ' read at the start.
-            If Not GalviNor.GrepAddin.Globle.ExcelApp Is Nothing Then
-                With GalviNor.GrepAddin.Globle.ExcelApp
+            If Not GalviNor.GarviLia.Globle.ExcelApp Is Nothing Then
+                With GalviNor.GarviLia.Globle.ExcelApp
                     .ScreenUpdating = ScreenUpdating
                     .DisplayAlerts = DisplayAlerts
                 End With

@@ -103,7 +103,7 @@ Partial Friend Class SearchReplaceForm
 
                 If Me.chkRegExp.Checked Then
 
-                    If regexObj.Match(lnk.Address) Then
+                    If regexObj.IsMatch(lnk.Address) Then
 
                         '
                         ' 置換前のハイパーリンクを検索結果に追加
@@ -119,7 +119,7 @@ Partial Friend Class SearchReplaceForm
 
                     End If
 
-                    If regexObj.Match(lnk.SubAddress) Then
+                    If regexObj.IsMatch(lnk.SubAddress) Then
 
                         '
                         ' 置換前のテキストを検索結果に追加
@@ -134,7 +134,7 @@ Partial Friend Class SearchReplaceForm
 
                     End If
 
-                    If regexObj.Match(lnk.TextToDisplay) Then
+                    If regexObj.IsMatch(lnk.TextToDisplay) Then
 
                         '
                         ' 置換前のテキストを検索結果に追加

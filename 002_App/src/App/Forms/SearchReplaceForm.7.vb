@@ -29,7 +29,7 @@ Partial Class SearchReplaceForm
         ' the flag during a long walk.
         Application.DoEvents()
 
-        ToolStripStatusLabelSearch.Text = String.Format(My.Resources.STR04000_grep, sheet.Name, searchText, sheet.Parent.ReplaceParam)
+        ToolStripStatusLabelSearch.Text = String.Format(My.Resources.STR04000_grep, sheet.Name, searchText, sheet.Parent.Name)
         Dim val As String
         Dim shaperange As Object
         ' ノードの時

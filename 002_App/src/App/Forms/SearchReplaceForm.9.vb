@@ -13,7 +13,7 @@ Partial Friend Class SearchReplaceForm
 
         ' Cancellation is checked only on entry, so a cancel raised during the chart loop takes
         ' effect on the next call.
-        If GalviNor.GrepAddin.Globle.IsCanceled Then Exit Sub
+        If GalviNor.GarviLia.Globle.IsCanceled Then Exit Sub
         Dim titleText As String = Nothing
         If ckbSearchGraph.Checked Then
             ' DoEvents lets the status label repaint and pending UI input, such as a cancel, be

@@ -78,7 +78,7 @@ Public Class Addin
                 Globle.ExcelMaxColumns = 256
                 Globle.ExcelDefaultExt = ".xls"
             End If
-            Dim pr As New LicenseChecker
+            Dim pr As New SerialValidation.SerialChecker
             Try
                 ' OpenSubKey returns Nothing when the key does not exist. The GetValue call then
                 ' throws, the empty Catch swallows it, and test stays Nothing, so the licence
@@ -91,7 +91,7 @@ Public Class Addin
             End Try
             ' The flag starts as True, and every path below that rejects the key exits early. The
             ' process limits further down are assigned only when a Test value exists, the user
-            ' name is not empty, and ValidateKey accepts the number.
+            ' name is not empty, and MatchesChecksum accepts the number.
             Common.IsKeyAvailable = True
             If test IsNot Nothing Then
                 If userName Is Nothing Then userName = ""
@@ -101,7 +101,7 @@ Public Class Addin
                 ' The stored key has the prefix text and the user name removed, and the rest must
                 ' be a whole number for CLng. If it is not, the exception goes to the outer Catch,
                 ' which shows the initializing error box, and the limits below are not set.
-                If Not pr.ValidateKey(CLng(test.Replace("LICENSE_KEY_PREFIX_PLACEHOLDER", "").Replace(userName, ""))) Then
+                If Not pr.MatchesChecksum(CLng(test.Replace("LICENSE_KEY_PREFIX_PLACEHOLDER", "").Replace(userName, ""))) Then
                     Common.IsKeyAvailable = False
                     Exit Sub
                 End If

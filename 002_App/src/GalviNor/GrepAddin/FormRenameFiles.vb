@@ -66,7 +66,7 @@ Public Class FormRenameFiles
 
             ' Above MAX_PROCESS_FILES rows the license message is shown and nothing is processed.
             If searchRange.Rows.Count > Globle.MAX_PROCESS_FILES Then
-                Common.ShowLicenseMessage()
+                GalviNor.GarviLia.Common.ShowLicenseMessage()
                 Exit Sub
             End If
 

@@ -1,0 +1,83 @@
+Namespace App.Forms
+Partial Friend Class SearchReplaceForm
+    Inherits System.Windows.Forms.Form
+
+    ' The members the other pieces call that none of them holds.
+
+    ''' <summary>The sheet the range mode works on.</summary>
+    Private _targetSheetName As String
+
+    ''' <summary>Status text of the chart search: {0} sheet, {1} search text, {2} book.</summary>
+    Public Shared ReadOnly ReplaceGraphMsg1 As String = "Searching the charts of {0} for {1} ({2})..."
+
+    ''' <summary>The command that opens the regular-expression help, and the help file beside the add-in.</summary>
+    Private Const RegexHelpUrl As String = "hh.exe "
+    Private Const RegexHelp As String = "GrepExcel_Help.chm"
+
+    Private Function GetFolderBrowserDialog() As System.Windows.Forms.FolderBrowserDialog
+        Return _folderBrowser
+    End Function
+
+    Private Sub SetFolderBrowserDialog(ByVal dialog As System.Windows.Forms.FolderBrowserDialog)
+        _folderBrowser = dialog
+    End Sub
+
+    Private Function GetToolTip2() As System.Windows.Forms.ToolTip
+        Return _toolTip
+    End Function
+
+    Private Sub SetToolTip2(ByVal toolTip As System.Windows.Forms.ToolTip)
+        _toolTip = toolTip
+    End Sub
+
+    Private Enum ControlMessage
+        ButtonSearchText
+        ButtonReplaceText
+    End Enum
+
+    Private Enum StatusMessage
+        Ready
+        CurrentSheet
+        NoOutput
+        OutputMessage
+        Not3D
+        ReplaceRangeHelp
+    End Enum
+
+    Private Enum PromptMessage
+        Cancel
+        ConfirmTitle
+    End Enum
+
+    Private Shared ReadOnly _messages As New Dictionary(Of Object, String) From {
+        {ControlMessage.ButtonSearchText, "Search"},
+        {ControlMessage.ButtonReplaceText, "Replace"},
+        {StatusMessage.Ready, "Ready."},
+        {StatusMessage.CurrentSheet, "Searches the active sheet."},
+        {StatusMessage.NoOutput, "The hits are not listed."},
+        {StatusMessage.OutputMessage, "The hits are listed in a new workbook."},
+        {StatusMessage.Not3D, "Searches one sheet at a time."},
+        {StatusMessage.ReplaceRangeHelp, "Each cell of the search range is replaced by the cell beside it in the replace range."},
+        {PromptMessage.Cancel, "Stop the search?"},
+        {PromptMessage.ConfirmTitle, AppTitle}
+    }
+
+    Private Function Messages(ByVal key As Object) As String
+        Return _messages(key)
+    End Function
+
+End Class
+
+''' <summary>The status and hit-kind texts of the cell search.</summary>
+Friend Class StringResource
+    ' {0} sheet, {1} row, {2} search text, {3} column, {4} book.
+    Public Const UI_StatusMsgSearching1 As String = "Searching {4} {0} R{1}C{3} for {2}..."
+    ' {0} sheet, {1} search text, {2} book.
+    Public Const UI_StatusMsgSearching2 As String = "Searching the names of {2} {0} for {1}..."
+    Public Const UI_HitKindCells As String = "Cell"
+    Public Const UI_HitKindComment As String = "Comment"
+    Public Const UI_HitKindFormula As String = "Formula"
+    Public Const UI_HitKindObject As String = "Name"
+    Public Const UI_HitKindWorksheet As String = "Sheet name"
+End Class
+End Namespace
