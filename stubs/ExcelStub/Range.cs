@@ -607,11 +607,17 @@ namespace NetOffice.ExcelApi
         public IEnumerator GetEnumerator() => _r.AreaList.Select(a => new Range(_r.Sheet, a)).GetEnumerator();
     }
 
+    internal static class Colors
+    {
+        /// <summary>An Excel colour number; a System.Drawing.Color is taken as COM passes it (its OLE colour).</summary>
+        internal static int ToOle(object value) => value is System.Drawing.Color c ? System.Drawing.ColorTranslator.ToOle(c) : Convert.ToInt32(value);
+    }
+
     public class Interior : COMObject
     {
         private readonly Range _r;
         internal Interior(Range r) { _r = r; }
-        public object Color { get => (object)_r.Sheet.Peek(_r.Row, _r.Column)?.FillColor ?? 16777215; set => _r.Each(c => c.FillColor = Convert.ToInt32(value)); }
+        public object Color { get => (object)_r.Sheet.Peek(_r.Row, _r.Column)?.FillColor ?? 16777215; set => _r.Each(c => c.FillColor = Colors.ToOle(value)); }
         public object ColorIndex
         {
             get => Array.IndexOf(_r.Sheet.Book.Palette, Convert.ToInt32(Color)) is int i && i >= 0 && _r.Sheet.Peek(_r.Row, _r.Column)?.FillColor != null ? i + 1 : (int)XlColorIndex.xlColorIndexNone;
@@ -624,7 +630,7 @@ namespace NetOffice.ExcelApi
     {
         private readonly Range _r;
         internal Font(Range r) { _r = r; }
-        public object Color { get => (object)_r.Sheet.Peek(_r.Row, _r.Column)?.FontColor ?? 0; set => _r.Each(c => c.FontColor = Convert.ToInt32(value)); }
+        public object Color { get => (object)_r.Sheet.Peek(_r.Row, _r.Column)?.FontColor ?? 0; set => _r.Each(c => c.FontColor = Colors.ToOle(value)); }
         public object ColorIndex
         {
             get => Array.IndexOf(_r.Sheet.Book.Palette, Convert.ToInt32(Color)) + 1;
@@ -653,7 +659,7 @@ namespace NetOffice.ExcelApi
         private readonly Range _r;
         internal Border(Range r) { _r = r; }
         public object LineStyle { get => _r.Sheet.Peek(_r.Row, _r.Column)?.Border ?? XlLineStyle.xlLineStyleNone; set => _r.Each(c => c.Border = (XlLineStyle)Convert.ToInt32(value)); }
-        public object Color { get => (object)_r.Sheet.Peek(_r.Row, _r.Column)?.BorderColor ?? 0; set => _r.Each(c => { c.BorderColor = Convert.ToInt32(value); if (c.Border == XlLineStyle.xlLineStyleNone) c.Border = XlLineStyle.xlContinuous; }); }
+        public object Color { get => (object)_r.Sheet.Peek(_r.Row, _r.Column)?.BorderColor ?? 0; set => _r.Each(c => { c.BorderColor = Colors.ToOle(value); if (c.Border == XlLineStyle.xlLineStyleNone) c.Border = XlLineStyle.xlContinuous; }); }
         public object Weight { get; set; }
         public object ColorIndex { get; set; }
     }

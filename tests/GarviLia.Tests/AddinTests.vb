@@ -74,4 +74,16 @@ Public Class AddinTests
         Assert.Equal("GarviLiaHelp.xlsx", _app.ActiveWorkbook.Name)
         Assert.Equal("Button", _app.ActiveWorkbook.Worksheets(1).Cells(1, 1).Value)
     End Sub
+
+    <Fact>
+    Public Sub TheRegistrationFormRefusesAWrongKey()
+        Using form As New FormRegisterEnterprise(), answers As New DialogAnswers()
+            form.Show()
+            form.Controls.Find("txtKey", True)(0).Text = "1234-5678-9012"
+            form.GetType().GetMethod("btnRegister_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            Assert.NotEmpty(answers.Texts)
+        End Using
+        Assert.False(Common.IsKeyAvailable)
+        Assert.Equal(1999L, Globle.MAX_PROCESS_ROWS)
+    End Sub
 End Class

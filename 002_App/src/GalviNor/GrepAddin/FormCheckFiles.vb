@@ -155,7 +155,7 @@ Public Class FormCheckFiles
         Me.Close()
     End Sub
 
-    Private Sub ToolStripStatusLabelStop_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ToolStripStatusLabelStop_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripStatusLabelStop.Click
         If (MessageBox.Show(Me, "中止しますか？", "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes) Then
             IsCanceled = True
         End If

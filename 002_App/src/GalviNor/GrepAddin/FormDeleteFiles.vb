@@ -172,7 +172,7 @@ Public Class FormDeleteFiles
     End Sub
 
     '▼ 中止ボタン
-    Private Sub ToolStripStatusLabelStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripStatusLabelStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripStatusLabelStop.Click
         If MessageBox.Show(Me, "実行を中止しますか？", Globle.PROGRAM_NAME, _
                            MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
             IsCanceled = True

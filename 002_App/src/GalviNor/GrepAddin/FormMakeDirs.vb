@@ -151,7 +151,7 @@ Public Class FormMakeDirs
                             ' cell like "\a" would drop the parent folder. Trimming leading
                             ' backslashes turns it into "C:\root\a" instead of "\a".
                             DGV_Row.CreateCells(Me.DataGridViewPaths, IO.Path.Combine(Me.TextBoxRootFolder.Text, (objPathRange.Cells(intRowNo, intColNo).Value.ToString()).TrimStart("\")))
-                            DGV_Row.HeaderCell.Value = lngColNo
+                            DGV_Row.HeaderCell.Value = CStr(lngColNo) ' text: Mono's row header cell takes only strings
                             Me.DataGridViewPaths.Rows.Add(DGV_Row)
                         End If
                     End If

@@ -112,7 +112,7 @@ Public Class FormRenameFiles
                     Dim rowPath As New DataGridViewRow()
                     bufShowSheets = bufShowSheets + 1
                     rowPath.CreateCells(DataGridViewPaths, searchRange.Cells(i, 1).Value.ToString().Trim(), replaceRange.Cells(i, 1).Value.ToString().Trim())
-                    rowPath.HeaderCell.Value = bufShowSheets
+                    rowPath.HeaderCell.Value = CStr(bufShowSheets) ' text: Mono's row header cell takes only strings
 
                     DataGridViewPaths.Rows.Add(rowPath)
 

@@ -18,7 +18,9 @@ Public Class DialogAnswers
     Private Sub CloseDialogs(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If f.Modal Then
-                Texts.Add(String.Join(" ", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)) & " " & f.Text)
+                ' Mono's message box draws its text itself and keeps it in a private field.
+                Dim message = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Texts.Add(If(message IsNot Nothing, CStr(message.GetValue(f)), f.Text))
                 f.DialogResult = If(_answers.Count > 0, _answers.Dequeue(), DialogResult.OK)
             End If
         Next

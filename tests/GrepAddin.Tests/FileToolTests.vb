@@ -1,0 +1,195 @@
+Imports System.Reflection
+Imports GalviNor.GarviLia
+Imports GalviNor.GrepAddin
+Imports NetOffice.ExcelApi
+Imports NetOffice.OfficeApi
+
+' The GrepAddin add-in connected to the stand-in application; each file tool run through its own
+' form's handler on a temporary folder and cells of the active sheet.
+Public Class FileToolTests
+    Implements IDisposable
+
+    Private ReadOnly _app As New Application()
+    Private ReadOnly _addin As New GalviNor.GrepAddin.Addin()
+    Private ReadOnly _sheet As Worksheet
+    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "grep-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        _sheet = _app.Workbooks.Add().Worksheets(1)
+        Dim custom As Array = New Object() {}
+        _addin.OnConnection(_app, Extensibility.ext_ConnectMode.ext_cm_Startup, Nothing, custom)
+        Directory.CreateDirectory(_dir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(_dir, True)
+    End Sub
+
+    Private Shared Sub Run(form As Form, handler As String)
+        form.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Field(form As Form, name As String) As Control
+        Return form.Controls.Find(name, True)(0)
+    End Function
+
+    Private Function NewFile(name As String, Optional text As String = "x") As String
+        Dim file = Path.Combine(_dir, name)
+        Directory.CreateDirectory(Path.GetDirectoryName(file))
+        System.IO.File.WriteAllText(file, text)
+        Return file
+    End Function
+
+    <Fact>
+    Public Sub ConnectingWithoutAKeyKeepsTheTrialLimitsAndTheRibbonNamesEveryAction()
+        Assert.False(Common.IsKeyAvailable)
+        Assert.Equal(50L, Globle.MAX_PROCESS_FILES)
+        Assert.Equal(16384L, Globle.ExcelMaxColumns)
+        Dim xml = XDocument.Parse(_addin.GetCustomUI("Microsoft.Excel.Workbook"))
+        Dim ids = xml.Descendants().Where(Function(e) e.Attribute("onAction") IsNot Nothing).Select(Function(e) CStr(e.Attribute("id"))).ToList()
+        For Each id In {"GrepTextAsExcel", "GrepHelp", "FileLst", "FileRename", "MakeDirs", "FileDup", "FileCheck", "FileDeleted", "DeleteNotice", "RegisterEnterprise"}
+            Assert.Contains(id, ids)
+        Next
+        Assert.NotNull(_addin.GetImage(New RibbonControl("FileLst", Nothing)))
+    End Sub
+
+    <Fact>
+    Public Sub MakeDirsCreatesTheFoldersOfARangeAndRefusesDuplicates()
+        _sheet.Range("A1:A2").Value = New Object(,) {{"one"}, {"two/three"}}
+        Using form As New FormMakeDirs(), answers As New DialogAnswers()
+            Field(form, "TextBoxRootFolder").Text = _dir
+            Field(form, "TextBoxPathRange").Text = "a1:a2"
+            Run(form, "ButtonNext_Click")
+            Run(form, "ButtonOK_Click")
+            Assert.Equal({"确定要建立目录吗？", "建立目录已经完成！"}, answers.Texts)
+        End Using
+        Assert.True(Directory.Exists(Path.Combine(_dir, "one")))
+        Assert.True(Directory.Exists(Path.Combine(_dir, "two", "three")))
+
+        _sheet.Range("A3").Value = "one"
+        Using form As New FormMakeDirs(), answers As New DialogAnswers()
+            Field(form, "TextBoxRootFolder").Text = _dir
+            Field(form, "TextBoxPathRange").Text = "A1:A3"
+            Run(form, "ButtonNext_Click")
+            Assert.Equal({"你选择了相同的路径!"}, answers.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PastTheTrialFileLimitMakeDirsOpensTheRegistrationForm()
+        For i = 1 To 51
+            _sheet.Cells(i, 1).Value = "d" & i
+        Next
+        Using form As New FormMakeDirs(), answers As New DialogAnswers()
+            Field(form, "TextBoxRootFolder").Text = _dir
+            Field(form, "TextBoxPathRange").Text = "A1:A51"
+            Run(form, "ButtonNext_Click")
+        End Using
+        Dim register = System.Windows.Forms.Application.OpenForms.OfType(Of FormRegisterEnterprise)().SingleOrDefault()
+        Assert.NotNull(register)
+        register.Close()
+        Assert.Empty(Directory.GetDirectories(_dir))
+    End Sub
+
+    <Fact>
+    Public Sub FileRenameMovesTheFilesAndStopsAtAMissingSource()
+        Dim source = NewFile(Path.Combine("old", "a.txt"))
+        Dim target = Path.Combine(_dir, "new", "b.txt")
+        _sheet.Range("A1").Value = source
+        _sheet.Range("B1").Value = target
+        Using form As New FormRenameFiles(), answers As New DialogAnswers(DialogResult.Yes)
+            Field(form, "ComboSearchRange").Text = "A1"
+            Field(form, "ComboReplaceRange").Text = "B1"
+            Run(form, "cmdOK_Click")
+            Assert.Equal("作業が終了しました.", answers.Texts.Last())
+        End Using
+        Assert.True(System.IO.File.Exists(target))
+        Assert.False(Directory.Exists(Path.Combine(_dir, "old")))
+
+        Using form As New FormRenameFiles(), answers As New DialogAnswers()
+            Field(form, "ComboSearchRange").Text = "A1"
+            Field(form, "ComboReplaceRange").Text = "B1"
+            Run(form, "cmdOK_Click")
+            Assert.Equal({"オリジナルパスが存在しません." & source}, answers.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FileCheckColoursTheCellsWhosePathsAreMissing()
+        _sheet.Range("A1:A2").Value = New Object(,) {{NewFile("here.txt")}, {Path.Combine(_dir, "gone.txt")}}
+        _sheet.Range("A1:A2").Select()
+        Using form As New FormCheckFiles(), answers As New DialogAnswers()
+            Run(form, "ButtonNext_Click")
+            Assert.Equal({"終了しました"}, answers.Texts)
+            Assert.Equal(Drawing.ColorTranslator.ToOle(Field(form, "LabelColor").BackColor), _sheet.Range("A2").Interior.Color)
+        End Using
+        Assert.Equal(16777215, _sheet.Range("A1").Interior.Color)
+    End Sub
+
+    <Fact>
+    Public Sub FileDeletedDeletesTheFilesOfTheSelectedCellsAfterAsking()
+        Dim first = NewFile("one.txt"), second = NewFile("two.txt")
+        _sheet.Range("A1:A2").Value = New Object(,) {{first}, {second}}
+        _sheet.Range("A1:A2").Select()
+        Using form As New FormDeleteFiles(), answers As New DialogAnswers(DialogResult.Cancel)
+            Run(form, "ButtonNext_Click")
+        End Using
+        Assert.True(System.IO.File.Exists(first))
+        Using form As New FormDeleteFiles(), answers As New DialogAnswers(DialogResult.OK)
+            Run(form, "ButtonNext_Click")
+        End Using
+        Assert.False(System.IO.File.Exists(first))
+        Assert.False(System.IO.File.Exists(second))
+    End Sub
+
+    <Fact>
+    Public Sub FileListWritesTheFolderFilesIntoANewSheet()
+        NewFile("a.txt")
+        NewFile(Path.Combine("sub", "b.txt"))
+        NewFile("c.log")
+        Using form As New FileGrepForms.SearchOptionsForm(), answers As New DialogAnswers()
+            Field(form, "txtFolderPath").Text = _dir
+            Field(form, "txtPattern1").Text = "*.txt"
+            CType(Field(form, "chkSubFolder"), CheckBox).Checked = True
+            Run(form, "cmdOutputList_Click")
+        End Using
+        Dim listed = CType(_app.ActiveWorkbook.Worksheets(1).UsedRange.Value, Object(,)).Cast(Of Object)().Select(Function(v) CStr(v)).ToList()
+        Assert.Contains(listed, Function(v) v IsNot Nothing AndAlso v.EndsWith("a.txt"))
+        Assert.Contains(listed, Function(v) v IsNot Nothing AndAlso v.EndsWith("b.txt"))
+        Assert.DoesNotContain(listed, Function(v) v IsNot Nothing AndAlso v.EndsWith("c.log"))
+    End Sub
+
+    <Fact>
+    Public Sub FileDupListsIdenticalFilesUnderOneKey()
+        Dim first = NewFile("x1.txt", "same"), second = NewFile("x2.txt", "same")
+        NewFile("y.txt", "other")
+        Using form As New FileSearchAddin.FileSearchForm(), answers As New DialogAnswers()
+            Field(form, "txtFolderPath").Text = _dir
+            Field(form, "txtPattern1").Text = "*.txt"
+            Run(form, "cmdOutputList_Click")
+        End Using
+        Dim ws = _app.ActiveWorkbook.ActiveSheet
+        Dim rows = Enumerable.Range(2, 2).Select(Function(r) New String() {CStr(ws.Cells(r, 3).Value), CStr(ws.Cells(r, 4).Value)}).ToList()
+        Assert.Contains(rows, Function(r) {first, second}.Contains(r(0)) AndAlso {first, second}.Contains(r(1)))
+        Assert.Equal(3, rows.Sum(Function(r) r.Count(Function(v) v IsNot Nothing)))
+    End Sub
+
+    <Fact>
+    Public Sub MaxRangeReadsRowAndColumnScopes()
+        Dim scope As New MaxRange()
+        Assert.True(scope.GetRowScope("3-10"))
+        Assert.Equal({3L, 10L}, {scope.MinRow, scope.MaxRow})
+        Assert.True(scope.GetRowScope(""))
+        Assert.Equal(1048576L, scope.MaxRow)
+        Assert.True(scope.GetColScope("B-D"))
+        Assert.Equal({2, 4}, {scope.MinCol, scope.MaxCol})
+        Assert.True(scope.GetColScope("c"))
+        Assert.Equal({3, 3}, {scope.MinCol, scope.MaxCol})
+        Using answers As New DialogAnswers()
+            Assert.False(scope.GetRowScope("5-"))
+            Assert.False(scope.GetRowScope("x"))
+            Assert.False(scope.GetColScope("D-B"))
+            Assert.Equal({ERROR_MSG_12, ERROR_INVALID_INPUT, ERROR_INVALID_INPUT}, answers.Texts)
+        End Using
+    End Sub
+End Class
