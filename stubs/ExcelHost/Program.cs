@@ -89,7 +89,7 @@ namespace ExcelHost
             var cells = _grid.SelectedCells.Cast<DataGridViewCell>().ToList();
             var range = Sheet.Cells[cells.Min(c => c.RowIndex) + 1, cells.Min(c => c.ColumnIndex) + 1]
                 .Resize(cells.Max(c => c.RowIndex) - cells.Min(c => c.RowIndex) + 1, cells.Max(c => c.ColumnIndex) - cells.Min(c => c.ColumnIndex) + 1);
-            _app.S.Selection = range;
+            range.Select();
         }
 
         public void RefreshAll()
@@ -123,8 +123,8 @@ namespace ExcelHost
                         g.ToolTipText = cell?.Comment ?? cell?.Formula ?? "";
                     }
                 }
-                var sel = _app.S.Selection;
-                if (sel != null && sel.Worksheet == Sheet && sel.Row <= rows && sel.Column <= cols) { _grid.ClearSelection(); _grid[sel.Column - 1, sel.Row - 1].Selected = true; }
+                var sel = Sheet.Selected;
+                if (sel.Row <= rows && sel.Column <= cols) { _grid.ClearSelection(); _grid[sel.Column - 1, sel.Row - 1].Selected = true; }
             }
             finally { _filling = false; }
         }

@@ -18,7 +18,6 @@ namespace NetOffice.ExcelApi
     {
         public readonly List<Workbook> Books = new List<Workbook>();
         public Workbook ActiveBook;
-        public Range Selection;
         public int BookCounter;
         public object ScreenUpdating = true, DisplayAlerts = true, EnableEvents = true, CutCopyMode = false;
         public XlCalculation Calculation = XlCalculation.xlCalculationAutomatic;
@@ -39,8 +38,9 @@ namespace NetOffice.ExcelApi
         public Workbook ActiveWorkbook => S.ActiveBook;
         public Workbook ThisWorkbook => S.ActiveBook;
         public Worksheet ActiveSheet => S.ActiveBook?.ActiveSheet;
-        public Range ActiveCell => S.Selection?.Cells[1];
-        public object Selection => S.Selection;
+        public Range ActiveCell => ActiveSheet?.Selected.Cells[1];
+        /// <summary>The active sheet's selection (A1 until something else is selected), as in Excel.</summary>
+        public object Selection => ActiveSheet?.Selected;
         public Window ActiveWindow => S.ActiveBook == null ? null : new Window(S.ActiveBook);
         public Sheets Worksheets => S.ActiveBook?.Worksheets;
         public Sheets Sheets => S.ActiveBook?.Worksheets;
@@ -99,7 +99,7 @@ namespace NetOffice.ExcelApi
         public object InputBox(object Prompt, object Title = null, object Default = null, object Left = null, object Top = null,
             object HelpFile = null, object HelpContextID = null, object Type = null)
         {
-            string start = Default is Range d ? d.Address : Default != null ? Convert.ToString(Default) : (Convert.ToInt32(Type ?? 2) == 8 && S.Selection != null ? S.Selection.Address : "");
+            string start = Default is Range d ? d.Address : Default != null ? Convert.ToString(Default) : (Convert.ToInt32(Type ?? 2) == 8 && ActiveSheet != null ? ActiveSheet.Selected.Address : "");
             string answer = InputDialog.Ask(Convert.ToString(Prompt), Convert.ToString(Title ?? "Microsoft Excel"), start);
             if (answer == null) return false;
             return Convert.ToInt32(Type ?? 2) == 8 ? (object)ResolveRange(answer, null) : answer;
@@ -336,7 +336,6 @@ namespace NetOffice.ExcelApi
             if (SaveChanges != null && Convert.ToBoolean(SaveChanges)) SaveAs(Filename ?? FullName);
             App.S.Books.Remove(this);
             if (App.S.ActiveBook == this) App.S.ActiveBook = App.S.Books.LastOrDefault();
-            if (App.S.Selection != null && App.S.Selection.Worksheet.Book == this) App.S.Selection = null;
         }
 
         internal static readonly int[] DefaultPalette = new[] {

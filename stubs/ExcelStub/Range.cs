@@ -56,6 +56,9 @@ namespace NetOffice.ExcelApi
 
         internal Worksheet(Workbook wb, string name) { Book = wb; _name = name; }
 
+        internal Range Selected { get => _selected ?? (_selected = new Range(this, new Area(1, 1, 1, 1))); set => _selected = value; }
+        private Range _selected;
+
         private string _name;
         public string Name
         {
@@ -167,7 +170,7 @@ namespace NetOffice.ExcelApi
         public void Paste(object Destination = null, object Link = null)
         {
             var src = Book.App.S.Clipboard;
-            var dest = Destination as Range ?? Book.App.S.Selection;
+            var dest = Destination as Range ?? Selected;
             if (src != null && dest != null) src.CopyTo(dest, true);
         }
 
@@ -470,7 +473,7 @@ namespace NetOffice.ExcelApi
             }
         }
 
-        public object Select() { Application.S.Selection = this; Sheet.Activate(); return true; }
+        public object Select() { Sheet.Selected = this; Sheet.Activate(); return true; }
         public object Activate() => Select();
 
         // ---- find ----

@@ -3,40 +3,40 @@ Partial Friend Class SearchReplaceForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Restores every option from the "Cell" section of the user's saved settings. A key that was
+    ''' Restores every option from the "Option" section of the user's saved settings. A key that was
     ''' never saved falls back to the default given here, so on a first run only cell text is
     ''' searched.
     ''' </summary>
-    Private Sub LoadSettings(ByVal o As Object, ByVal p As System.EventArgs)
+    Private Sub LoadSettings(ByVal o As Object, ByVal p As System.EventArgs) Handles Me.Load
 
-        Me.txtSearch.Text = GetSetting(AppTitle, "Cell", "txtSearch", "")
-        Me.txtReplace.Text = GetSetting(AppTitle, "Cell", "txtReplace", "")
-        Me.txtComment.Text = GetSetting(AppTitle, "Cell", "txtComment", "")
-        Me.txtDirectory.Text = GetSetting(AppTitle, "Cell", "txtDirectory", "")
+        Me.txtSearch.Text = GetSetting(AppTitle, "Option", "SearchString", "")
+        Me.txtReplace.Text = GetSetting(AppTitle, "Option", "ReplaceString", "")
+        Me.txtComment.Text = GetSetting(AppTitle, "Option", "CommentString", "")
+        Me.txtDirectory.Text = GetSetting(AppTitle, "Option", "FolderPath", "")
         ' Saved flags come back as text, so each must be a value CBool accepts, such as "True" or
         ' "False". Any other stored text throws here.
-        Me.ckbCaseSensitive.Checked = CBool(GetSetting(AppTitle, "Cell", "CaseSensitive", False))
-        Me.ckbSearchPrintAreaOnly.Checked = CBool(GetSetting(AppTitle, "Cell", "SearchPrintAreaOnly", False))
-        Me.ckbSubDir.Checked = CBool(GetSetting(AppTitle, "Cell", "IncludeSubfolder", False))
-        Me.chkRegExp.Checked = CBool(GetSetting(AppTitle, "Cell", "RegularExpression", False))
+        Me.ckbCaseSensitive.Checked = CBool(GetSetting(AppTitle, "Option", "CaseSensitive", False))
+        Me.ckbSearchPrintAreaOnly.Checked = CBool(GetSetting(AppTitle, "Option", "SearchPrintAreaOnly", False))
+        Me.ckbSubDir.Checked = CBool(GetSetting(AppTitle, "Option", "SubDir", False))
+        Me.chkRegExp.Checked = CBool(GetSetting(AppTitle, "Option", "RegExp", False))
 
-        Me.chkSelectAll.Checked = CBool(GetSetting(AppTitle, "Cell", "chkSelectAll", False))
-        Me.chkRegExp.Checked = CBool(GetSetting(AppTitle, "Cell", "RegularExpression", False))
-        Me.ckbSearchCells.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchCells", True))
-        Me.ckbSearchFormula.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchFormula", False))
-        Me.ckbSearchShape.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchShape", False))
-        Me.ckbSearchComment.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchComment", False))
-        Me.ckbSearchName.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchName", False))
-        Me.ckbSearchSheetName.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchSheetName", False))
-        Me.ckbSearchLink.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchLink", False))
-        Me.ckbSearchHeader.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchHeader", False))
+        Me.chkSelectAll.Checked = CBool(GetSetting(AppTitle, "Option", "SelectAll", False))
+        Me.chkRegExp.Checked = CBool(GetSetting(AppTitle, "Option", "RegExp", False))
+        Me.ckbSearchCells.Checked = CBool(GetSetting(AppTitle, "Option", "SearchCells", True))
+        Me.ckbSearchFormula.Checked = CBool(GetSetting(AppTitle, "Option", "SearchFormula", False))
+        Me.ckbSearchShape.Checked = CBool(GetSetting(AppTitle, "Option", "SearchShape", False))
+        Me.ckbSearchComment.Checked = CBool(GetSetting(AppTitle, "Option", "SearchComment", False))
+        Me.ckbSearchName.Checked = CBool(GetSetting(AppTitle, "Option", "SearchName", False))
+        Me.ckbSearchSheetName.Checked = CBool(GetSetting(AppTitle, "Option", "SearchSheetName", False))
+        Me.ckbSearchLink.Checked = CBool(GetSetting(AppTitle, "Option", "SearchHyperLink", False))
+        Me.ckbSearchHeader.Checked = CBool(GetSetting(AppTitle, "Option", "SearchHeader", False))
 
-        Me.ckbSearchGraph.Checked = CBool(GetSetting(AppTitle, "Cell", "ckbSearchGraph", False))
+        Me.ckbSearchGraph.Checked = CBool(GetSetting(AppTitle, "Option", "SearchChart", False))
 
 
-        Me.txtColumns.Text = GetSetting(AppTitle, "Cell", "Columns", "")
-        Me.txtRows.Text = GetSetting(AppTitle, "Cell", "Rows", "")
-        Me.txtPassword.Text = GetSetting(AppTitle, "Cell", "Password", "")
+        Me.txtColumns.Text = GetSetting(AppTitle, "Option", "Columns", "")
+        Me.txtRows.Text = GetSetting(AppTitle, "Option", "Rows", "")
+        Me.txtPassword.Text = GetSetting(AppTitle, "Option", "PassWord", "")
 
         Dim targetitems As String() = {
             "ظ¤ éûî┐",
@@ -60,11 +60,11 @@ Partial Friend Class SearchReplaceForm
         cmbOutput.Items.Add(outputitems(3))
 
         ' A saved index must lie in 0-2 for the target list and 0-3 for the output list.
-        Me.cmbTarget.SelectedIndex = CInt(GetSetting(AppTitle, "Cell", "cmbTarget", 0))
-        Me.cmbOutput.SelectedIndex = CInt(GetSetting(AppTitle, "Cell", "cmbOutput", 0))
+        Me.cmbTarget.SelectedIndex = CInt(GetSetting(AppTitle, "Option", "SearchTarget", 0))
+        Me.cmbOutput.SelectedIndex = CInt(GetSetting(AppTitle, "Option", "Output", 0))
 
-        Me.OptionSearchRange.Checked = CBool(GetSetting(AppTitle, "Cell", "OptionSearchRange", False))
-        Me.OptionSearchText.Checked = CBool(GetSetting(AppTitle, "Cell", "OptionSearchText", True))
+        Me.OptionSearchRange.Checked = CBool(GetSetting(AppTitle, "Option", "Range", False))
+        Me.OptionSearchText.Checked = CBool(GetSetting(AppTitle, "Option", "Text", True))
 
     End Sub
 

@@ -14,6 +14,12 @@ Partial Friend Class SearchReplaceForm
     Private Const RegexHelpUrl As String = "hh.exe "
     Private Const RegexHelp As String = "GrepExcel_Help.chm"
 
+    ''' <summary>Range mode: the search range is picked on the sheet (InputBox type 8).</summary>
+    Private Sub cmdSelectSearchRange_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSelectSearchRange.Click
+        Dim selected As Object = GalviNor.GarviLia.Globle.ExcelApp.InputBox("Select the search range.", AppTitle, txtSearchRange.Text, Nothing, Nothing, Nothing, Nothing, 8)
+        If selected <> False Then txtSearchRange.Text = selected.Address
+    End Sub
+
     Private Function GetFolderBrowserDialog() As System.Windows.Forms.FolderBrowserDialog
         Return _folderBrowser
     End Function

@@ -1,0 +1,146 @@
+Imports System.Reflection
+Imports GalviNor.GarviLia
+Imports NetOffice.ExcelApi
+
+' The grep dialog (App.Forms.SearchReplaceForm) run through its Execute button's handler on
+' workbooks made here.
+Public Class GrepTests
+    Implements IDisposable
+
+    Private ReadOnly _app As New Application()
+    Private ReadOnly _book As Workbook
+    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "grepform-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        _book = _app.Workbooks.Add()
+        Dim custom As Array = New Object() {}
+        Call New GalviNor.GrepAddin.Addin().OnConnection(_app, Extensibility.ext_ConnectMode.ext_cm_Startup, Nothing, custom)
+        Directory.CreateDirectory(_dir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(_dir, True)
+    End Sub
+
+    Private Shared Sub Run(form As Form, handler As String)
+        form.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The dialog as it opens (its Load handler), then set for one run.</summary>
+    Private Shared Function NewForm(search As String, target As Integer, Optional replace As String = Nothing) As App.Forms.SearchReplaceForm
+        Dim form As New App.Forms.SearchReplaceForm()
+        Run(form, "LoadSettings")
+        form.OptionSearchText.Checked = True
+        form.txtSearch.Text = search
+        form.txtReplace.Text = If(replace, "")
+        form.RadioButtonReplace.Checked = replace IsNot Nothing
+        form.RadioButtonSearch.Checked = replace Is Nothing
+        form.chkRegExp.Checked = False
+        form.ckbCaseSensitive.Checked = False
+        form.ckbSearchCells.Checked = True
+        form.cmbTarget.SelectedIndex = target
+        form.cmbOutput.SelectedIndex = 0
+        form.txtSheetName.Text = ""
+        form.txtColumns.Text = ""
+        form.txtRows.Text = ""
+        Return form
+    End Function
+
+    Private Shared Function Column(sheet As Worksheet, col As Integer) As List(Of String)
+        Dim used = sheet.UsedRange
+        Return Enumerable.Range(1, used.Rows.Count).Select(Function(r) CStr(sheet.Cells(r, col).Value)).ToList()
+    End Function
+
+    <Fact>
+    Public Sub SearchInTheActiveSheetListsEveryHitInAResultsWorkbook()
+        Dim sheet As Worksheet = _book.Worksheets(1)
+        sheet.Range("A1:B3").Value = New Object(,) {{"apple pie", "x"}, {"banana", "pineapple"}, {"", "Apple"}}
+        Using form = NewForm("apple", 0), answers As New DialogAnswers()
+            Run(form, "RunSelectedOperation")
+            Assert.Equal({"18924"}, answers.Texts)
+        End Using
+        Dim results = _app.ActiveWorkbook
+        Assert.NotSame(_book, results)
+        Dim values = Column(results.Worksheets(1), 4)
+        Assert.Equal({"Apple", "apple pie", "pineapple"}, values.Skip(1).OrderBy(Function(v) v, StringComparer.Ordinal))
+    End Sub
+
+    <Fact>
+    Public Sub ReplaceInAllSheetsChangesTheCells()
+        _book.Worksheets(1).Range("A1").Value = "old road"
+        _book.Worksheets.Add(After:=_book.Worksheets(1)).Range("B2").Value = "the old mill"
+        Using form = NewForm("old", 1, "new"), answers As New DialogAnswers()
+            Run(form, "RunSelectedOperation")
+        End Using
+        Assert.Equal("new road", _book.Worksheets(1).Range("A1").Value)
+        Assert.Equal("the new mill", _book.Worksheets(2).Range("B2").Value)
+    End Sub
+
+    <Fact>
+    Public Sub FolderModeSearchesEveryWorkbookAndSavesTheCopies()
+        Dim source As New Application()
+        For Each name In {"one.xlsx", "two.xlsx"}
+            Dim wb = source.Workbooks.Add()
+            wb.Worksheets(1).Range("A1").Value = "find me in " & name
+            wb.SaveAs(Path.Combine(_dir, name))
+            wb.Close()
+        Next
+        Dim saveFolder = Path.Combine(_dir, "out")
+        Directory.CreateDirectory(saveFolder)
+        Using form = NewForm("find", 2, "found"), answers As New DialogAnswers(DialogResult.Yes)
+            form.txtDirectory.Text = _dir
+            form.txtFileSaveFolder.Text = saveFolder
+            Run(form, "RunSelectedOperation")
+        End Using
+        Dim copies = Directory.GetFiles(saveFolder, "*.xlsx", SearchOption.AllDirectories)
+        Assert.Equal(2, copies.Length)
+        Dim copy = source.Workbooks.Open(copies.Single(Function(f) f.EndsWith("one.xlsx")))
+        Assert.Equal("found me in one.xlsx", copy.Worksheets(1).Range("A1").Value)
+    End Sub
+
+    <Fact>
+    Public Sub RangeModeReplacesEachSearchStringWithItsReplaceCell()
+        Dim sheet As Worksheet = _book.Worksheets(1)
+        sheet.Range("A1:B2").Value = New Object(,) {{"cat", "dog"}, {"red", "blue"}}
+        sheet.Range("D5:D6").Value = New Object(,) {{"a cat"}, {"red hat"}}
+        Using form = NewForm("", 0, ""), answers As New DialogAnswers(DialogResult.Yes)
+            form.OptionSearchRange.Checked = True
+            form.txtSearchRange.Text = "Sheet1!A1:A2"
+            form.txtReplaceRange.Text = "Sheet1!B1:B2"
+            form.txtCommentRange.Text = ""
+            Run(form, "RunSelectedOperation")
+        End Using
+        Assert.Equal("a dog", sheet.Range("D5").Value)
+        Assert.Equal("blue hat", sheet.Range("D6").Value)
+    End Sub
+
+    <Fact>
+    Public Sub TheDialogRefusesBadInput()
+        Dim sheet As Worksheet = _book.Worksheets(1)
+        sheet.Range("A1:A2").Value = New Object(,) {{"same"}, {"same"}}
+        Using answers As New DialogAnswers()
+            Using form = NewForm("", 0)
+                Run(form, "RunSelectedOperation")
+            End Using
+            Using form = NewForm("x", 2, "y")
+                form.txtFileSaveFolder.Text = _dir
+                System.IO.File.WriteAllText(Path.Combine(_dir, "busy.txt"), "")
+                Run(form, "RunSelectedOperation")
+            End Using
+            Using form = NewForm("", 0)
+                form.OptionSearchRange.Checked = True
+                form.txtSearchRange.Text = "Sheet1!A1:A2"
+                form.txtCommentRange.Text = ""
+                Run(form, "RunSelectedOperation")
+            End Using
+            Using form = NewForm("same", 0)
+                form.txtColumns.Text = "D-B"
+                Run(form, "RunSelectedOperation")
+            End Using
+            Assert.Equal("検索文字列の指定がありません。検索文字列を指定して下さい", answers.Texts(0))
+            Assert.Equal("18876", answers.Texts(1))
+            Assert.StartsWith("検索範囲内に同じものが指定されています。", answers.Texts(3))
+            Assert.Equal(GalviNor.GrepAddin.ERROR_INVALID_INPUT, answers.Texts(4))
+        End Using
+    End Sub
+End Class
