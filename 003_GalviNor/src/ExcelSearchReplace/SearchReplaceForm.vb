@@ -43,9 +43,9 @@ Friend Class SearchReplaceForm
             Dim DefaultOptions As System.Text.RegularExpressions.RegexOptions
             DefaultOptions = System.Text.RegularExpressions.RegexOptions.None
             ' Only uppercase two-cell ranges pass, each cell one or two letters then one or two
-            ' digits from 1 to 9, with no $ signs. The lookahead checks the second cell and .{3,5}
-            ' consumes it. For example, "A2:C4" matches as "A2" plus ":C4".
-            Dim regex As New System.Text.RegularExpressions.Regex("^[A-Z]{1,2}[1-9]{1,2}(?=:[A-Z]{1,2}[1-9]{1,2}$).{3,5}$", DefaultOptions)
+            ' digits from 1 to 9, with or without $ signs. The lookahead checks the second cell and
+            ' .{3,7} consumes it. For example, "$A$2:$C$4" matches as "$A$2" plus ":$C$4".
+            Dim regex As New System.Text.RegularExpressions.Regex("^\$?[A-Z]{1,2}\$?[1-9]{1,2}(?=:\$?[A-Z]{1,2}\$?[1-9]{1,2}$).{3,7}$", DefaultOptions)
 
             If Not regex.IsMatch(TextBoxSearchRange.Text) Then
                 MessageBox.Show(Me, "Row must be between 1 and 99 and column must be between A and Z." + Chr(13) + _

@@ -29,7 +29,16 @@ Namespace ExcelSheetConsolidation
         Private headerLastRow As Long
 
         <DllImport("user32.dll", EntryPoint:="GetAsyncKeyState")>
+        Private Function GetAsyncKeyStateNative(ByVal vKey As Integer) As Short
+        End Function
+
+        ' Esc polling; where user32 is missing (not Windows) no key counts as pressed.
         Public Function GetAsyncKeyState(ByVal vKey As Integer) As Short
+            Try
+                Return GetAsyncKeyStateNative(vKey)
+            Catch ex As DllNotFoundException
+                Return 0
+            End Try
         End Function
 
         ''' <summary>

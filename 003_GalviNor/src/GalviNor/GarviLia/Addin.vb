@@ -578,11 +578,11 @@ Public Class Addin
 
                 form.SetSearchText(Globle.ExcelApp.ActiveWorkbook.ActiveSheet.Range(
                                    Globle.ExcelApp.ActiveWorkbook.ActiveSheet.Cells(sRowSheet, sColSheet),
-                                   Globle.ExcelApp.ActiveWorkbook.ActiveSheet.Cells(eRowSheet, sColSheet)).Value)
+                                   Globle.ExcelApp.ActiveWorkbook.ActiveSheet.Cells(eRowSheet, sColSheet)).Address)
                 If eColSheet > sColSheet Then
                     form.SetReplaceText(Globle.ExcelApp.ActiveWorkbook.ActiveSheet.Range(
                                         Globle.ExcelApp.ActiveWorkbook.ActiveSheet.Cells(sRowSheet, sColSheet + 1),
-                                        Globle.ExcelApp.ActiveWorkbook.ActiveSheet.Cells(eRowSheet, sColSheet + 1)).Value)
+                                        Globle.ExcelApp.ActiveWorkbook.ActiveSheet.Cells(eRowSheet, sColSheet + 1)).Address)
                 End If
 
             Else

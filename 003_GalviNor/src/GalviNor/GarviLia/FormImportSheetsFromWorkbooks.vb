@@ -88,7 +88,7 @@ Public Class FormImportSheetsFromWorkbooks
                 If Path.GetFileName(fileName) Like IIf(Me.TextBoxXlsFileName.Text = "", "*", Me.TextBoxXlsFileName.Text) And _
                     Path.GetFileName(fileName).StartsWith("~$") = False Then
                     flag = False
-                    If Common.IsWorkbookAlreadyOpen(Globle.ExcelApp, fileName) Then
+                    If Common.IsWorkbookAlreadyOpen(Globle.ExcelApp, Path.GetFileName(fileName)) Then
                         ' A book that is already open is reused and flagged so it is left open
                         ' afterwards.
                         SourceBook = Globle.ExcelApp.Workbooks(Path.GetFileName(fileName))

@@ -78,7 +78,7 @@ Public Class FormMutipleBooksToOneSheet
                 .DisplayAlerts = False
             End With
 
-            Dim files As List(Of String) = FileHelper.GetFilesRecursive(TextBoxFolderPath.Text, "*.xls,*.xlsx", CheckIncludeSubFolders.Checked)
+            Dim files As List(Of String) = FileHelper.GetFilesRecursive(TextBoxFolderPath.Text, "*.xls*", CheckIncludeSubFolders.Checked)
 
             If files.Count = 0 Then
                 MessageBox.Show(Me, "資料夾內沒有Excel活頁簿", "警告", MessageBoxButtons.OK, MessageBoxIcon.Hand)
@@ -130,7 +130,7 @@ Public Class FormMutipleBooksToOneSheet
                     Dim isAlreadyOpen As Boolean = False
                     ' An open workbook is reused through its file name. Opening it again is not
                     ' possible.
-                    If Common.IsWorkbookAlreadyOpen(Globle.ExcelApp, f) Then          'if the workbook were openning
+                    If Common.IsWorkbookAlreadyOpen(Globle.ExcelApp, Path.GetFileName(f)) Then          'if the workbook were openning
                         wb = Globle.ExcelApp.Workbooks.Item(Path.GetFileName(f))
                         isAlreadyOpen = True
                     Else
@@ -151,7 +151,7 @@ Public Class FormMutipleBooksToOneSheet
                     End If
 
                     If wb Is Nothing Or newWb Is Nothing Then Exit For
-                    ExcelSheetConsolidation.SheetConsolidator.CopyMatchingSheets(wb, newTargetSheet, RadioButtonCopyFormulas.Checked, processStartrow, IIf(TextBoxSheetName.Text.Trim = "", "*.*", TextBoxSheetName.Text.Trim), isFirstFile, CheckOutputOriginalNames.Checked)
+                    ExcelSheetConsolidation.SheetConsolidator.CopyMatchingSheets(wb, newTargetSheet, RadioButtonCopyFormulas.Checked, processStartrow, IIf(TextBoxSheetName.Text.Trim = "", "*", TextBoxSheetName.Text.Trim), isFirstFile, CheckOutputOriginalNames.Checked)
 
                     ' Only workbooks this loop opened are closed, and changes are never saved.
                     ' Workbooks that were already open stay as the user had them.
@@ -253,7 +253,7 @@ loop1:
 
     Private Sub FormMutipleBooksToOneSheet_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         ' On first run the stored values are empty, which overwrites the designer's "*.*". Empty
-        ' patterns are later treated as "*.*".
+        ' file patterns are later treated as "*.*", empty sheet patterns as "*".
         Me.TextBoxFolderPath.Text = GetSetting(Globle.GalviNorSettingAppName, Me.Name, "TextBoxFolderPath", "")
         Me.TextBoxSheetName.Text = GetSetting(Globle.GalviNorSettingAppName, Me.Name, "TextBoxSheetName", "")
         Me.TextBoxXlsFileName.Text = GetSetting(Globle.GalviNorSettingAppName, Me.Name, "TextBoxXlsFileName", "")

@@ -257,7 +257,7 @@ Public Class FormSplitWorkbookToSheets
         Me.optAfter.Checked = CBool(GetSetting(Common.REG_KEY_PREFIX, Common.REG_KEY_SPLITBOOK, "optAfter", Common.REG_VAL_DEFAULT_TRUE))
         Me.optUwagaki.Checked = CBool(GetSetting(Common.REG_KEY_PREFIX, Common.REG_KEY_SPLITBOOK, "optUwagaki", Common.REG_VAL_DEFAULT_FALSE))
         Me.optError.Checked = CBool(GetSetting(Common.REG_KEY_PREFIX, Common.REG_KEY_SPLITBOOK, "optError", Common.REG_VAL_DEFAULT_TRUE))
-        Me.optRenban.Checked = CBool(GetSetting(Common.REG_KEY_PREFIX, Common.REG_KEY_SPLITBOOK, "optRenban", Common.REG_VAL_DEFAULT_TRUE))
+        Me.optRenban.Checked = CBool(GetSetting(Common.REG_KEY_PREFIX, Common.REG_KEY_SPLITBOOK, "optRenban", Common.REG_VAL_DEFAULT_FALSE))
 
     End Sub
 End Class

@@ -1,0 +1,141 @@
+Imports System.Reflection
+Imports GalviNor.GarviLia
+Imports NetOffice.ExcelApi
+
+' The GarviLia workbook forms, each run through its own OK handler on workbooks, folders and text
+' files made here.
+Public Class WorkbookFormTests
+    Implements IDisposable
+
+    Private ReadOnly _app As New Application()
+    Private ReadOnly _book As Workbook
+    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "garvilia-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        _book = _app.Workbooks.Add()
+        Dim custom As Array = New Object() {}
+        Call New Addin().OnConnection(_app, Extensibility.ext_ConnectMode.ext_cm_Startup, Nothing, custom)
+        Directory.CreateDirectory(_dir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(_dir, True)
+    End Sub
+
+    Private Shared Sub Run(form As Form, handler As String)
+        form.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Field(form As Form, name As String) As Control
+        Return form.Controls.Find(name, True)(0)
+    End Function
+
+    Private Sub SaveBook(name As String, ParamArray sheets() As String)
+        Dim other As New Application()
+        Dim wb = other.Workbooks.Add()
+        wb.Worksheets(1).Name = sheets(0)
+        For Each sheetName In sheets.Skip(1)
+            wb.Worksheets.Add(After:=wb.Worksheets(wb.Worksheets.Count)).Name = sheetName
+        Next
+        For Each ws As Worksheet In wb.Worksheets
+            ws.Range("A1").Value = name & ":" & ws.Name
+        Next
+        wb.SaveAs(Path.Combine(_dir, name))
+    End Sub
+
+    <Fact>
+    Public Sub SheetSelectionMakesASheetForEveryName()
+        _book.Worksheets(1).Range("A1:A2").Value = New Object(,) {{"North"}, {"South"}}
+        Using form As New SheetNameSelector.SheetSelectionForm(), answers As New DialogAnswers()
+            form.SetWorkbook(_book)
+            Field(form, "TextSheetNameRange").Text = "A1:A2"
+            Run(form, "cmdOk_Click")
+        End Using
+        Assert.Equal({"Sheet1", "North", "South"}, _book.Worksheets.Cast(Of Worksheet)().Select(Function(s) s.Name))
+    End Sub
+
+    <Fact>
+    Public Sub RenameSheetsFollowsTheListAndRefusesBadNames()
+        _book.Worksheets.Add(After:=_book.Worksheets(1)).Name = "Old"
+        Dim list As Worksheet = _book.Worksheets(1)
+        list.Range("A1:B1").Value = New Object(,) {{"Old", "New"}}
+        list.Activate()
+        Using form As New ExcelSearchReplace.SearchReplaceForm(), answers As New DialogAnswers()
+            form.SetWorkbook(_book)
+            Field(form, "TextBoxSearchRange").Text = "$A$1:$A$1"
+            Field(form, "TextBoxReplaceRange").Text = "$B$1:$B$1"
+            Run(form, "ButtonStep1Next_Click")
+            Run(form, "ButtonStep2Next_Click")
+        End Using
+        Assert.Equal("New", _book.Worksheets(2).Name)
+
+        list.Range("A1:B1").Value = New Object(,) {{"New", "a/b"}}
+        list.Activate()
+        Using form As New ExcelSearchReplace.SearchReplaceForm(), answers As New DialogAnswers()
+            form.SetWorkbook(_book)
+            Field(form, "TextBoxSearchRange").Text = "A1:A1"
+            Field(form, "TextBoxReplaceRange").Text = "B1:B1"
+            Run(form, "ButtonStep1Next_Click")
+            Run(form, "ButtonStep2Next_Click")
+            Assert.StartsWith("Sheet name 'a/b'", answers.Texts.Single())
+        End Using
+        Assert.Equal("New", _book.Worksheets(2).Name)
+    End Sub
+
+    <Fact>
+    Public Sub ImportSheetsMovesTheMatchingSheetsOfAFolderIntoTheActiveBook()
+        SaveBook("one.xlsx", "Data")
+        SaveBook("two.xlsx", "Data", "Notes")
+        Using form As New FormImportSheetsFromWorkbooks(), answers As New DialogAnswers()
+            Field(form, "TextBoxFolderPath").Text = _dir
+            Field(form, "TextBoxXlsFileName").Text = "*.xlsx"
+            Field(form, "TextBoxSheetName").Text = "Data"
+            Run(form, "CommandOK_Click")
+        End Using
+        Dim values = _book.Worksheets.Cast(Of Worksheet)().Select(Function(s) CStr(s.Range("A1").Value)).ToList()
+        Assert.Contains("one.xlsx:Data", values)
+        Assert.Contains("two.xlsx:Data", values)
+        Assert.DoesNotContain("two.xlsx:Notes", values)
+
+        Using form As New FormImportSheetsFromWorkbooks(), answers As New DialogAnswers()
+            Field(form, "TextBoxFolderPath").Text = Path.Combine(_dir, "missing")
+            Run(form, "CommandOK_Click")
+            Assert.Equal({"フォルダパス指定が正しくありません。"}, answers.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SplitSavesEachSheetAsItsOwnWorkbook()
+        _book.Worksheets(1).Name = "East"
+        _book.Worksheets.Add(After:=_book.Worksheets(1)).Name = "West"
+        Using form As New FormSplitWorkbookToSheets(), answers As New DialogAnswers()
+            Run(form, "FormSplitWorkbookToSheets_Load")
+            Field(form, "TextBoxFolderPath").Text = _dir
+            CType(Field(form, "CheckSelectedSheetsOnly"), CheckBox).Checked = False
+            CType(Field(form, "CheckAddToExistFiles"), CheckBox).Checked = False
+            Run(form, "CommandOK_Click")
+        End Using
+        Dim names = Directory.GetFiles(_dir).Select(Function(f) Path.GetFileNameWithoutExtension(f)).OrderBy(Function(n) n).ToArray()
+        Assert.Equal({"East", "West"}, names)
+    End Sub
+
+    <Fact>
+    Public Sub TextFilesOpenAsSheetsOfANewWorkbook()
+        System.IO.File.WriteAllText(Path.Combine(_dir, "a.csv"), "id,name" & vbCrLf & "1,apple" & vbCrLf)
+        System.IO.File.WriteAllText(Path.Combine(_dir, "b.csv"), "id,name" & vbCrLf & "2,pear" & vbCrLf)
+        Using form As New FormMutipleTextToOne(), answers As New DialogAnswers()
+            form.SetExcelWorkbook(_book)
+            Run(form, "FormMutipleTextToOne_Load")
+            Field(form, "TextBoxFolderPath").Text = _dir
+            Field(form, "TextBoxXlsFileName").Text = "*.csv"
+            Field(form, "TextBoxStartRow").Text = "1"
+            CType(Field(form, "RadioButtonOutputExcel"), RadioButton).Checked = True
+            CType(Field(form, "RadioButtonDelimited"), RadioButton).Checked = True
+            CType(Field(form, "CheckBoxComma"), CheckBox).Checked = True
+            Run(form, "CommandOK_Click")
+        End Using
+        Dim cells = _app.Workbooks.Cast(Of Workbook)().SelectMany(Function(b) b.Worksheets.Cast(Of Worksheet)()).Select(Function(s) CStr(s.Range("B2").Value)).ToList()
+        Assert.Contains("apple", cells)
+        Assert.Contains("pear", cells)
+    End Sub
+End Class
