@@ -138,4 +138,37 @@ Public Class WorkbookFormTests
         Assert.Contains("apple", cells)
         Assert.Contains("pear", cells)
     End Sub
+
+    <Fact>
+    Public Sub SheetsToOneOpensTheResultBookAndStopsAtTheFirstHiddenMemberName()
+        _book.Worksheets(1).Range("A1").Value = "header"
+        Using answers As New DialogAnswers(DialogResult.Cancel, DialogResult.Yes)
+            Call New Addin().OnAction(New NetOffice.OfficeApi.RibbonControl("btnMultiSheetToOne", Nothing))
+            Assert.Equal(3, answers.Texts.Count)
+        End Using
+        Assert.Equal("39844", _app.Workbooks(2).Worksheets(1).Name)
+    End Sub
+
+    <Fact>
+    Public Sub BooksToOneSheetOpensEachBookAndStopsAtTheFirstHiddenMemberName()
+        SaveBook("one.xlsx", "Data")
+        Using form As New FormMutipleBooksToOneSheet(), answers As New DialogAnswers()
+            form.SetActiveWorkbook(_book)
+            Field(form, "TextBoxFolderPath").Text = _dir
+            Field(form, "TextBoxXlsFileName").Text = ""
+            Field(form, "TextBoxSheetName").Text = ""
+            Field(form, "TextBoxHeaderRange").Text = ""
+            Run(form, "CommandOK_Click")
+            Assert.Equal("完成", answers.Texts.Last())
+            Assert.True(answers.Texts.Count > 1)
+        End Using
+        Assert.Equal("sheet1", _app.Workbooks(2).Worksheets(1).Name)
+        Assert.Equal("one.xlsx", _app.Workbooks(3).Name)
+
+        Using form As New FormMutipleBooksToOneSheet(), answers As New DialogAnswers()
+            Field(form, "TextBoxFolderPath").Text = Path.Combine(_dir, "missing")
+            Run(form, "CommandOK_Click")
+            Assert.Equal({"檔案資料夾不存在"}, answers.Texts)
+        End Using
+    End Sub
 End Class
