@@ -7,7 +7,7 @@ Namespace AddinState
 Public Module Session
 
     Public Class Settings
-        Public SheetIndex As Integer = 1
+        Public SheetIndex As Object = 1
         Public StartRow As Integer
         Public EndRow As Integer
         Public CurrentRow As Integer

@@ -740,15 +740,15 @@ Public Class Addin
             ' For a region A3:D10 this gives StartRow 3 and EndRow 10.
             AddinState.Session.SheetSettings.EndRow = AddinState.Session.SheetSettings.StartRow + currRange.Rows.Count - 1
 
-            ' The stored setting defaults to "1". In that mode input starts on the first row after
+            ' The stored setting (the settings form's DisplayLastRowWhenLoadForm) defaults to "0". In that mode input starts on the first row after
             ' the region, row 11 for A3:D10. Otherwise it starts at the originally selected row.
-            rowindex = CInt(GetSetting(My.Resources.REGISTER_SYSTEM_CODING, My.Resources.INPUTDATA_FORM, My.Resources.HEADER_STATUS, "1"))
+            rowindex = CInt(GetSetting(My.Resources.REGISTER_SYSTEM_CODING, My.Resources.INPUTDATA_FORM, My.Resources.HEADER_STATUS, "0"))
             If rowindex = 1 Then
                 AddinState.Session.SheetSettings.CurrentRow = AddinState.Session.SheetSettings.EndRow + 1
             Else
                 AddinState.Session.SheetSettings.CurrentRow = sRowSheet
             End If
-            colindex = CInt(GetSetting(My.Resources.REGISTER_SYSTEM_CODING, My.Resources.INPUTDATA_FORM, My.Resources.DATA_STATUS, "1"))
+            colindex = CInt(GetSetting(My.Resources.REGISTER_SYSTEM_CODING, My.Resources.INPUTDATA_FORM, My.Resources.DATA_STATUS, "0"))
 
             ' For a region starting at column 1 that is 4 columns wide, EndColumn is 1 + 4 - 1 =
             ' 4.
@@ -779,7 +779,8 @@ Public Class Addin
             AddinState.Session.SheetSettings.SheetIndex = currRange.Worksheet.Name
             currRange = Nothing
             Dim f As New FormDataInput(Globle.ExcelApp.ActiveWorkbook)
-            f.Show()
+            ' A trial limit closes the form while it is being built.
+            If Not f.IsDisposed Then f.Show()
         Catch ex As Exception
             Globle.ShowMessage("", ex, False)
         End Try

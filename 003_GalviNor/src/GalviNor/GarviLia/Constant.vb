@@ -63,10 +63,13 @@ Public Module Constant
     ' The COM class of an Excel 97 worksheet.
     Public Const CLASS_MenuBarSubClient As String = "{00020820-0000-0000-C000-000000000046}"
 
+    ' The kinds FormDataInput gives a field (DataField.DataType) from its first data cell.
     Public Enum eDataType
         IsText = 0
-        IsNumber = 1
-        IsDate = 2
+        IsDate = 1
+        IsTime = 2
+        IsDateTime = 3
+        IsNumber = 4
     End Enum
 
 End Module

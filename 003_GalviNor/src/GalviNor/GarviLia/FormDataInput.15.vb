@@ -101,7 +101,7 @@ L1:
     End Sub
 
     Private Sub OnValueBoxEnter(o As Object, r As EventArgs)
-        Dim MyComboBox As DataField = TryCast(o.Parent, DataField)
+        Dim MyComboBox As DataField = TryCast(o.Tag, DataField)
         Dim index As Integer = MyComboBox.Index
         Try
             ' 目标字段的文本框为空 不显示下拉框 
@@ -109,11 +109,11 @@ L1:
                 Exit Sub
             End If
 
-            If AddinState.Session.SheetSettings.StartRow > _workbook.Application.ActiveSheet.UsedRange.Row Then
+            If AddinState.Session.SheetSettings.StartRow > _workbook.Application.ActiveSheet.UsedRange.Row + _workbook.Application.ActiveSheet.UsedRange.Rows.Count - 1 Then
                 Exit Sub
             End If
 
-            If AddinState.Session.SheetSettings.CurrentRow > _workbook.Application.ActiveSheet.UsedRange.Row Then
+            If AddinState.Session.SheetSettings.CurrentRow > _workbook.Application.ActiveSheet.UsedRange.Row + _workbook.Application.ActiveSheet.UsedRange.Rows.Count - 1 Then
                 Exit Sub
             End If
 

@@ -45,21 +45,21 @@ Partial Public Class FormDataInput
                     ' least Columns.Count entries.
                     For i = 0 To AddinState.Session.SheetSettings.Columns.Count - 1
 
-                        If sheet.Cells(AddinState.Session.SheetSettings.CurrentRow, _valueBoxes(i).Tag.index).Value IsNot Nothing Then
+                        If sheet.Cells(AddinState.Session.SheetSettings.CurrentRow, _valueBoxes(i).Tag.Column).Value IsNot Nothing Then
                             ' The lock and read-only flags are found anywhere in the cell's text,
                             ' with case-sensitive matching, and either one gives the read-only
                             ' colour.
-                            If InStr(1, CStr(sheet.Cells(AddinState.Session.SheetSettings.CurrentRow, _valueBoxes(i).Tag.index).Value), AddinConst.cellsCondiLockFlag, CompareMethod.Binary) > 0 Or InStr(1, CStr(sheet.Cells(AddinState.Session.SheetSettings.CurrentRow, _valueBoxes(i).Tag.index).Value), AddinConst.cellsCondiReadonlyFlag, CompareMethod.Binary) > 0 Then
+                            If InStr(1, CStr(sheet.Cells(AddinState.Session.SheetSettings.CurrentRow, _valueBoxes(i).Tag.Column).Value), AddinConst.cellsCondiLockFlag, CompareMethod.Binary) > 0 Or InStr(1, CStr(sheet.Cells(AddinState.Session.SheetSettings.CurrentRow, _valueBoxes(i).Tag.Column).Value), AddinConst.cellsCondiReadonlyFlag, CompareMethod.Binary) > 0 Then
                                 _valueBoxes(i).BackColor = ColorTranslator.FromOle(12648447)
                             Else
                                 _valueBoxes(i).BackColor = Color.White
                             End If
-                            ' For cellType 2 the box shows the cell's displayed text; other types
+                            ' For DataType 2 the box shows the cell's displayed text; other types
                             ' show the raw value converted to a string.
-                            If _labelList(i).Tag.cellType = 2 Then
-                                _valueBoxes(i).Text = CStr(sheet.Cells(AddinState.Session.SheetSettings.CurrentRow, _valueBoxes(i).Tag.index).Text)
+                            If _labelList(i).Tag.DataType = 2 Then
+                                _valueBoxes(i).Text = CStr(sheet.Cells(AddinState.Session.SheetSettings.CurrentRow, _valueBoxes(i).Tag.Column).Text)
                             Else
-                                _valueBoxes(i).Text = CStr(sheet.Cells(AddinState.Session.SheetSettings.CurrentRow, _valueBoxes(i).Tag.index).Value)
+                                _valueBoxes(i).Text = CStr(sheet.Cells(AddinState.Session.SheetSettings.CurrentRow, _valueBoxes(i).Tag.Column).Value)
                             End If
 
                         Else

@@ -46,14 +46,19 @@ Namespace GalviNor.GarviLia
 
             ' A failed parse sets the target to 0, replacing the field's initial value, so a zero
             ' _firstRow is treated below as "not set".
-            Integer.TryParse(GetSetting(REG_AppName, "<section>", "iMinGroupShow", "<default 1>"), _firstRow)
-            Integer.TryParse(GetSetting(REG_AppName, "<section>", "iMaxGroup", "<default 2>"), maxGroup)
-            Integer.TryParse(GetSetting(REG_AppName, "<section>", "iSelectRow", "<default 2>"), _savedValueTwo)
-            Integer.TryParse(GetSetting(REG_AppName, "<section>", "iTitleRow", "<default 2>"), _numericMode)
-            Integer.TryParse(GetSetting(REG_AppName, "<section>", "iCurrentRow", "<default 2>"), _progressValue)
-            Integer.TryParse(GetSetting(REG_AppName, "<section>", "<key 6>", "<default 2>"), _savedValueFive)
-            Integer.TryParse(GetSetting(REG_AppName, "<section>", "iMainContainerMinDim", "<default 3>"), _labelWidth)
-            Integer.TryParse(GetSetting(REG_AppName, "<section>", "iSubContainerMinDim", "<default 4>"), _columnCount)
+            ' The settings are the ones GroupSettingsForm saves, with its defaults.
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "DataGroups", "2"), _firstRow)
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "DataGroups", "2"), maxGroup)
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "DeleteLastCrlf", "1"), _savedValueTwo)
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "ChangeBackgroudIfChange", "1"), _numericMode)
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "DisplayLastRowWhenLoadForm", "0"), _progressValue)
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "ShowColumnName", "1"), _savedValueFive)
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "LabelWidth", "120"), _labelWidth)
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "TextBoxWidth", "160"), _columnCount)
+            ' Hidden rows are skipped (moving, searching, loading) when only visible data is shown.
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "ShowOnlyVisible", "1"), iSUB)
+            _searchMode = iSUB
+            rowIndex = iSUB
 
             _workbook = currentActiveBook
             '如果显示的文本的最有宽度是占的行数，则最多能显示多少行

@@ -136,7 +136,7 @@ Partial Public Class FormDataInput
                                         ComboMappingSheetName.Focus()
                                         Exit Sub
                                     End If
-                                    If IsNumeric(Replace(Replace(Replace(strImportDataRange, " ", ""), "(", ""), ")", "")) = False Then
+                                    If IsNumeric(Replace(Replace(Replace(Replace(strImportDataRange, " ", ""), "(", ""), ")", ""), ":", "")) = False Then
                                         MessageBox.Show(Me, "EXCEL表 の Data Input Range設定　異常です　[" & strImportDataRange & "]", MESSAGE_TITLE_ERROR, MessageBoxButtons.OK, MessageBoxIcon.Error)
                                         ComboMappingSheetName.Focus()
                                         Exit Sub
@@ -171,8 +171,8 @@ Partial Public Class FormDataInput
                                         .RangeRowCount = oSheetGetRange.Rows.Count
                                         .RangeColumnCount = oSheetGetRange.Columns.Count
                                         Dim intImportRows As Integer
-                                        If IsNumeric(Replace(Replace(Replace(strImportDataRange, " ", ""), "(", ""), ")", "")) Then
-                                            intImportRows = CInt(Replace(Replace(Replace(strImportDataRange, " ", ""), "(", ""), ")", ""))
+                                        If IsNumeric(Replace(Replace(Replace(Replace(strImportDataRange, " ", ""), "(", ""), ")", ""), ":", "")) Then
+                                            intImportRows = CInt(Replace(Replace(Replace(Replace(strImportDataRange, " ", ""), "(", ""), ")", ""), ":", ""))
                                         Else
                                             intImportRows = 0
                                         End If

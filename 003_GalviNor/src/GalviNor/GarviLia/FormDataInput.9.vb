@@ -80,7 +80,7 @@ Namespace GalviNor.GarviLia
                                     ' first "//" is resolved as the range.
                                     intPos = InStr(1, strTempCategory, "//")
                                     If intPos > 0 Then
-                                        strTempField = Strings.Right(strTempCategory, Len(strTempCategory) - intPos)
+                                        strTempField = Strings.Right(strTempCategory, Len(strTempCategory) - intPos - 1)
                                         strTempCategory = Strings.Left(strTempCategory, intPos - 1)
                                     End If
                                     dataIn = Common.GetRange(strTempCategory, _workbook)
