@@ -42,4 +42,50 @@ Public Class DataInputTests
             Assert.Empty(answers.Texts)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ImportAppendsTheMappedCellsOfEveryWorkbookInAFolder()
+        Dim dir = Path.Combine(Path.GetTempPath(), "import-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Try
+            Dim other As New Application()
+            For Each person In {"Carl", "Dora"}
+                Dim wb = other.Workbooks.Add()
+                wb.Worksheets(1).Range("B2").Value = person
+                wb.Worksheets(1).Range("C3").Value = person & " City"
+                wb.SaveAs(Path.Combine(dir, person & ".xlsx"))
+            Next
+            Dim map = _sheet.Parent.Worksheets.Add(After:=_sheet)
+            map.Name = "Map"
+            map.Range("A1:B3").Value = New Object(,) {{Constant.GRID_RangeSetting_Row, Constant.GRID_RangeSetting_Column}, {"1", "B2"}, {"3", "C3"}}
+            _sheet.Activate()
+            Using answers As New DialogAnswers()
+                Dim form = Open("A2")
+                form.OptionDataImport.Checked = True
+                form.ComboMappingSheetName.Text = "Map"
+                form.TextImportFolder.Text = dir
+                form.GetType().GetMethod("ImportButton_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+                Assert.Equal({"データ入力完了 [GalviNor]"}, answers.Texts)
+            End Using
+            Dim imported = Enumerable.Range(4, 2).Select(Function(r) CStr(_sheet.Cells(r, 1).Value) & "|" & CStr(_sheet.Cells(r, 3).Value) & "|" & CStr(_sheet.Cells(r, 4).Value)).OrderBy(Function(t) t).ToArray()
+            Assert.Equal({"Carl|Carl City|Carl.xlsx", "Dora|Dora City|Dora.xlsx"}, imported)
+        Finally
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OutputAndImportRefuseAMissingMappingSheet()
+        Using answers As New DialogAnswers()
+            Dim form = Open("A2")
+            form.OptionDataOutput.Checked = True
+            form.ComboMappingSheetName.Text = ""
+            form.GetType().GetMethod("RunMapping_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            form.GetType().GetMethod("ImportButton_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            ' Moving the focus leaves a value box, whose handler names its member through a hidden
+            ' string (not decoded here) and reports that.
+            Assert.Equal("Choose a mapping sheet.", answers.Texts.First())
+            Assert.Equal("Mapping表が選択されていません", answers.Texts.Last())
+        End Using
+    End Sub
 End Class

@@ -13,15 +13,10 @@ Public Module Session
         Public CurrentRow As Integer
         Public StartColumn As Integer
         Public EndColumn As Integer
-        Public FirstColumn As Integer
-        Public FieldOffset As Integer
-        Public StartNumber As Integer
-        Public os4S3W3qXR As Integer
         Public GroupColumn As Integer
         Public ShowHideCol As Boolean
         Public Columns As New List(Of Integer)
         Public MappingSheetName As String = ""
-        Public RJYSIXc8Hf As String = ""
         Public DataSheetName As String = ""
     End Class
 
@@ -47,7 +42,6 @@ Public Module Session
         Public RangeColumnCount As Integer
         Public Rowcount As Integer
         Public MaxRowcount As Integer
-        Public RangeAddress As Object
         Public ColDataCheck() As Object
         Public RowDataCheck() As Object
         Public CellReadOnly() As Object
@@ -91,7 +85,6 @@ Public Module Session
     Public InputDataColumnCount As Integer
     Public CellTargets() As CellTarget
     Public ColumnBlocks() As ColumnBlock
-    Public rIDSetting() As MappingRow
     Public gridArray() As MappingRow
 
     ''' <summary>The columns of the data table (set when the form loads the table).</summary>

@@ -57,9 +57,9 @@ Public Module Constant
     Public Const MESSAGE_TITLE_ERROR As String = APP_TITLE
     Public Const CANCEL_MESSAGE As String = "Stop the process?"
     Public Const INPUT_DATA_FILE_PATTERN As String = "*.xlsx,*.xlsm,*.xls"
-    ' The header cells A1 and B1 of a mapping sheet.
-    Public Const GRID_RangeSetting_Row As String = "Row"
-    Public Const GRID_RangeSetting_Column As String = "Column"
+    ' The header cells A1 and B1 of a mapping sheet, as FormDataInput.SubmitMappingSheet writes them.
+    Public ReadOnly GRID_RangeSetting_Row As String = Localization.StringTable.GetString(9616)
+    Public ReadOnly GRID_RangeSetting_Column As String = Localization.StringTable.GetString(9634)
     ' The COM class of an Excel 97 worksheet.
     Public Const CLASS_MenuBarSubClient As String = "{00020820-0000-0000-C000-000000000046}"
 

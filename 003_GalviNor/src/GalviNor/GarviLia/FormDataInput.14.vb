@@ -111,7 +111,7 @@ Partial Public Class FormDataInput
 
                 ' The number is StartNumber plus the box index, so blank boxes leave gaps. With
                 ' StartNumber 1 and boxes 0 and 2 filled, the values are 1 and 3.
-                rt.cells(srow, 1).value = AddinState.Session.SheetSettings.StartNumber + row
+                rt.cells(srow, 1).value = AddinState.Session.SheetSettings.StartColumn + row
                 ' The untrimmed text is stored, including any offset suffix.
                 rt.cells(srow, 2).value = _valueBoxes(row).Text
                 rt.cells(srow, 3).value = _labelList(row).Text

@@ -53,9 +53,8 @@ Partial Public Class FormDataInput
             Me.ComboMappingSheetName.Items.Clear()
             Dim ws As Object
             For Each ws In _workbook.Worksheets
-                ' A mapping sheet is marked by A1 = "Worksheet" and B1 = "1". Equals compares the
-                ' objects, so B1 must hold the text "1"; a numeric 1 does not match.
-                If "Worksheet".Equals(ws.Cells(1, 1).Value) And "1".Equals(ws.Cells(1, 2).Value) Then
+                ' A mapping sheet is marked by the header SubmitMappingSheet writes in A1 and B1.
+                If GRID_RangeSetting_Row.Equals(ws.Cells(1, 1).Text) And GRID_RangeSetting_Column.Equals(ws.Cells(1, 2).Text) Then
                     Me.ComboMappingSheetName.Items.Add(ws.Name)
                 End If
             Next
@@ -63,13 +62,13 @@ Partial Public Class FormDataInput
             ' marker.
             If AddinState.Session.SheetSettings.MappingSheetName <> "" And Common.isSheetExist(Me._workbook, AddinState.Session.SheetSettings.MappingSheetName) Then
                 ws = _workbook.Sheets(AddinState.Session.SheetSettings.MappingSheetName)
-                If "Worksheet".Equals(ws.Cells(1, 1).Value) And "1".Equals(ws.Cells(1, 2).Value) Then
+                If GRID_RangeSetting_Row.Equals(ws.Cells(1, 1).Text) And GRID_RangeSetting_Column.Equals(ws.Cells(1, 2).Text) Then
                     Me.ComboMappingSheetName.Text = AddinState.Session.SheetSettings.MappingSheetName
                 End If
             Else
                 Me.ComboMappingSheetName.Text = ""
                 For Each ws In _workbook.Worksheets
-                    If "Worksheet".Equals(ws.Cells(1, 1).Value) And "1".Equals(ws.Cells(1, 2).Value) Then
+                    If GRID_RangeSetting_Row.Equals(ws.Cells(1, 1).Text) And GRID_RangeSetting_Column.Equals(ws.Cells(1, 2).Text) Then
                         ' The Text = "" test keeps the first marked sheet whose C2 matches the
                         ' first target field label.
                         If _labelList(0).Text.Equals(ws.Cells(2, 3).Value) And Me.ComboMappingSheetName.Text = "" Then
@@ -87,8 +86,8 @@ Partial Public Class FormDataInput
                 For fieldIndex As Integer = 2 To AddinState.Session.SheetSettings.Columns.Count + 2
                     If Pool.Cells(fieldIndex, 1).Value IsNot Nothing AndAlso (Pool.Cells(fieldIndex, 1).Value.ToString() <> "" And _
                         IsNumeric(Pool.Cells(fieldIndex, 1).Value) And _
-                        Pool.Cells(fieldIndex, 1).Value - AddinState.Session.SheetSettings.FieldOffset < AddinState.Session.SheetSettings.Columns.Count) Then
-                        _valueBoxes(CInt(Pool.Cells(fieldIndex, 1).Value - AddinState.Session.SheetSettings.FieldOffset)).Text = CStr(Pool.Cells(fieldIndex, 2).Value)
+                        Pool.Cells(fieldIndex, 1).Value - AddinState.Session.SheetSettings.StartColumn < AddinState.Session.SheetSettings.Columns.Count) Then
+                        _valueBoxes(CInt(Pool.Cells(fieldIndex, 1).Value - AddinState.Session.SheetSettings.StartColumn)).Text = CStr(Pool.Cells(fieldIndex, 2).Value)
                     End If
                 Next
             End If

@@ -149,7 +149,7 @@ Partial Public Class FormDataInput
 
             ' A1 must equal "@Code" and B1 "FieldName" exactly. Otherwise nothing changes, not
             ' even the stored mapping sheet name.
-            If "@Code".Equals(z.Cells(1, 1).Value) = False Or "FieldName".Equals(z.Cells(1, 2).Value) = False Then
+            If GRID_RangeSetting_Row.Equals(z.Cells(1, 1).Text) = False Or GRID_RangeSetting_Column.Equals(z.Cells(1, 2).Text) = False Then
 
                 '如果没有找到必须的字段，则不改变当前工作表
                 MessageBox.Show(Me, "所选工作表没找到""@Code, FieldName""结构", "错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -171,15 +171,15 @@ Partial Public Class FormDataInput
                         ' skipped.
                         If Not z.Cells(i, 1).Value Is Nothing AndAlso z.Cells(i, 1).Text <> "" _
                             And IsNumeric(z.Cells(i, 1).Text) _
-                            And z.Cells(i, 1).Value - AddinState.Session.SheetSettings.os4S3W3qXR < AddinState.Session.SheetSettings.Columns.Count Then
-                            _valueBoxes(CInt(z.Cells(i, 1).Value - AddinState.Session.SheetSettings.os4S3W3qXR)).Text = z.Cells(i, 2).Value.ToString()
+                            And z.Cells(i, 1).Value - AddinState.Session.SheetSettings.StartColumn < AddinState.Session.SheetSettings.Columns.Count Then
+                            _valueBoxes(CInt(z.Cells(i, 1).Value - AddinState.Session.SheetSettings.StartColumn)).Text = z.Cells(i, 2).Value.ToString()
                         End If
                     Next
                 End If
             End If
             ' This is reached only after the checks pass, so a rejected sheet keeps the previous
             ' choice.
-            AddinState.Session.SheetSettings.RJYSIXc8Hf = ComboMappingSheetName.Text
+            AddinState.Session.SheetSettings.MappingSheetName = ComboMappingSheetName.Text
         Catch ex As Exception
             Globle.ShowMessage("", ex, False)
 

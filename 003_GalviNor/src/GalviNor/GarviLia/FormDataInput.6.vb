@@ -56,7 +56,8 @@ Partial Public Class FormDataInput
             Globle.IsCanceled = False
             ' Each array is reset to a single slot 0, and new entries are appended after it. Slot
             ' 0 is therefore never a real mapping row.
-            ReDim AddinState.Session.rIDSetting(0 To 0)
+            ReDim AddinState.Session.CellTargets(0 To 0)
+            ReDim AddinState.Session.ColumnBlocks(0 To 0)
             ReDim AddinState.Session.gridArray(0 To 0)
             ReDim AddinState.Session.gridArray(0).ColDataCheck(0)
             ReDim AddinState.Session.gridArray(0).RowDataCheck(0)
@@ -85,8 +86,8 @@ Partial Public Class FormDataInput
                         ' offset. For example, with FirstColumn 3 and 5 columns, the accepted
                         ' numbers are 3 to 7: 8 - 3 = 5 is rejected, and the message reports 5 + 3
                         ' - 1 = 7 as the last column.
-                        If wksMapping.Cells(I, 1).Text - AddinState.Session.SheetSettings.FirstColumn >= AddinState.Session.SheetSettings.Columns.Count Then
-                            MessageBox.Show(I & "] 列目　が存在していません [" & (AddinState.Session.SheetSettings.Columns.Count + AddinState.Session.SheetSettings.FirstColumn - 1) & "]", MESSAGE_TITLE_ERROR, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        If wksMapping.Cells(I, 1).Text - AddinState.Session.SheetSettings.StartColumn >= AddinState.Session.SheetSettings.Columns.Count Then
+                            MessageBox.Show(I & "] 列目　が存在していません [" & (AddinState.Session.SheetSettings.Columns.Count + AddinState.Session.SheetSettings.StartColumn - 1) & "]", MESSAGE_TITLE_ERROR, MessageBoxButtons.OK, MessageBoxIcon.Error)
                             ComboMappingSheetName.Focus()
                             Exit Sub
                         End If
@@ -149,11 +150,11 @@ Partial Public Class FormDataInput
                                     '
                                     '  Setep.1-4 Add ColID to array
                                     '
-                                    ReDim Preserve AddinState.Session.rIDSetting(UBound(AddinState.Session.rIDSetting) + 1)
-                                    With AddinState.Session.rIDSetting(UBound(AddinState.Session.rIDSetting))
-                                        .GridID = wksMapping.Cells(I, 1).Text
+                                    ReDim Preserve AddinState.Session.CellTargets(UBound(AddinState.Session.CellTargets) + 1)
+                                    With AddinState.Session.CellTargets(UBound(AddinState.Session.CellTargets))
+                                        .TargetColumn = CInt(wksMapping.Cells(I, 1).Text)
                                     End With
-                                    AddinState.Session.rIDSetting(UBound(AddinState.Session.rIDSetting)).RangeAddress = wksColBasis
+                                    AddinState.Session.CellTargets(UBound(AddinState.Session.CellTargets)).SourceAddress = wksColBasis
                                 Else
                                     '
                                     '  Setep.1-4 Add ColID extend Excel to array

@@ -39,7 +39,7 @@ Namespace GalviNor.GarviLia
 
                 ' The mapping sheet must carry the two fixed header strings in A1 and B1, or it is
                 ' refused before any row is read.
-                If "映射表".Equals(dataSheetIn.Cells(1, 1).Value) = False Or "数据".Equals(dataSheetIn.Cells(1, 2).Value) = False Then
+                If GRID_RangeSetting_Row.Equals(dataSheetIn.Cells(1, 1).Text) = False Or GRID_RangeSetting_Column.Equals(dataSheetIn.Cells(1, 2).Text) = False Then
                     MessageBox.Show(Me, resources.getResString("FormDataInput.MappingTable.WrongFormat"), resources.getResString("common.word.question"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Me.ComboMappingSheetName.Focus()
                     Exit Sub
@@ -66,8 +66,8 @@ Namespace GalviNor.GarviLia
                             ' This checks the column number against the configured columns. For
                             ' example, with FirstColumn 2 and 5 columns, the highest allowed value
                             ' is 6, which is also the number shown in the message (5 + 2 - 1).
-                            If dataSheetIn.Cells(I, 1).Value - AddinState.Session.SheetSettings.FirstColumn >= AddinState.Session.SheetSettings.Columns.Count Then
-                                MessageBox.Show(CStr(I) + resources.getResString("FormDataInput.MappingTable.RowNO.OutofRange1") + CStr(AddinState.Session.SheetSettings.Columns.Count + AddinState.Session.SheetSettings.FirstColumn - 1) + resources.getResString("FormDataInput.MappingTable.RowNO.OutofRange2"), resources.getResString("common.word.question"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            If dataSheetIn.Cells(I, 1).Value - AddinState.Session.SheetSettings.StartColumn >= AddinState.Session.SheetSettings.Columns.Count Then
+                                MessageBox.Show(CStr(I) + resources.getResString("FormDataInput.MappingTable.RowNO.OutofRange1") + CStr(AddinState.Session.SheetSettings.Columns.Count + AddinState.Session.SheetSettings.StartColumn - 1) + resources.getResString("FormDataInput.MappingTable.RowNO.OutofRange2"), resources.getResString("common.word.question"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                                 Me.ComboMappingSheetName.Focus()
                                 Exit Sub
                             End If
