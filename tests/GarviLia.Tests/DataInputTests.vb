@@ -88,4 +88,28 @@ Public Class DataInputTests
             Assert.Equal("Mapping表が選択されていません", answers.Texts.Last())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub OutputFillsATemplateCopyWithTheCurrentRecord()
+        _sheet.Range("A1:D3").Value = New Object(,) {{"Mark", "Name", "Age", "City"}, {"", "Ann", 31, "Oslo"}, {"", "Bob", 42, "Rome"}}
+        Dim book = _sheet.Parent
+        Dim template = book.Worksheets.Add(After:=_sheet)
+        template.Name = "Template"
+        template.Range("A1:A2").Value = New Object(,) {{"Name:"}, {"City:"}}
+        Dim map = book.Worksheets.Add(After:=template)
+        map.Name = "Map"
+        map.Range("A1:B3").Value = New Object(,) {{Constant.GRID_RangeSetting_Row, Constant.GRID_RangeSetting_Column}, {2, "B1"}, {4, "B2"}}
+        _sheet.Activate()
+        Using answers As New DialogAnswers(DialogResult.Yes)
+            Dim form = Open("B2")
+            form.OptionDataOutput.Checked = True
+            form.ComboMappingSheetName.Text = "Map"
+            form.ComboOutputSheetName.Text = "Template"
+            form.TextCurrentRow.Text = "2"
+            form.GetType().GetMethod("RunMapping_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            Assert.Equal("The data has been imported.", answers.Texts.Last())
+        End Using
+        Dim output = _app.Workbooks(2).Worksheets.Cast(Of Worksheet)().Last()
+        Assert.Equal({"Ann", "Oslo"}, {output.Range("B1").Value, output.Range("B2").Value})
+    End Sub
 End Class

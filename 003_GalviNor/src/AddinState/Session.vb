@@ -47,14 +47,11 @@ Public Module Session
         Public CellReadOnly() As Object
     End Structure
 
-    ''' <summary>A single output cell fed by one source column.</summary>
+    ''' <summary>One column of the data sheet and the single cell it maps to on another sheet
+    ''' (output template or imported sheet).</summary>
     Public Structure CellTarget
         Public intInColumn As Integer
         Public strOutColumn As String
-        Public SourceColumn As Integer
-        Public TargetColumn As Integer
-        Public SourceAddress As String
-        Public Address As String
     End Structure
 
     ''' <summary>An output block that receives several records, one slot per record.</summary>

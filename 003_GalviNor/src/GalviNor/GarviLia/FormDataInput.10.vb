@@ -51,7 +51,7 @@ Namespace GalviNor.GarviLia
                 ' These arrays are read from index 1, so index 0 is never used.
                 For n = 1 To UBound(Session.CellTargets)
                     target = Session.CellTargets(n)
-                    newSheet.Range(target.Address).Value = _workbook.Worksheets(Session.SheetSettings.SheetIndex).Cells(startRow, target.SourceColumn).Value
+                    newSheet.Range(target.strOutColumn).Value = _workbook.Worksheets(Session.SheetSettings.SheetIndex).Cells(startRow, target.intInColumn).Value
                 Next
 
                 '固定行起始行号
@@ -75,7 +75,7 @@ Namespace GalviNor.GarviLia
                             checkResult = True
                             For n = 1 To UBound(Session.CellTargets)
                                 target = Session.CellTargets(n)
-                                If Not _workbook.Worksheets(Session.SheetSettings.SheetIndex).Cells(startRow, target.SourceColumn).Value.Equals(_workbook.Worksheets(Session.SheetSettings.SheetIndex).Cells(k, target.SourceColumn).Value) Then
+                                If Not _workbook.Worksheets(Session.SheetSettings.SheetIndex).Cells(startRow, target.intInColumn).Value.Equals(_workbook.Worksheets(Session.SheetSettings.SheetIndex).Cells(k, target.intInColumn).Value) Then
                                     checkResult = False
                                     Exit For
                                 End If

@@ -152,9 +152,9 @@ Partial Public Class FormDataInput
                                     '
                                     ReDim Preserve AddinState.Session.CellTargets(UBound(AddinState.Session.CellTargets) + 1)
                                     With AddinState.Session.CellTargets(UBound(AddinState.Session.CellTargets))
-                                        .TargetColumn = CInt(wksMapping.Cells(I, 1).Text)
+                                        .intInColumn = CInt(wksMapping.Cells(I, 1).Text)
                                     End With
-                                    AddinState.Session.CellTargets(UBound(AddinState.Session.CellTargets)).SourceAddress = wksColBasis
+                                    AddinState.Session.CellTargets(UBound(AddinState.Session.CellTargets)).strOutColumn = wksColBasis
                                 Else
                                     '
                                     '  Setep.1-4 Add ColID extend Excel to array

@@ -21,9 +21,9 @@ Partial Public Class FormDataInput
                     Dim target = AddinState.Session.CellTargets(item)
                     ' The check is split in two because calling ToString on a cell with no value
                     ' would throw. Cells holding an empty string are also skipped.
-                    If sheet.Range(target.SourceAddress).Value Is Nothing = False Then
-                        If sheet.Range(target.SourceAddress).Value.ToString <> "" Then
-                            _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, target.TargetColumn).Value = sheet.Range(target.SourceAddress).Value
+                    If sheet.Range(target.strOutColumn).Value Is Nothing = False Then
+                        If sheet.Range(target.strOutColumn).Value.ToString <> "" Then
+                            _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, target.intInColumn).Value = sheet.Range(target.strOutColumn).Value
                             rowEmpty = False
                         End If
                     End If
@@ -79,9 +79,9 @@ Partial Public Class FormDataInput
                             If rowEmpty = False Then
                                 For item = 1 To UBound(AddinState.Session.CellTargets)
                                     Dim target = AddinState.Session.CellTargets(item)
-                                    If sheet.Range(target.SourceAddress).Value Is Nothing = False Then
-                                        If sheet.Range(target.SourceAddress).Value.ToString <> "" Then
-                                            _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, target.TargetColumn).Value = sheet.Range(target.SourceAddress).Value
+                                    If sheet.Range(target.strOutColumn).Value Is Nothing = False Then
+                                        If sheet.Range(target.strOutColumn).Value.ToString <> "" Then
+                                            _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, target.intInColumn).Value = sheet.Range(target.strOutColumn).Value
                                             If rowEmpty = True Then rowEmpty = False
                                         End If
                                     End If
@@ -106,9 +106,9 @@ Partial Public Class FormDataInput
                         If rowEmpty = True Then
                             For item = 1 To UBound(AddinState.Session.CellTargets)
                                 Dim target = AddinState.Session.CellTargets(item)
-                                If sheet.Range(target.SourceAddress).Value Is Nothing = False Then
-                                    If sheet.Range(target.SourceAddress).Value.ToString <> "" Then
-                                        _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, target.TargetColumn).Value = sheet.Range(target.SourceAddress).Value
+                                If sheet.Range(target.strOutColumn).Value Is Nothing = False Then
+                                    If sheet.Range(target.strOutColumn).Value.ToString <> "" Then
+                                        _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, target.intInColumn).Value = sheet.Range(target.strOutColumn).Value
                                     End If
                                 End If
                             Next
@@ -160,9 +160,9 @@ Partial Public Class FormDataInput
                             End If
                             For item = 1 To UBound(AddinState.Session.CellTargets)
                                 Dim target = AddinState.Session.CellTargets(item)
-                                If sheet.Range(target.SourceAddress).Value Is Nothing = False Then
-                                    If sheet.Range(target.SourceAddress).Value.ToString <> "" Then
-                                        _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, target.TargetColumn).Value = sheet.Range(target.SourceAddress).Value
+                                If sheet.Range(target.strOutColumn).Value Is Nothing = False Then
+                                    If sheet.Range(target.strOutColumn).Value.ToString <> "" Then
+                                        _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, target.intInColumn).Value = sheet.Range(target.strOutColumn).Value
                                         If rowEmpty = True Then rowEmpty = False
                                     End If
                                 End If
