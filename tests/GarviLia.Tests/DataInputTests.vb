@@ -112,4 +112,21 @@ Public Class DataInputTests
         Dim output = _app.Workbooks(2).Worksheets.Cast(Of Worksheet)().Last()
         Assert.Equal({"Ann", "Oslo"}, {output.Range("B1").Value, output.Range("B2").Value})
     End Sub
+
+    <Fact>
+    Public Sub SavingAMappingWritesItsSheetHeaderAndStopsAtTheFirstHiddenMemberName()
+        Using answers As New DialogAnswers()
+            Dim form = Open("A2")
+            form.OptionMapping.Checked = True
+            form.GetType().GetMethod("ShowMappingPanel", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {form.OptionMapping, EventArgs.Empty})
+            form.ComboMappingSheetName.Text = ""
+            form.GetType().GetMethod("SubmitMappingSheet", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            Assert.Equal({"11666"}, answers.Texts)
+            form.ComboMappingSheetName.Text = "NewMap"
+            form.GetType().GetMethod("SubmitMappingSheet", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            Assert.Equal(2, answers.Texts.Count)
+        End Using
+        Dim map As Worksheet = _app.ActiveWorkbook.Worksheets("NewMap")
+        Assert.Equal({Constant.GRID_RangeSetting_Row, Constant.GRID_RangeSetting_Column}, {map.Range("A1").Text, map.Range("B1").Text})
+    End Sub
 End Class

@@ -3,10 +3,6 @@ Partial Public Class FormDataInput
 
     ' The value box's helpers that the other pieces call.
 
-    Private Sub InputBox_Click(ByVal sender As Object, ByVal e As EventArgs)
-        CType(sender, Control).Focus()
-    End Sub
-
     ''' <summary>The wheel moves to the previous (up) or next (down) record.</summary>
     Private Sub InputBox_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs)
         If e.Delta > 0 Then ShowPreviousRow(sender, e) Else ShowNextRow(sender, e)

@@ -50,6 +50,16 @@ Partial Public Class FormDataInput
         combo.Text = current
     End Sub
 
+    ''' <summary>The page bar shows the fields of one page (DataField.Page) at a time, page 0 on opening.</summary>
+    Private Sub ShowFieldPage(ByVal sender As Object, ByVal e As EventArgs) Handles HScrollColumns.ValueChanged, Me.Load
+        For i As Integer = 0 To _valueBoxes.Count - 1
+            Dim onPage As Boolean = CType(_valueBoxes(i).Tag, DataField).Page = HScrollColumns.Value
+            _labelList(i).Visible = onPage
+            _valueBoxes(i).Visible = onPage
+            _buttonList(i).Visible = onPage
+        Next
+    End Sub
+
     Private Sub CloseForm(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonCancel.Click
         Me.Close()
     End Sub

@@ -143,7 +143,7 @@ Namespace GalviNor.GarviLia
                         .ScrollBars = RichTextBoxScrollBars.None
                         .Multiline = True
                     End With
-                    AddHandler InputBox.Click, AddressOf InputBox_Click
+                    AddHandler InputBox.Click, AddressOf OnFieldCellSelect
                     AddHandler InputBox.Enter, AddressOf OnValueBoxEnter
                     AddHandler InputBox.KeyDown, AddressOf OnGridKeyDown
                     AddHandler InputBox.Leave, AddressOf OnCellEnter
