@@ -86,4 +86,22 @@ Public Class AddinTests
         Assert.False(Common.IsKeyAvailable)
         Assert.Equal(1999L, Globle.MAX_PROCESS_ROWS)
     End Sub
+
+    <Fact>
+    Public Sub EveryFormButtonOpensItsForm()
+        _app.ActiveWorkbook.Worksheets(1).Range("A1:B2").Value = New Object(,) {{"h1", "h2"}, {"a", "b"}}
+        Dim forms = New Dictionary(Of String, Type) From {
+            {"btnInputData", GetType(FormDataInput)}, {"btnTableMatching", GetType(FormMutipleBooksToOneSheet)},
+            {"btnExcelOp", GetType(FormImportSheetsFromWorkbooks)}, {"btnTextSplit", GetType(FormSplitWorkbookToSheets)},
+            {"btnExportXls", GetType(FormMutipleTextToOne)}, {"btnTableQuery", GetType(SheetNameSelector.SheetSelectionForm)},
+            {"btnTableGroupBy", GetType(ExcelSearchReplace.SearchReplaceForm)}, {"fzsliud", GetType(FormRegisterEnterprise)}}
+        Using answers As New DialogAnswers()
+            For Each kv In forms
+                _addin.OnAction(New RibbonControl(kv.Key, Nothing))
+                Dim opened = System.Windows.Forms.Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType() Is kv.Value).ToList()
+                Assert.True(opened.Count = 1, kv.Key)
+                opened(0).Close()
+            Next
+        End Using
+    End Sub
 End Class

@@ -54,6 +54,22 @@ Public Class FileToolTests
     End Sub
 
     <Fact>
+    Public Sub EveryFormButtonOpensItsForm()
+        Dim forms = New Dictionary(Of String, String) From {
+            {"GrepTextAsExcel", "SearchReplaceForm"}, {"FileLst", "SearchOptionsForm"}, {"FileDup", "FileSearchForm"},
+            {"FileRename", "FormRenameFiles"}, {"MakeDirs", "FormMakeDirs"}, {"FileCheck", "FormCheckFiles"},
+            {"FileDeleted", "FormDeleteFiles"}, {"RegisterEnterprise", "FormRegisterEnterprise"}}
+        Using answers As New DialogAnswers()
+            For Each kv In forms
+                _addin.OnAction(New RibbonControl(kv.Key, Nothing))
+                Dim opened = System.Windows.Forms.Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = kv.Value).ToList()
+                Assert.True(opened.Count = 1, kv.Key)
+                opened(0).Close()
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MakeDirsCreatesTheFoldersOfARangeAndRefusesDuplicates()
         _sheet.Range("A1:A2").Value = New Object(,) {{"one"}, {"two/three"}}
         Using form As New FormMakeDirs(), answers As New DialogAnswers()
