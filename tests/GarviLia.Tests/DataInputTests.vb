@@ -90,15 +90,15 @@ Public Class DataInputTests
     End Sub
 
     <Fact>
-    Public Sub OutputFillsATemplateCopyWithTheCurrentRecord()
-        _sheet.Range("A1:D3").Value = New Object(,) {{"Mark", "Name", "Age", "City"}, {"", "Ann", 31, "Oslo"}, {"", "Bob", 42, "Rome"}}
+    Public Sub OutputFillsATemplateCopyWithTheCurrentRecordAndItsGroup()
+        _sheet.Range("A1:D4").Value = New Object(,) {{"Mark", "Name", "Age", "City"}, {"", "Ann", 31, "Oslo"}, {"", "Bob", 42, "Rome"}, {"", "Cid", 25, "Oslo"}}
         Dim book = _sheet.Parent
         Dim template = book.Worksheets.Add(After:=_sheet)
         template.Name = "Template"
         template.Range("A1:A2").Value = New Object(,) {{"Name:"}, {"City:"}}
         Dim map = book.Worksheets.Add(After:=template)
         map.Name = "Map"
-        map.Range("A1:B3").Value = New Object(,) {{Constant.GRID_RangeSetting_Row, Constant.GRID_RangeSetting_Column}, {2, "B1"}, {4, "B2"}}
+        map.Range("A1:B4").Value = New Object(,) {{Constant.GRID_RangeSetting_Row, Constant.GRID_RangeSetting_Column}, {4, "B2"}, {2, "B4:B6"}}
         _sheet.Activate()
         Using answers As New DialogAnswers(DialogResult.Yes)
             Dim form = Open("B2")
@@ -110,7 +110,10 @@ Public Class DataInputTests
             Assert.Equal("The data has been imported.", answers.Texts.Last())
         End Using
         Dim output = _app.Workbooks(2).Worksheets.Cast(Of Worksheet)().Last()
-        Assert.Equal({"Ann", "Oslo"}, {output.Range("B1").Value, output.Range("B2").Value})
+        ' The single cell takes the current record's city; the block lists every record of that
+        ' city, one slot each.
+        Assert.Equal("Oslo", output.Range("B2").Value)
+        Assert.Equal({"Ann", "Cid", Nothing}, {output.Range("B4").Value, output.Range("B5").Value, output.Range("B6").Value})
     End Sub
 
     <Fact>

@@ -91,25 +91,41 @@ Public Module Session
         End Get
     End Property
 
-    ''' <summary>Records a mapped range (not a single cell) as a column block, from its first
-    ''' row and column, its size and the record field it takes.</summary>
+    ''' <summary>Records a mapped range (not a single cell): the data column goes into the block of
+    ''' that range (one block for all columns mapped to the same rows, or columns), at the slot its
+    ''' field number gives (0: every slot). A range of one column runs down (Direction 0), a range of
+    ''' one row across.</summary>
     Public Sub AddDataColumn(row As MappingRow)
-        ReDim Preserve ColumnBlocks(UBound(ColumnBlocks) + 1)
-        Dim block As New ColumnBlock
-        block.FirstRow = row.intCurrentRow
-        block.LastRow = row.intCurrentRow + Math.Max(row.intRowCount, 1) - 1
-        block.FirstColumn = row.intCurrentColumn
-        block.LastColumn = row.intCurrentColumn + Math.Max(row.intColumnCount, 1) - 1
-        block.RecordCount = Math.Max(row.intRowCount, 1)
-        block.GroupSize = Math.Max(row.intOutColumnCount, 1)
-        block.SourceColumns = New Integer() {0, row.intInColumn}
-        block.TargetColumns = New Integer() {0, row.intCurrentColumn}
-        block.SourceRows = New Integer() {0, row.intCurrentRow}
-        block.TargetRows = New Integer() {0, row.intCurrentRow}
-        block.Offsets = New Integer() {0, row.intOutColumnNumber}
-        block.GroupPositions = New Integer() {0, row.intOutColumnNumber}
-        ColumnBlocks(UBound(ColumnBlocks)) = block
+        Dim vertical As Boolean = row.intRowCount > 1 Or row.intColumnCount = 1
+        Dim index As Integer = 0
+        For n As Integer = 1 To UBound(ColumnBlocks)
+            If (ColumnBlocks(n).Direction = 0) = vertical AndAlso
+               If(vertical, ColumnBlocks(n).FirstRow = row.intCurrentRow And ColumnBlocks(n).LastRow = row.intMaxRow,
+                  ColumnBlocks(n).FirstColumn = row.intCurrentColumn And ColumnBlocks(n).LastColumn = row.intMaxColumn) Then index = n
+        Next
+        If index = 0 Then
+            ReDim Preserve ColumnBlocks(UBound(ColumnBlocks) + 1)
+            index = UBound(ColumnBlocks)
+            ColumnBlocks(index).Direction = If(vertical, 0, 1)
+            ColumnBlocks(index).FirstRow = row.intCurrentRow
+            ColumnBlocks(index).LastRow = row.intMaxRow
+            ColumnBlocks(index).FirstColumn = row.intCurrentColumn
+            ColumnBlocks(index).LastColumn = row.intMaxColumn
+        End If
+        ' The largest field number is the number of slots one record takes.
+        ColumnBlocks(index).RecordCount = Math.Max(row.intOutColumnCount, 1)
+        ColumnBlocks(index).SourceColumns = Append(ColumnBlocks(index).SourceColumns, row.intInColumn)
+        ColumnBlocks(index).TargetColumns = Append(ColumnBlocks(index).TargetColumns, row.intCurrentColumn)
+        ColumnBlocks(index).TargetRows = Append(ColumnBlocks(index).TargetRows, row.intCurrentRow)
+        ColumnBlocks(index).Offsets = Append(ColumnBlocks(index).Offsets, row.intOutColumnNumber)
     End Sub
+
+    ''' <summary>values with value added at the end; slot 0 stays unused, as in the other lists.</summary>
+    Private Function Append(values() As Integer, value As Integer) As Integer()
+        Dim result As New List(Of Integer)(If(values, New Integer() {0}))
+        result.Add(value)
+        Return result.ToArray()
+    End Function
 
     ''' <summary>Adds a mapped range that grows with the imported rows.</summary>
     Public Sub AddArrayExportDataStrcExtendExcel(row As MappingRow)
@@ -117,10 +133,13 @@ Public Module Session
         gridArray(UBound(gridArray)) = row
     End Sub
 
-    ''' <summary>How many records fill one output page: the record count of the first block.</summary>
+    ''' <summary>How many records fill one output page: the slots of the first block divided by the
+    ''' slots one record takes.</summary>
     Public Function GetPageSize() As Integer
         If ColumnBlocks Is Nothing OrElse UBound(ColumnBlocks) < 1 Then Return 0
-        Return ColumnBlocks(1).RecordCount
+        With ColumnBlocks(1)
+            Return If(.Direction = 0, .LastRow - .FirstRow + 1, .LastColumn - .FirstColumn + 1) \ Math.Max(.RecordCount, 1)
+        End With
     End Function
 
 End Module
