@@ -88,6 +88,18 @@ Public Class AddinTests
     End Sub
 
     <Fact>
+    Public Sub RegisteringWritesTheExcelAddinKeyAndUnregisteringRemovesIt()
+        Dim field = Function(name As String) CStr(GetType(Addin).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing))
+        Dim addinKey = field("strRegKey") & field("AddInName")
+        Addin.RegisterFunction(GetType(Addin))
+        Using key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(addinKey)
+            Assert.Equal(3, key.GetValue("LoadBehavior"))
+        End Using
+        Addin.UnregisterFunction(GetType(Addin))
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey(addinKey))
+    End Sub
+
+    <Fact>
     Public Sub EveryFormButtonOpensItsForm()
         _app.ActiveWorkbook.Worksheets(1).Range("A1:B2").Value = New Object(,) {{"h1", "h2"}, {"a", "b"}}
         Dim forms = New Dictionary(Of String, Type) From {

@@ -54,6 +54,19 @@ Public Class FileToolTests
     End Sub
 
     <Fact>
+    Public Sub RegisteringWritesTheExcelAddinKeyAndUnregisteringRemovesIt()
+        ' The key's name is the add-in's own (two private fields it builds the path from).
+        Dim field = Function(name As String) CStr(GetType(GalviNor.GrepAddin.Addin).GetField(name, BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing))
+        Dim addinKey = field("Reg_Addin_Subkey") & field("Messagebox_Title")
+        GalviNor.GrepAddin.Addin.RegisterFunction(GetType(GalviNor.GrepAddin.Addin))
+        Using key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(addinKey)
+            Assert.Equal(3, key.GetValue("LoadBehavior"))
+        End Using
+        GalviNor.GrepAddin.Addin.UnregisterFunction(GetType(GalviNor.GrepAddin.Addin))
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey(addinKey))
+    End Sub
+
+    <Fact>
     Public Sub EveryFormButtonOpensItsForm()
         Dim forms = New Dictionary(Of String, String) From {
             {"GrepTextAsExcel", "SearchReplaceForm"}, {"FileLst", "SearchOptionsForm"}, {"FileDup", "FileSearchForm"},

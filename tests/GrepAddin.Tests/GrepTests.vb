@@ -77,6 +77,27 @@ Public Class GrepTests
     End Sub
 
     <Fact>
+    Public Sub ReplaceReachesCommentsShapesHeadersAndSheetNames()
+        Dim sheet As Worksheet = _book.Worksheets(1)
+        sheet.Range("A1").Value = "x"
+        sheet.Range("A1").AddComment("old note")
+        sheet.Shapes.AddTextbox(1, 0, 0, 100, 20).TextFrame.Characters().Text = "old label"
+        sheet.PageSetup.LeftHeader = "old header"
+        sheet.Name = "old sheet"
+        Using form = NewForm("old", 0, "new"), answers As New DialogAnswers(DialogResult.Yes)
+            form.ckbSearchComment.Checked = True
+            form.ckbSearchShape.Checked = True
+            form.ckbSearchHeader.Checked = True
+            form.ckbSearchSheetName.Checked = True
+            Run(form, "RunSelectedOperation")
+        End Using
+        Assert.Equal("new note", sheet.Range("A1").Comment.Text())
+        Assert.Equal("new label", sheet.Shapes(1).TextFrame.Characters().Text)
+        Assert.Equal("new header", sheet.PageSetup.LeftHeader)
+        Assert.Equal("new sheet", sheet.Name)
+    End Sub
+
+    <Fact>
     Public Sub FolderModeSearchesEveryWorkbookAndSavesTheCopies()
         Dim source As New Application()
         For Each name In {"one.xlsx", "two.xlsx"}
