@@ -40,6 +40,9 @@ Public Class DataInputTests
             form.GetType().GetMethod("ShowNextRow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
             Assert.Equal({"Bob", "42", "Rome"}, Boxes(form))
             Assert.Empty(answers.Texts)
+            form.TextCurrentRow.Text = "2000000"
+            form.GetType().GetMethod("ValidateRowInput", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            Assert.Equal("1 < 记录行号 <1048576 ,请重新输入", answers.Texts.First())
         End Using
     End Sub
 

@@ -84,13 +84,6 @@ Public Module Session
     Public ColumnBlocks() As ColumnBlock
     Public gridArray() As MappingRow
 
-    ''' <summary>The columns of the data table (set when the form loads the table).</summary>
-    Public ReadOnly Property ColumnCount As Integer
-        Get
-            Return InputDataColumnCount
-        End Get
-    End Property
-
     ''' <summary>Records a mapped range (not a single cell): the data column goes into the block of
     ''' that range (one block for all columns mapped to the same rows, or columns), at the slot its
     ''' field number gives (0: every slot). A range of one column runs down (Direction 0), a range of

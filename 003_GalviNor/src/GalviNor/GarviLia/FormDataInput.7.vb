@@ -32,8 +32,8 @@ Partial Public Class FormDataInput
                 ' (workbook name) and ColumnCount + 2 (sheet name). The row only advances if some
                 ' cell was written.
                 If (rowEmpty = False) And (omitSource = False) Then
-                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 1).Value = sheet.Parent.Name
-                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 2).Value = sheet.Name
+                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 1).Value = sheet.Parent.Name
+                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 2).Value = sheet.Name
                     row += 1
                 End If
             Else
@@ -87,8 +87,8 @@ Partial Public Class FormDataInput
                                     End If
                                 Next
                                 If omitSource = False Then
-                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 1).Value = sheet.Parent.Name
-                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 2).Value = sheet.Name
+                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 1).Value = sheet.Parent.Name
+                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 2).Value = sheet.Name
                                 End If
                                 groupCount += 1
                                 ' Several source positions merge into one result row until
@@ -113,8 +113,8 @@ Partial Public Class FormDataInput
                                 End If
                             Next
                             If omitSource = False Then
-                                _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 1).Value = sheet.Parent.Name
-                                _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 2).Value = sheet.Name
+                                _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 1).Value = sheet.Parent.Name
+                                _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 2).Value = sheet.Name
                             End If
                             groupCount += 1
                             If (groupCount = block.GroupSize) Or (block.GroupSize = 0) Then
@@ -149,8 +149,8 @@ Partial Public Class FormDataInput
                             Next
                             If rowEmpty = False Then
                                 If omitSource = False Then
-                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 1).Value = sheet.Parent.Name
-                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 2).Value = sheet.Name
+                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 1).Value = sheet.Parent.Name
+                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 2).Value = sheet.Name
                                 End If
                                 groupCount += 1
                                 If (groupCount = block.GroupSize) Or (block.GroupSize = 0) Then
@@ -169,8 +169,8 @@ Partial Public Class FormDataInput
                             Next
                             If rowEmpty = False Then
                                 If omitSource = False Then
-                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 1).Value = sheet.Parent.Name
-                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.ColumnCount + 2).Value = sheet.Name
+                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 1).Value = sheet.Parent.Name
+                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 2).Value = sheet.Name
                                 End If
                                 groupCount += 1
                                 If (groupCount = block.GroupSize) Or (block.GroupSize = 0) Then
