@@ -214,7 +214,9 @@ namespace NetOffice.ExcelApi
             object Other = null, object OtherChar = null, object FieldInfo = null, object TextVisualLayout = null, object DecimalSeparator = null,
             object ThousandsSeparator = null, object TrailingMinusNumbers = null, object Local = null)
         {
-            var enc = Origin is int || Origin is double || Origin is long ? System.Text.Encoding.GetEncoding(Convert.ToInt32(Origin)) : System.Text.Encoding.Default;
+            // Origin is a code page, or one of Excel's platform constants (1 Mac, 2 Windows, 3 MS-DOS) read as the system's.
+            int origin = Origin is int || Origin is double || Origin is long || Origin is short ? Convert.ToInt32(Origin) : 0;
+            var enc = origin > 3 ? System.Text.Encoding.GetEncoding(origin) : System.Text.Encoding.Default;
             var lines = System.IO.File.ReadAllLines(Filename, enc).Skip(Math.Max(0, Convert.ToInt32(StartRow ?? 1) - 1)).ToList();
             var wb = _app.NewBook(System.IO.Path.GetFileName(Filename));
             wb.FullName = System.IO.Path.GetFullPath(Filename);
@@ -229,12 +231,12 @@ namespace NetOffice.ExcelApi
             if (Flag(Space)) delims.Add(' ');
             if (Flag(Other) && !string.IsNullOrEmpty(Convert.ToString(OtherChar))) delims.Add(Convert.ToString(OtherChar)[0]);
             bool fixedWidth = Convert.ToInt32(DataType ?? 1) == 2;
-            var starts = FieldStarts(FieldInfo);
+            var starts = FieldStarts(FieldInfo, out var textStarts);
             for (int i = 0; i < lines.Count; i++)
             {
                 var fields = fixedWidth ? SplitFixed(lines[i], starts) : SplitDelimited(lines[i], delims, quote, Flag(ConsecutiveDelimiter));
                 for (int c = 0; c < fields.Count; c++)
-                    if (fields[c] != "") ws.CellAt(i + 1, c + 1).Value = Cell.Parse(fields[c]);
+                    if (fields[c] != "") ws.CellAt(i + 1, c + 1).Value = fixedWidth && textStarts.Contains(starts[c]) ? fields[c] : Cell.Parse(fields[c]);
             }
             wb.ActiveSheet = ws;
             wb.Saved = true;
@@ -242,11 +244,21 @@ namespace NetOffice.ExcelApi
 
         private static bool Flag(object o) => o != null && Convert.ToBoolean(o);
 
-        private static List<int> FieldStarts(object fieldInfo)
+        /// <summary>FieldInfo of fixed-width text: rows of (start, type), as a 2-D array or an array of
+        /// pairs; type 2 keeps the field as text.</summary>
+        private static List<int> FieldStarts(object fieldInfo, out HashSet<int> textStarts)
         {
             var starts = new List<int>();
-            if (fieldInfo is Array arr)
-                foreach (var item in arr)
+            textStarts = new HashSet<int>();
+            if (fieldInfo is Array arr && arr.Rank == 2)
+                for (int i = arr.GetLowerBound(0); i <= arr.GetUpperBound(0); i++)
+                {
+                    int start = Convert.ToInt32(arr.GetValue(i, arr.GetLowerBound(1)));
+                    starts.Add(start);
+                    if (Convert.ToInt32(arr.GetValue(i, arr.GetLowerBound(1) + 1)) == 2) textStarts.Add(start);
+                }
+            else if (fieldInfo is Array pairs)
+                foreach (var item in pairs)
                     starts.Add(item is Array pair ? Convert.ToInt32(pair.GetValue(pair.GetLowerBound(0))) : Convert.ToInt32(item));
             if (starts.Count == 0 || starts[0] != 0) starts.Insert(0, 0);
             return starts.Distinct().OrderBy(x => x).ToList();

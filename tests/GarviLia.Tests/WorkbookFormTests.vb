@@ -137,6 +137,24 @@ Public Class WorkbookFormTests
         Dim cells = _app.Workbooks.Cast(Of Workbook)().SelectMany(Function(b) b.Worksheets.Cast(Of Worksheet)()).Select(Function(s) CStr(s.Range("B2").Value)).ToList()
         Assert.Contains("apple", cells)
         Assert.Contains("pear", cells)
+
+        ' Fixed width, fields as text: "ab0123x" with widths 2,4 gives "ab", "0123", "x".
+        System.IO.File.WriteAllText(Path.Combine(_dir, "fixed.txt"), "ab0123x" & vbCrLf)
+        Using form As New FormMutipleTextToOne(), answers As New DialogAnswers()
+            form.SetExcelWorkbook(_book)
+            Run(form, "FormMutipleTextToOne_Load")
+            Field(form, "TextBoxFolderPath").Text = _dir
+            Field(form, "TextBoxXlsFileName").Text = "*.txt"
+            Field(form, "TextBoxStartRow").Text = "1"
+            CType(Field(form, "RadioButtonOutputExcel"), RadioButton).Checked = True
+            CType(Field(form, "RadioButtonFixedWidth"), RadioButton).Checked = True
+            CType(Field(form, "RadioButtonTextFormat"), RadioButton).Checked = True
+            Field(form, "TextBoxFieldInfor").Text = "2,4"
+            Run(form, "CommandOK_Click")
+        End Using
+        Dim row = _app.Workbooks.Cast(Of Workbook)().SelectMany(Function(b) b.Worksheets.Cast(Of Worksheet)()).
+            Select(Function(s) New Object() {s.Range("A1").Value, s.Range("B1").Value, s.Range("C1").Value}).First(Function(r) "ab".Equals(r(0)))
+        Assert.Equal(New Object() {"ab", "0123", "x"}, row)
     End Sub
 
     <Fact>
