@@ -1,4 +1,4 @@
-''' <summary>Answers the add-in's message boxes in a test: each dialog that opens while a test
+''' <summary>Answers the add-in's dialogs in a test: each modal dialog that opens while a test
 ''' runs is closed with the next answer queued (OK when none is left), and its text is kept.</summary>
 Public Class DialogAnswers
     Implements IDisposable
@@ -21,7 +21,9 @@ Public Class DialogAnswers
                 ' Mono's message box draws its text itself and keeps it in a private field.
                 Dim message = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 Texts.Add(If(message IsNot Nothing, CStr(message.GetValue(f)), f.Text))
-                f.DialogResult = If(_answers.Count > 0, _answers.Dequeue(), DialogResult.OK)
+                Dim answer = If(_answers.Count > 0, _answers.Dequeue(), DialogResult.OK)
+                ' OK goes through the dialog's own accept button, so a file dialog takes its file name.
+                If answer = DialogResult.OK AndAlso f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() Else f.DialogResult = answer
             End If
         Next
     End Sub

@@ -158,6 +158,27 @@ Public Class WorkbookFormTests
     End Sub
 
     <Fact>
+    Public Sub TextFilesJoinIntoOneFileWithTheHeaderOnce()
+        System.IO.File.WriteAllText(Path.Combine(_dir, "a.csv"), "id,name" & vbCrLf & "1,apple" & vbCrLf)
+        System.IO.File.WriteAllText(Path.Combine(_dir, "b.csv"), "id,name" & vbCrLf & "2,pear" & vbCrLf)
+        Dim joined = Path.Combine(_dir, "out", "joined.txt")
+        Directory.CreateDirectory(Path.GetDirectoryName(joined))
+        Using form As New FormMutipleTextToOne(), answers As New DialogAnswers()
+            form.SetExcelWorkbook(_book)
+            Run(form, "FormMutipleTextToOne_Load")
+            Field(form, "TextBoxFolderPath").Text = _dir
+            Field(form, "TextBoxXlsFileName").Text = "*.csv"
+            Field(form, "TextBoxStartRow").Text = "2"
+            CType(Field(form, "RadioButtonOutputText"), RadioButton).Checked = True
+            CType(Field(form, "CheckBoxOpenByExcel"), CheckBox).Checked = False
+            form.SaveFileDialogCsv.FileName = joined
+            Run(form, "CommandOK_Click")
+        End Using
+        Dim lines = System.IO.File.ReadAllLines(joined).Where(Function(l) l <> "").ToArray()
+        Assert.Equal({"id,name", "1,apple", "2,pear"}, lines)
+    End Sub
+
+    <Fact>
     Public Sub SheetsToOneOpensTheResultBookAndStopsAtTheFirstHiddenMemberName()
         _book.Worksheets(1).Range("A1").Value = "header"
         Using answers As New DialogAnswers(DialogResult.Cancel, DialogResult.Yes)
