@@ -52,6 +52,19 @@ Public Class WorkbookFormTests
             Run(form, "cmdOk_Click")
         End Using
         Assert.Equal({"Sheet1", "North", "South"}, _book.Worksheets.Cast(Of Worksheet)().Select(Function(s) s.Name))
+
+        ' Past the trial limit of 50 sheets the registration form opens instead.
+        For i = 1 To 51
+            _book.Worksheets(1).Cells(i, 2).Value = "S" & i
+        Next
+        Using form As New SheetNameSelector.SheetSelectionForm(), answers As New DialogAnswers()
+            form.SetWorkbook(_book)
+            Field(form, "TextSheetNameRange").Text = "B1:B51"
+            Run(form, "cmdOk_Click")
+        End Using
+        Dim register = System.Windows.Forms.Application.OpenForms.OfType(Of FormRegisterEnterprise)().Single()
+        register.Close()
+        Assert.Equal(3, _book.Worksheets.Count)
     End Sub
 
     <Fact>
@@ -79,6 +92,17 @@ Public Class WorkbookFormTests
             Run(form, "ButtonStep2Next_Click")
             Assert.StartsWith("Sheet name 'a/b'", answers.Texts.Single())
         End Using
+
+        list.Range("A1:B2").Value = New Object(,) {{"New", "Same"}, {"Sheet1", "Same"}}
+        list.Activate()
+        Using form As New ExcelSearchReplace.SearchReplaceForm(), answers As New DialogAnswers()
+            form.SetWorkbook(_book)
+            Field(form, "TextBoxSearchRange").Text = "A1:A2"
+            Field(form, "TextBoxReplaceRange").Text = "B1:B2"
+            Run(form, "ButtonStep1Next_Click")
+            Run(form, "ButtonStep2Next_Click")
+            Assert.StartsWith("Sheet name Same duplicate", answers.Texts.Single())
+        End Using
         Assert.Equal("New", _book.Worksheets(2).Name)
     End Sub
 
@@ -101,6 +125,13 @@ Public Class WorkbookFormTests
             Field(form, "TextBoxFolderPath").Text = Path.Combine(_dir, "missing")
             Run(form, "CommandOK_Click")
             Assert.Equal({"フォルダパス指定が正しくありません。"}, answers.Texts)
+        End Using
+
+        Directory.CreateDirectory(Path.Combine(_dir, "empty"))
+        Using form As New FormImportSheetsFromWorkbooks(), answers As New DialogAnswers()
+            Field(form, "TextBoxFolderPath").Text = Path.Combine(_dir, "empty")
+            Run(form, "CommandOK_Click")
+            Assert.Equal({"エクセルファイルがありません。"}, answers.Texts)
         End Using
     End Sub
 
