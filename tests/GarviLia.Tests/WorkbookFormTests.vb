@@ -148,6 +148,30 @@ Public Class WorkbookFormTests
         End Using
         Dim names = Directory.GetFiles(_dir).Select(Function(f) Path.GetFileNameWithoutExtension(f)).OrderBy(Function(n) n).ToArray()
         Assert.Equal({"East", "West"}, names)
+
+        ' Again: the files exist, so each is asked about (the default); Cancel stops the run.
+        Using form As New FormSplitWorkbookToSheets(), answers As New DialogAnswers(DialogResult.Cancel)
+            Run(form, "FormSplitWorkbookToSheets_Load")
+            Field(form, "TextBoxFolderPath").Text = _dir
+            CType(Field(form, "CheckSelectedSheetsOnly"), CheckBox).Checked = False
+            CType(Field(form, "CheckAddToExistFiles"), CheckBox).Checked = False
+            Run(form, "CommandOK_Click")
+            Assert.Equal({String.Format("The file {0} already exists. Overwrite it?", Path.Combine(_dir, "East.xlsx")), "The process was canceled."}, answers.Texts)
+        End Using
+
+        ' Into the existing files, after their sheets (the canceled run left its copy active).
+        _book.Activate()
+        Using form As New FormSplitWorkbookToSheets(), answers As New DialogAnswers()
+            Run(form, "FormSplitWorkbookToSheets_Load")
+            Field(form, "TextBoxFolderPath").Text = _dir
+            Field(form, "TextBoxFileName").Text = "East.xlsx"
+            CType(Field(form, "CheckSelectedSheetsOnly"), CheckBox).Checked = False
+            CType(Field(form, "CheckAddToExistFiles"), CheckBox).Checked = True
+            CType(Field(form, "optAfter"), RadioButton).Checked = True
+            Run(form, "CommandOK_Click")
+        End Using
+        Dim east = New Application().Workbooks.Open(Path.Combine(_dir, "East.xlsx"))
+        Assert.Equal({"East", "East (2)", "West"}, east.Worksheets.Cast(Of Worksheet)().Select(Function(ws) ws.Name))
     End Sub
 
     <Fact>
