@@ -56,6 +56,7 @@ Public Class DataInputTests
                 Dim wb = other.Workbooks.Add()
                 wb.Worksheets(1).Range("B2").Value = person
                 wb.Worksheets(1).Range("C3").Value = person & " City"
+                wb.Worksheets(1).Range("E5:E6").Value = New Object(,) {{person & " 1"}, {person & " 2"}}
                 wb.SaveAs(Path.Combine(dir, person & ".xlsx"))
             Next
             Dim map = _sheet.Parent.Worksheets.Add(After:=_sheet)
@@ -72,6 +73,15 @@ Public Class DataInputTests
             End Using
             Dim imported = Enumerable.Range(4, 2).Select(Function(r) CStr(_sheet.Cells(r, 1).Value) & "|" & CStr(_sheet.Cells(r, 3).Value) & "|" & CStr(_sheet.Cells(r, 4).Value)).OrderBy(Function(t) t).ToArray()
             Assert.Equal({"Carl|Carl City|Carl.xlsx", "Dora|Dora City|Dora.xlsx"}, imported)
+
+            ' A mapped range: each of its rows becomes a record, with the single cells beside it.
+            map.Range("A4:B4").Value = New Object(,) {{"2", "E5:E6"}}
+            Using answers As New DialogAnswers()
+                Dim form = System.Windows.Forms.Application.OpenForms.OfType(Of FormDataInput)().Single()
+                form.GetType().GetMethod("ImportButton_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            End Using
+            Dim rows = Enumerable.Range(6, 4).Select(Function(r) CStr(_sheet.Cells(r, 1).Value) & "|" & CStr(_sheet.Cells(r, 2).Value)).OrderBy(Function(t) t).ToArray()
+            Assert.Equal({"Carl|Carl 1", "Carl|Carl 2", "Dora|Dora 1", "Dora|Dora 2"}, rows)
         Finally
             Directory.Delete(dir, True)
         End Try

@@ -20,7 +20,8 @@ Public Module Session
         Public DataSheetName As String = ""
     End Class
 
-    ''' <summary>One row of a mapping sheet as SubmitMappingSheet reads it.</summary>
+    ''' <summary>One row of a mapping sheet as the output and import modes read it: a data column and
+    ''' the range it maps to on the other sheet, with its slot number.</summary>
     Public Structure MappingRow
         Public intInColumn As Integer
         Public intCurrentRow As Integer
@@ -32,19 +33,6 @@ Public Module Session
         Public intOutColumnNumber As Integer
         Public intOutColumnCount As Integer
         Public strOutSheet As String
-        Public GridID As String
-        Public RangeSetting As String
-        Public StartRowIndex As Integer
-        Public StartColumnIndex As Integer
-        Public EndRowIndex As Integer
-        Public EndColumnIndex As Integer
-        Public RangeRowCount As Integer
-        Public RangeColumnCount As Integer
-        Public Rowcount As Integer
-        Public MaxRowcount As Integer
-        Public ColDataCheck() As Object
-        Public RowDataCheck() As Object
-        Public CellReadOnly() As Object
     End Structure
 
     ''' <summary>One column of the data sheet and the single cell it maps to on another sheet
@@ -54,35 +42,28 @@ Public Module Session
         Public strOutColumn As String
     End Structure
 
-    ''' <summary>An output block that receives several records, one slot per record.</summary>
+    ''' <summary>A range of the other sheet (output template or imported sheet) that holds several
+    ''' records: the data columns (SourceColumns) and their columns or rows there, one slot per record.</summary>
     Public Structure ColumnBlock
         Public FieldColumn() As Integer
         Public RangeAddress() As String
         Public SpecyColumnNO() As Integer
         Public SourceColumns() As Integer
         Public TargetColumns() As Integer
-        Public SourceRows() As Integer
         Public TargetRows() As Integer
         Public Offsets() As Integer
-        Public GroupPositions() As Integer
         Public FirstRow As Integer
         Public LastRow As Integer
         Public FirstColumn As Integer
         Public LastColumn As Integer
-        Public FirstIndex As Integer
-        Public LastIndex As Integer
         Public RecordCount As Integer
-        Public GroupSize As Integer
-        Public GroupStart As Integer
         Public Direction As Integer
-        Public Orientation As Integer
     End Structure
 
     Public SheetSettings As New Settings
     Public InputDataColumnCount As Integer
     Public CellTargets() As CellTarget
     Public ColumnBlocks() As ColumnBlock
-    Public gridArray() As MappingRow
 
     ''' <summary>Records a mapped range (not a single cell): the data column goes into the block of
     ''' that range (one block for all columns mapped to the same rows, or columns), at the slot its
@@ -119,12 +100,6 @@ Public Module Session
         result.Add(value)
         Return result.ToArray()
     End Function
-
-    ''' <summary>Adds a mapped range that grows with the imported rows.</summary>
-    Public Sub AddArrayExportDataStrcExtendExcel(row As MappingRow)
-        ReDim Preserve gridArray(UBound(gridArray) + 1)
-        gridArray(UBound(gridArray)) = row
-    End Sub
 
     ''' <summary>How many records fill one output page: the slots of the first block divided by the
     ''' slots one record takes.</summary>

@@ -58,10 +58,6 @@ Partial Public Class FormDataInput
             ' 0 is therefore never a real mapping row.
             ReDim AddinState.Session.CellTargets(0 To 0)
             ReDim AddinState.Session.ColumnBlocks(0 To 0)
-            ReDim AddinState.Session.gridArray(0 To 0)
-            ReDim AddinState.Session.gridArray(0).ColDataCheck(0)
-            ReDim AddinState.Session.gridArray(0).RowDataCheck(0)
-            ReDim AddinState.Session.gridArray(0).CellReadOnly(0)
 
             ' Row 1 holds the headers, so mapping rows start at row 2.
             Dim lngOldRow As Long = 2
@@ -161,29 +157,29 @@ Partial Public Class FormDataInput
                                     '
 
                                     With gridArrayExtendExcel
-                                        .GridID = wksMapping.Cells(I, 1).Text
-                                        .RangeSetting = wksMapping.Cells(I, 2).Text
-                                        .StartRowIndex = oSheetGetRange.Row
-                                        .StartColumnIndex = oSheetGetRange.Column
+                                        .intInColumn = CInt(wksMapping.Cells(I, 1).Text)
+                                        .strOutSheet = wksMapping.Cells(I, 2).Text
+                                        .intCurrentRow = oSheetGetRange.Row
+                                        .intCurrentColumn = oSheetGetRange.Column
                                         ' End indexes are inclusive. For example, B3:B10 gives 3 +
                                         ' 8 - 1 = 10.
-                                        .EndRowIndex = oSheetGetRange.Row + oSheetGetRange.Rows.Count - 1
-                                        .EndColumnIndex = oSheetGetRange.Column + oSheetGetRange.Columns.Count - 1
-                                        .RangeRowCount = oSheetGetRange.Rows.Count
-                                        .RangeColumnCount = oSheetGetRange.Columns.Count
+                                        .intMaxRow = oSheetGetRange.Row + oSheetGetRange.Rows.Count - 1
+                                        .intMaxColumn = oSheetGetRange.Column + oSheetGetRange.Columns.Count - 1
+                                        .intRowCount = oSheetGetRange.Rows.Count
+                                        .intColumnCount = oSheetGetRange.Columns.Count
                                         Dim intImportRows As Integer
                                         If IsNumeric(Replace(Replace(Replace(Replace(strImportDataRange, " ", ""), "(", ""), ")", ""), ":", "")) Then
                                             intImportRows = CInt(Replace(Replace(Replace(Replace(strImportDataRange, " ", ""), "(", ""), ")", ""), ":", ""))
                                         Else
                                             intImportRows = 0
                                         End If
-                                        .Rowcount = intImportRows
+                                        .intOutColumnNumber = intImportRows
                                         ' The same variable is filled for every mapping row, so
-                                        ' MaxRowcount keeps the largest Rowcount seen so far.
-                                        If intImportRows > .MaxRowcount Then
-                                            .MaxRowcount = intImportRows
+                                        ' intOutColumnCount keeps the largest slot number seen so far.
+                                        If intImportRows > .intOutColumnCount Then
+                                            .intOutColumnCount = intImportRows
                                         End If
-                                        AddinState.Session.AddArrayExportDataStrcExtendExcel(gridArrayExtendExcel)
+                                        AddinState.Session.AddDataColumn(gridArrayExtendExcel)
                                     End With
                                 End If
                             End If
@@ -201,7 +197,7 @@ Partial Public Class FormDataInput
 
             ' Because slot 0 is the placeholder from the reset, an upper bound above 1 means more
             ' than one entry beyond it.
-            If UBound(AddinState.Session.gridArray) > 1 Then
+            If UBound(AddinState.Session.ColumnBlocks) > 1 Then
                 MessageBox.Show(Me, "複数列のインポートが未対応です", MESSAGE_TITLE_ERROR, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If

@@ -43,31 +43,31 @@ Partial Public Class FormDataInput
                 Dim block As AddinState.Session.ColumnBlock
                 For blockIndex = 1 To UBound(AddinState.Session.ColumnBlocks)
                     block = AddinState.Session.ColumnBlocks(blockIndex)
-                    ' Orientation 0 walks down rows, so pos is a source row and each item has a
+                    ' Direction 0 walks down rows, so pos is a source row and each item has a
                     ' fixed source column. Any other value walks across columns, using fixed
                     ' source rows.
-                    If block.Orientation = 0 Then
-                        For pos As Integer = block.FirstIndex To block.LastIndex
+                    If block.Direction = 0 Then
+                        For pos As Integer = block.FirstRow To block.LastRow
                             rowEmpty = True
-                            For item = 1 To UBound(block.TargetColumns)
-                                If block.GroupPositions(item) <> 0 Then
+                            For item = 1 To UBound(block.SourceColumns)
+                                If block.Offsets(item) <> 0 Then
                                     ' An item with a group position is read only at that offset
-                                    ' within each run of GroupSize rows, counted from FirstIndex.
-                                    ' For example, with FirstIndex 5 and GroupSize 3, row 7 gives
+                                    ' within each run of RecordCount rows, counted from FirstRow.
+                                    ' For example, with FirstRow 5 and RecordCount 3, row 7 gives
                                     ' ((7 - 5) Mod 3) + 1 = 3, so only items at position 3 read
                                     ' row 7.
-                                    If (((pos - block.FirstIndex) Mod block.GroupSize) + 1) = block.GroupPositions(item) Then
-                                        If sheet.Cells(pos, block.SourceColumns(item)).Value Is Nothing = False Then
-                                            If sheet.Cells(pos, block.SourceColumns(item)).Value.ToString <> "" Then
-                                                _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, block.TargetColumns(item)).Value = sheet.Cells(pos, block.SourceColumns(item)).Value
+                                    If (((pos - block.FirstRow) Mod block.RecordCount) + 1) = block.Offsets(item) Then
+                                        If sheet.Cells(pos, block.TargetColumns(item)).Value Is Nothing = False Then
+                                            If sheet.Cells(pos, block.TargetColumns(item)).Value.ToString <> "" Then
+                                                _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, block.SourceColumns(item)).Value = sheet.Cells(pos, block.TargetColumns(item)).Value
                                                 rowEmpty = False
                                             End If
                                         End If
                                     End If
                                 Else
-                                    If sheet.Cells(pos, block.SourceColumns(item)).Value Is Nothing = False Then
-                                        If sheet.Cells(pos, block.SourceColumns(item)).Value.ToString <> "" Then
-                                            _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, block.TargetColumns(item)).Value = sheet.Cells(pos, block.SourceColumns(item)).Value
+                                    If sheet.Cells(pos, block.TargetColumns(item)).Value Is Nothing = False Then
+                                        If sheet.Cells(pos, block.TargetColumns(item)).Value.ToString <> "" Then
+                                            _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, block.SourceColumns(item)).Value = sheet.Cells(pos, block.TargetColumns(item)).Value
                                             rowEmpty = False
                                         End If
                                     End If
@@ -92,9 +92,9 @@ Partial Public Class FormDataInput
                                 End If
                                 groupCount += 1
                                 ' Several source positions merge into one result row until
-                                ' GroupSize of them have been filled. A GroupSize of 0 gives one
+                                ' RecordCount of them have been filled. A RecordCount of 0 gives one
                                 ' result row per non-empty position.
-                                If (groupCount = block.GroupSize) Or (block.GroupSize = 0) Then
+                                If (groupCount = block.RecordCount) Or (block.RecordCount = 0) Then
                                     row += 1
                                     groupCount = 0
                                 End If
@@ -117,31 +117,31 @@ Partial Public Class FormDataInput
                                 _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 2).Value = sheet.Name
                             End If
                             groupCount += 1
-                            If (groupCount = block.GroupSize) Or (block.GroupSize = 0) Then
+                            If (groupCount = block.RecordCount) Or (block.RecordCount = 0) Then
                                 row += 1
                                 groupCount = 0
                             End If
                         End If
                     Else
-                        For pos As Integer = block.FirstIndex To block.LastIndex
+                        For pos As Integer = block.FirstColumn To block.LastColumn
                             rowEmpty = True
-                            For item = 1 To UBound(block.TargetColumns)
-                                If block.GroupPositions(item) <> 0 Then
-                                    ' Column groups are counted from GroupStart, not FirstIndex.
-                                    ' For example, with GroupStart 2 and GroupSize 4, column 7
+                            For item = 1 To UBound(block.SourceColumns)
+                                If block.Offsets(item) <> 0 Then
+                                    ' Column groups are counted from FirstColumn.
+                                    ' For example, with FirstColumn 2 and RecordCount 4, column 7
                                     ' gives ((7 - 2) Mod 4) + 1 = 2.
-                                    If (((pos - block.GroupStart) Mod block.GroupSize) + 1) = block.GroupPositions(item) Then
-                                        If sheet.Cells(block.SourceRows(item), pos).Value Is Nothing = False Then
-                                            If sheet.Cells(block.SourceRows(item), pos).Value.ToString <> "" Then
-                                                _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, block.TargetColumns(item)).Value = sheet.Cells(block.SourceRows(item), pos).Value
+                                    If (((pos - block.FirstColumn) Mod block.RecordCount) + 1) = block.Offsets(item) Then
+                                        If sheet.Cells(block.TargetRows(item), pos).Value Is Nothing = False Then
+                                            If sheet.Cells(block.TargetRows(item), pos).Value.ToString <> "" Then
+                                                _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, block.SourceColumns(item)).Value = sheet.Cells(block.TargetRows(item), pos).Value
                                                 rowEmpty = False
                                             End If
                                         End If
                                     End If
                                 Else
-                                    If sheet.Cells(block.SourceRows(item), pos).Value Is Nothing = False Then
-                                        If sheet.Cells(block.SourceRows(item), pos).Value.ToString <> "" Then
-                                            _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, block.TargetColumns(item)).Value = sheet.Cells(block.SourceRows(item), pos).Value
+                                    If sheet.Cells(block.TargetRows(item), pos).Value Is Nothing = False Then
+                                        If sheet.Cells(block.TargetRows(item), pos).Value.ToString <> "" Then
+                                            _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, block.SourceColumns(item)).Value = sheet.Cells(block.TargetRows(item), pos).Value
                                             rowEmpty = False
                                         End If
                                     End If
@@ -153,7 +153,7 @@ Partial Public Class FormDataInput
                                     _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 2).Value = sheet.Name
                                 End If
                                 groupCount += 1
-                                If (groupCount = block.GroupSize) Or (block.GroupSize = 0) Then
+                                If (groupCount = block.RecordCount) Or (block.RecordCount = 0) Then
                                     row += 1
                                     groupCount = 0
                                 End If
@@ -173,7 +173,7 @@ Partial Public Class FormDataInput
                                     _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 2).Value = sheet.Name
                                 End If
                                 groupCount += 1
-                                If (groupCount = block.GroupSize) Or (block.GroupSize = 0) Then
+                                If (groupCount = block.RecordCount) Or (block.RecordCount = 0) Then
                                     row += 1
                                     groupCount = 0
                                 End If
