@@ -79,8 +79,8 @@ Public Class AddinTests
     Public Sub TheRegistrationFormRefusesAWrongKey()
         Using form As New FormRegisterEnterprise(), answers As New DialogAnswers()
             form.Show()
-            form.Controls.Find("txtKey", True)(0).Text = "1234-5678-9012"
-            form.GetType().GetMethod("btnRegister_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            Field(form, "txtKey").Text = "1234-5678-9012"
+            Run(form, "btnRegister_Click")
             Assert.NotEmpty(answers.Texts)
         End Using
         Assert.False(Common.IsKeyAvailable)

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports GalviNor.GarviLia
 Imports NetOffice.ExcelApi
 
@@ -29,7 +28,7 @@ Public Class DataInputTests
     End Function
 
     Private Shared Function Boxes(form As FormDataInput) As List(Of String)
-        Return form.Controls.Find("GroupBoxInputColumns", True)(0).Controls.OfType(Of RichTextBox)().OrderBy(Function(b) b.TabIndex).Select(Function(b) b.Text).ToList()
+        Return Field(form, "GroupBoxInputColumns").Controls.OfType(Of RichTextBox)().OrderBy(Function(b) b.TabIndex).Select(Function(b) b.Text).ToList()
     End Function
 
     <Fact>
@@ -37,11 +36,11 @@ Public Class DataInputTests
         Using answers As New DialogAnswers()
             Dim form = Open("A2")
             Assert.Equal({"Ann", "31", "Oslo"}, Boxes(form))
-            form.GetType().GetMethod("ShowNextRow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            Run(form, "ShowNextRow")
             Assert.Equal({"Bob", "42", "Rome"}, Boxes(form))
             Assert.Empty(answers.Texts)
             form.TextCurrentRow.Text = "2000000"
-            form.GetType().GetMethod("ValidateRowInput", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            Run(form, "ValidateRowInput")
             Assert.Equal("1 < 记录行号 <1048576 ,请重新输入", answers.Texts.First())
         End Using
     End Sub
@@ -68,7 +67,7 @@ Public Class DataInputTests
                 form.OptionDataImport.Checked = True
                 form.ComboMappingSheetName.Text = "Map"
                 form.TextImportFolder.Text = dir
-                form.GetType().GetMethod("ImportButton_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+                Run(form, "ImportButton_Click")
                 Assert.Equal({"データ入力完了 [GalviNor]"}, answers.Texts)
             End Using
             Dim imported = Enumerable.Range(4, 2).Select(Function(r) CStr(_sheet.Cells(r, 1).Value) & "|" & CStr(_sheet.Cells(r, 3).Value) & "|" & CStr(_sheet.Cells(r, 4).Value)).OrderBy(Function(t) t).ToArray()
@@ -78,7 +77,7 @@ Public Class DataInputTests
             map.Range("A4:B4").Value = New Object(,) {{"2", "E5:E6"}}
             Using answers As New DialogAnswers()
                 Dim form = System.Windows.Forms.Application.OpenForms.OfType(Of FormDataInput)().Single()
-                form.GetType().GetMethod("ImportButton_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+                Run(form, "ImportButton_Click")
             End Using
             Dim rows = Enumerable.Range(6, 4).Select(Function(r) CStr(_sheet.Cells(r, 1).Value) & "|" & CStr(_sheet.Cells(r, 2).Value)).OrderBy(Function(t) t).ToArray()
             Assert.Equal({"Carl|Carl 1", "Carl|Carl 2", "Dora|Dora 1", "Dora|Dora 2"}, rows)
@@ -93,8 +92,8 @@ Public Class DataInputTests
             Dim form = Open("A2")
             form.OptionDataOutput.Checked = True
             form.ComboMappingSheetName.Text = ""
-            form.GetType().GetMethod("RunMapping_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
-            form.GetType().GetMethod("ImportButton_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            Run(form, "RunMapping_Click")
+            Run(form, "ImportButton_Click")
             ' Moving the focus leaves a value box, whose handler names its member through a hidden
             ' string (not decoded here) and reports that.
             Assert.Equal("Choose a mapping sheet.", answers.Texts.First())
@@ -119,7 +118,7 @@ Public Class DataInputTests
             form.ComboMappingSheetName.Text = "Map"
             form.ComboOutputSheetName.Text = "Template"
             form.TextCurrentRow.Text = "2"
-            form.GetType().GetMethod("RunMapping_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            Run(form, "RunMapping_Click")
             Assert.Equal("The data has been imported.", answers.Texts.Last())
         End Using
         Dim output = _app.Workbooks(2).Worksheets.Cast(Of Worksheet)().Last()
@@ -134,12 +133,12 @@ Public Class DataInputTests
         Using answers As New DialogAnswers()
             Dim form = Open("A2")
             form.OptionMapping.Checked = True
-            form.GetType().GetMethod("ShowMappingPanel", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {form.OptionMapping, EventArgs.Empty})
+            Run(form, "ShowMappingPanel", form.OptionMapping)
             form.ComboMappingSheetName.Text = ""
-            form.GetType().GetMethod("SubmitMappingSheet", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            Run(form, "SubmitMappingSheet")
             Assert.Equal({"11666"}, answers.Texts)
             form.ComboMappingSheetName.Text = "NewMap"
-            form.GetType().GetMethod("SubmitMappingSheet", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
+            Run(form, "SubmitMappingSheet")
             Assert.Equal(2, answers.Texts.Count)
         End Using
         Dim map As Worksheet = _app.ActiveWorkbook.Worksheets("NewMap")

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports GalviNor.GarviLia
 Imports NetOffice.ExcelApi
 
@@ -21,14 +20,6 @@ Public Class WorkbookFormTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.Delete(_dir, True)
     End Sub
-
-    Private Shared Sub Run(form As Form, handler As String)
-        form.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
-    Private Shared Function Field(form As Form, name As String) As Control
-        Return form.Controls.Find(name, True)(0)
-    End Function
 
     Private Sub SaveBook(name As String, ParamArray sheets() As String)
         Dim other As New Application()

@@ -25,14 +25,6 @@ Public Class FileToolTests
         Directory.Delete(_dir, True)
     End Sub
 
-    Private Shared Sub Run(form As Form, handler As String)
-        form.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
-    Private Shared Function Field(form As Form, name As String) As Control
-        Return form.Controls.Find(name, True)(0)
-    End Function
-
     Private Function NewFile(name As String, Optional text As String = "x") As String
         Dim file = Path.Combine(_dir, name)
         Directory.CreateDirectory(Path.GetDirectoryName(file))

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports GalviNor.GarviLia
 Imports NetOffice.ExcelApi
 
@@ -20,10 +19,6 @@ Public Class GrepTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.Delete(_dir, True)
-    End Sub
-
-    Private Shared Sub Run(form As Form, handler As String)
-        form.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(form, New Object() {Nothing, EventArgs.Empty})
     End Sub
 
     ''' <summary>The dialog as it opens (its Load handler), then set for one run.</summary>
