@@ -740,8 +740,9 @@ Public Class Addin
             ' For a region A3:D10 this gives StartRow 3 and EndRow 10.
             AddinState.Session.SheetSettings.EndRow = AddinState.Session.SheetSettings.StartRow + currRange.Rows.Count - 1
 
-            ' The stored setting (the settings form's DisplayLastRowWhenLoadForm) defaults to "0". In that mode input starts on the first row after
-            ' the region, row 11 for A3:D10. Otherwise it starts at the originally selected row.
+            ' The stored setting is the settings form's DisplayLastRowWhenLoadForm (default "0"). At "1"
+            ' input starts on the first row after the region, row 11 for A3:D10. Otherwise it starts
+            ' at the originally selected row.
             rowindex = CInt(GetSetting(My.Resources.REGISTER_SYSTEM_CODING, My.Resources.INPUTDATA_FORM, My.Resources.HEADER_STATUS, "0"))
             If rowindex = 1 Then
                 AddinState.Session.SheetSettings.CurrentRow = AddinState.Session.SheetSettings.EndRow + 1
