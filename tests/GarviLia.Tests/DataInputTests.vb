@@ -46,6 +46,21 @@ Public Class DataInputTests
     End Sub
 
     <Fact>
+    Public Sub TheSettingsFormsWidthsSizeTheNextForm()
+        Using answers As New DialogAnswers()
+            Dim form = Open("A2")
+            Run(form, "ShowDataInputForm")
+            Dim settings = System.Windows.Forms.Application.OpenForms.OfType(Of DataGroupSettings.GroupSettingsForm)().Single()
+            Field(settings, "TextBoxLabelWidth").Text = "200"
+            Run(settings, "OKButton_Click")
+            form.Close()
+            Dim labels = Field(Open("A2"), "GroupBoxInputColumns").Controls.OfType(Of Label)().ToList()
+            Assert.All(labels, Sub(l) Assert.Equal(200, l.Width))
+            SaveSetting(Constant.APPNAME, "OPTION", "LabelWidth", "120")
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ImportAppendsTheMappedCellsOfEveryWorkbookInAFolder()
         Dim dir = Path.Combine(Path.GetTempPath(), "import-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
