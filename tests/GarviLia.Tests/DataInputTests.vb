@@ -46,6 +46,18 @@ Public Class DataInputTests
     End Sub
 
     <Fact>
+    Public Sub NewRowInsertsABlankRecordAndDeleteRowRemovesTheCurrentOne()
+        Using answers As New DialogAnswers(DialogResult.Yes)
+            Dim form = Open("A2")
+            Run(form, "OnNextClicked")
+            Assert.Equal({Nothing, "Ann", "Bob"}, {_sheet.Range("A2").Value, _sheet.Range("A3").Value, _sheet.Range("A4").Value})
+            Assert.Equal({"Ann", "31", "Oslo"}, Boxes(form))
+            Run(form, "OnSaveRowClicked")
+            Assert.Equal({Nothing, "Bob"}, {_sheet.Range("A2").Value, _sheet.Range("A3").Value})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheSettingsFormsWidthsSizeTheNextForm()
         Using answers As New DialogAnswers()
             Dim form = Open("A2")
