@@ -333,7 +333,7 @@ namespace NetOffice.ExcelApi
             {
                 for (int c = 0; c < one.Length && c < A.Cols; c++) write(Sheet.CellAt(A.R1, A.C1 + c), one.GetValue(one.GetLowerBound(0) + c));
             }
-            else foreach (var a in AreaList) for (int r = a.R1; r <= a.R2; r++) for (int c = a.C1; c <= a.C2; c++) write(Sheet.CellAt(r, c), value);
+            else Each(cell => write(cell, value));
             Sheet.Book.Saved = false;
         }
 
