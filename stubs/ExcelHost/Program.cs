@@ -19,7 +19,8 @@ namespace ExcelHost
         private readonly Functions _functions;
         private readonly DataGridView _grid = new DataGridView { Dock = DockStyle.Fill, AllowUserToAddRows = false, AllowUserToDeleteRows = false, RowHeadersWidth = 60 };
         private readonly ComboBox _books = new ComboBox { DropDownStyle = ComboBoxStyle.DropDownList, Width = 220 };
-        private readonly ComboBox _sheets = new ComboBox { DropDownStyle = ComboBoxStyle.DropDownList, Width = 180 };
+        // The sheet tabs: Ctrl/Shift+click selects several, as the application's selected sheets.
+        private readonly ListBox _sheets = new ListBox { SelectionMode = SelectionMode.MultiExtended, MultiColumn = true, ColumnWidth = 110, Width = 560, Height = 22 };
         private readonly FlowLayoutPanel _ribbon = new FlowLayoutPanel { Dock = DockStyle.Top, AutoSize = true, WrapContents = true };
         private readonly ToolTip _tips = new ToolTip();
         private bool _filling;
@@ -51,7 +52,7 @@ namespace ExcelHost
             Controls.Add(_grid); Controls.Add(bar); Controls.Add(_ribbon); Controls.Add(menu);
             MainMenuStrip = menu;
             _books.SelectedIndexChanged += (s, e) => { if (!_filling) { _app.Workbooks[_books.SelectedIndex + 1].Activate(); RefreshAll(); } };
-            _sheets.SelectedIndexChanged += (s, e) => { if (!_filling) { _app.ActiveWorkbook.Worksheets[_sheets.SelectedIndex + 1].Activate(); RefreshAll(); } };
+            _sheets.SelectedIndexChanged += (s, e) => { if (!_filling) PickSheets(); };
             _grid.SelectionChanged += (s, e) => PushSelection();
             _grid.CellBeginEdit += (s, e) => { var c = Sheet?.Peek(e.RowIndex + 1, e.ColumnIndex + 1); if (c?.Formula != null) _grid[e.ColumnIndex, e.RowIndex].Value = c.Formula; };
             _grid.CellEndEdit += (s, e) => CellEdited(e.RowIndex, e.ColumnIndex);
@@ -83,6 +84,17 @@ namespace ExcelHost
             BeginInvoke(new Action(RefreshAll));
         }
 
+        private void PickSheets()
+        {
+            var wb = _app.ActiveWorkbook;
+            var picked = _sheets.SelectedIndices.Cast<int>().Select(i => wb.SheetList[i]).ToList();
+            if (picked.Count == 0) return;
+            if (!picked.Contains(Sheet)) picked[0].Activate();
+            wb.SelectedSheets.Clear();
+            wb.SelectedSheets.AddRange(picked);
+            RefreshAll();
+        }
+
         private void PushSelection()
         {
             if (_filling || Sheet == null || _grid.SelectedCells.Count == 0) return;
@@ -103,7 +115,7 @@ namespace ExcelHost
                 _books.SelectedIndex = _app.S.Books.IndexOf(_app.ActiveWorkbook);
                 _sheets.Items.Clear();
                 foreach (Worksheet ws in _app.ActiveWorkbook.Worksheets) _sheets.Items.Add(ws.Name);
-                _sheets.SelectedIndex = Sheet.Index - 1;
+                foreach (var ws in _app.ActiveWorkbook.SelectedSheets.Contains(Sheet) ? _app.ActiveWorkbook.SelectedSheets : new[] { Sheet }.ToList()) _sheets.SetSelected(ws.Index - 1, true);
                 Text = "ExcelHost - " + _app.ActiveWorkbook.Name;
                 var used = Sheet.UsedRange;
                 int rows = Math.Max(used.Row + used.Rows.Count + 20, 50), cols = Math.Max(used.Column + used.Columns.Count + 3, 26);

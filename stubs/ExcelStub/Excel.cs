@@ -21,7 +21,8 @@ namespace NetOffice.ExcelApi
         public int BookCounter;
         public object ScreenUpdating = true, DisplayAlerts = true, EnableEvents = true, CutCopyMode = false;
         public XlCalculation Calculation = XlCalculation.xlCalculationAutomatic;
-        public Range Clipboard;
+        /// <summary>One clipboard for every Excel instance, as Windows has.</summary>
+        public static Range Clipboard;
     }
 
     public class Application : COMObject
@@ -52,12 +53,12 @@ namespace NetOffice.ExcelApi
         public object ScreenUpdating { get => S.ScreenUpdating; set => S.ScreenUpdating = value; }
         public object DisplayAlerts { get => S.DisplayAlerts; set => S.DisplayAlerts = value; }
         public object EnableEvents { get => S.EnableEvents; set => S.EnableEvents = value; }
-        public object CutCopyMode { get => S.CutCopyMode; set { S.CutCopyMode = value; if (value is bool b && !b) S.Clipboard = null; } }
+        public object CutCopyMode { get => S.CutCopyMode; set { S.CutCopyMode = value; if (value is bool b && !b) AppState.Clipboard = null; } }
         public XlCalculation Calculation { get => S.Calculation; set => S.Calculation = value; }
         public object StatusBar { get; set; }
         public Dialogs Dialogs => new Dialogs(this);
 
-        internal Range ResolveRange(object cell1, object cell2)
+        internal Range ResolveRange(object cell1, object cell2, Workbook book = null)
         {
             if (cell1 is Range r1) return cell2 is Range r2 ? r1.Worksheet.Span(r1, r2) : r1;
             string text = Convert.ToString(cell1);
@@ -65,7 +66,7 @@ namespace NetOffice.ExcelApi
             var m = Regex.Match(text, @"^(?:\[(?<b>[^\]]+)\])?'?(?<s>[^'!]+)'?!(?<a>.+)$");
             if (m.Success)
             {
-                Workbook wb = m.Groups["b"].Success ? S.Books.First(b => b.Name == m.Groups["b"].Value) : S.ActiveBook;
+                Workbook wb = m.Groups["b"].Success ? S.Books.First(b => b.Name == m.Groups["b"].Value) : book ?? S.ActiveBook;
                 ws = wb.Worksheets.Find(m.Groups["s"].Value) ?? throw new ArgumentException("No sheet " + m.Groups["s"].Value);
                 text = m.Groups["a"].Value;
             }

@@ -149,7 +149,7 @@ namespace NetOffice.ExcelApi
             var ws = new Worksheet(wb, name);
             foreach (var kv in CellMap) ws.CellMap[kv.Key] = kv.Value.Clone();
             foreach (var kv in CellMap.Where(kv => kv.Value.Link != null))
-                ws.CellMap[kv.Key].Link = new Hyperlink(ws, kv.Key, kv.Value.Link.Address, kv.Value.Link.SubAddress, kv.Value.Link.TextToDisplay);
+                ws.CellMap[kv.Key].Link = new Hyperlink(ws, kv.Key, kv.Value.Link.Address, kv.Value.Link.SubAddress);
             ws.HiddenRows.UnionWith(HiddenRows);
             ws.HiddenCols.UnionWith(HiddenCols);
             ws.Tab.Color = Tab.Color;
@@ -169,7 +169,7 @@ namespace NetOffice.ExcelApi
 
         public void Paste(object Destination = null, object Link = null)
         {
-            var src = Book.App.S.Clipboard;
+            var src = AppState.Clipboard;
             var dest = Destination as Range ?? Selected;
             if (src != null && dest != null) src.CopyTo(dest, true);
         }
@@ -187,6 +187,7 @@ namespace NetOffice.ExcelApi
 
         internal Range RangeOf(object cell1, object cell2)
         {
+            if (cell1 is NameItem n) cell1 = n.RefersToRange;
             if (cell1 is Range r1) return cell2 is Range r2 ? Span(r1, r2) : r1;
             var areas = Convert.ToString(cell1).Split(',').Select(p => ParseArea(p.Trim())).ToList();
             var range = new Range(this, areas);
@@ -523,20 +524,20 @@ namespace NetOffice.ExcelApi
         public object Copy(object Destination = null)
         {
             if (Destination is Range dest) CopyTo(dest, true);
-            else { Application.S.Clipboard = this; Application.S.CutCopyMode = XlCutCopyMode.xlCopy; }
+            else { AppState.Clipboard = this; Application.S.CutCopyMode = XlCutCopyMode.xlCopy; }
             return true;
         }
         public object Cut(object Destination = null)
         {
             if (Destination is Range dest) { CopyTo(dest, true); Clear(); }
-            else Application.S.Clipboard = this;
+            else AppState.Clipboard = this;
             return true;
         }
 
         public object PasteSpecial(XlPasteType Paste = XlPasteType.xlPasteAll, XlPasteSpecialOperation Operation = XlPasteSpecialOperation.xlPasteSpecialOperationNone,
             object SkipBlanks = null, object Transpose = null)
         {
-            var src = Application.S.Clipboard;
+            var src = AppState.Clipboard;
             if (src == null) throw new InvalidOperationException("Nothing to paste.");
             src.CopyTo(this, Paste == XlPasteType.xlPasteAll, Paste == XlPasteType.xlPasteValues || Paste == XlPasteType.xlPasteAll,
                 Paste == XlPasteType.xlPasteFormats || Paste == XlPasteType.xlPasteAll, Paste == XlPasteType.xlPasteFormulas);
@@ -683,12 +684,12 @@ namespace NetOffice.ExcelApi
     public class Hyperlink : COMObject
     {
         internal Worksheet Sheet; internal long CellKey;
-        internal Hyperlink(Worksheet ws, long key, string address, string sub, string text) { Sheet = ws; CellKey = key; Address = address ?? ""; SubAddress = sub ?? ""; TextToDisplay = text; }
+        internal Hyperlink(Worksheet ws, long key, string address, string sub) { Sheet = ws; CellKey = key; Address = address ?? ""; SubAddress = sub ?? ""; }
         public string Address { get; set; }
         public string SubAddress { get; set; }
-        public string TextToDisplay { get; set; }
+        /// <summary>The text its cell shows, as in Excel; setting it sets the cell's value.</summary>
+        public string TextToDisplay { get => Convert.ToString(Range.Text); set => Sheet.CellAt(Range.Row, Range.Column).Value = value; }
         public string ScreenTip { get; set; }
-        public string Name => TextToDisplay ?? Address;
         public Range Range => new Range(Sheet, new Area((int)(CellKey / Worksheet.Key1), (int)(CellKey % Worksheet.Key1), (int)(CellKey / Worksheet.Key1), (int)(CellKey % Worksheet.Key1)));
         public void Delete() { if (Sheet.Peek(Range.Row, Range.Column) is Cell c) c.Link = null; }
     }
@@ -708,8 +709,8 @@ namespace NetOffice.ExcelApi
         {
             var r = (Range)Anchor;
             var cell = r.Sheet.CellAt(r.Row, r.Column);
-            cell.Link = new Hyperlink(r.Sheet, Worksheet.Key(r.Row, r.Column), Address, Convert.ToString(SubAddress ?? ""), TextToDisplay == null ? null : Convert.ToString(TextToDisplay)) { ScreenTip = ScreenTip as string };
-            if (cell.Value == null) cell.Value = Convert.ToString(TextToDisplay ?? (Address != "" ? Address : SubAddress));
+            cell.Link = new Hyperlink(r.Sheet, Worksheet.Key(r.Row, r.Column), Address, Convert.ToString(SubAddress ?? "")) { ScreenTip = ScreenTip as string };
+            if (TextToDisplay != null || cell.Value == null) cell.Value = Convert.ToString(TextToDisplay ?? (Address != "" ? Address : SubAddress));
             r.Sheet.Book.Saved = false;
             return cell.Link;
         }
@@ -727,7 +728,7 @@ namespace NetOffice.ExcelApi
         public object Visible { get; set; } = true;
         public Workbook Parent => Book;
         public string Value { get => RefersTo; set => RefersTo = value; }
-        public Range RefersToRange => Book.App.ResolveRange(RefersTo.TrimStart('='), null);
+        public Range RefersToRange => Book.App.ResolveRange(RefersTo.TrimStart('='), null, Book);
         public void Delete() { Book.NameList.Remove(this); Scope?.NameList.Remove(this); }
     }
 

@@ -35,14 +35,14 @@ namespace NetOffice.ExcelApi
                         {
                             var h = xc.GetHyperlink();
                             cell.Link = new Hyperlink(ws, Worksheet.Key(xc.Address.RowNumber, xc.Address.ColumnNumber),
-                                h.IsExternal ? h.ExternalAddress.OriginalString : "", h.IsExternal ? "" : h.InternalAddress, null);
+                                h.IsExternal ? h.ExternalAddress.OriginalString : "", h.IsExternal ? "" : h.InternalAddress);
                         }
                         if (cell.Value == null && cell.Formula == null && cell.NumberFormat == "General" && !cell.Bold && cell.FontColor == null && cell.FillColor == null && cell.Comment == null && cell.Link == null && cell.Border == XlLineStyle.xlLineStyleNone)
                             ws.CellMap.Remove(Worksheet.Key(xc.Address.RowNumber, xc.Address.ColumnNumber));
                     }
                     foreach (var row in xs.RowsUsed(XLCellsUsedOptions.All).Where(r => r.IsHidden)) ws.HiddenRows.Add(row.RowNumber());
                     foreach (var col in xs.ColumnsUsed(XLCellsUsedOptions.All).Where(c => c.IsHidden)) ws.HiddenCols.Add(col.ColumnNumber());
-                    foreach (var n in xs.DefinedNames) ws.NameList.Add(new NameItem { Book = wb, Scope = ws, Name = n.Name, RefersTo = "=" + n.RefersTo });
+                    foreach (var n in xs.DefinedNames) ws.NameList.Add(new Name { Book = wb, Scope = ws, Name = n.Name, RefersTo = "=" + n.RefersTo });
                     ws.PageSetup.LeftHeader = xs.PageSetup.Header.Left.GetText(XLHFOccurrence.AllPages);
                     ws.PageSetup.CenterHeader = xs.PageSetup.Header.Center.GetText(XLHFOccurrence.AllPages);
                     ws.PageSetup.RightHeader = xs.PageSetup.Header.Right.GetText(XLHFOccurrence.AllPages);
@@ -52,7 +52,7 @@ namespace NetOffice.ExcelApi
                     if (xs.TabColor != null && xs.TabColor.ColorType == XLColorType.Color) ws.Tab.Color = System.Drawing.ColorTranslator.ToOle(xs.TabColor.Color);
                     if (xs.Visibility != XLWorksheetVisibility.Visible) ws.Visible = XlSheetVisibility.xlSheetHidden;
                 }
-                foreach (var n in x.DefinedNames) wb.NameList.Add(new NameItem { Book = wb, Name = n.Name, RefersTo = "=" + n.RefersTo });
+                foreach (var n in x.DefinedNames) wb.NameList.Add(new Name { Book = wb, Name = n.Name, RefersTo = "=" + n.RefersTo });
             }
         }
 

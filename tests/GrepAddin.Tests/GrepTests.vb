@@ -92,12 +92,17 @@ Public Class GrepTests
         Assert.Equal("new sheet", sheet.Name)
     End Sub
 
+    ''' <summary>The books are read from files in a second Excel: their links and names are
+    ''' searched too, and each hit's row is copied through the clipboard into the results.</summary>
     <Fact>
     Public Sub FolderModeSearchesEveryWorkbookAndSavesTheCopies()
         Dim source As New Application()
         For Each name In {"one.xlsx", "two.xlsx"}
             Dim wb = source.Workbooks.Add()
-            wb.Worksheets(1).Range("A1").Value = "find me in " & name
+            Dim sheet As Worksheet = wb.Worksheets(1)
+            sheet.Range("A1:B1").Value = New Object(,) {{"find me in " & name, "same row"}}
+            sheet.Hyperlinks.Add(sheet.Range("A3"), "http://localhost/a", "", Nothing, "find link")
+            sheet.Names.Add("findName", sheet.Range("B1"))
             wb.SaveAs(Path.Combine(_dir, name))
             wb.Close()
         Next
@@ -106,12 +111,18 @@ Public Class GrepTests
         Using form = NewForm("find", 2, "found"), answers As New DialogAnswers(DialogResult.Yes)
             form.txtDirectory.Text = _dir
             form.txtFileSaveFolder.Text = saveFolder
+            form.ckbSearchLink.Checked = True
+            form.ckbSearchName.Checked = True
+            form.Check3D.Checked = True
             Run(form, "RunSelectedOperation")
         End Using
         Dim copies = Directory.GetFiles(saveFolder, "*.xlsx", SearchOption.AllDirectories)
         Assert.Equal(2, copies.Length)
         Dim copy = source.Workbooks.Open(copies.Single(Function(f) f.EndsWith("one.xlsx")))
         Assert.Equal("found me in one.xlsx", copy.Worksheets(1).Range("A1").Value)
+        Assert.Equal("found link", copy.Worksheets(1).Range("A3").Value)
+        Assert.Equal("foundName", copy.Worksheets(1).Names(1).Name)
+        Assert.Contains("same row", Column(_app.ActiveWorkbook.Worksheets(1), 9))
     End Sub
 
     <Fact>
