@@ -423,11 +423,16 @@ public class EnhancedFunctions
             return false;
         }
 
-        // The range values are flattened into one list, so every cell in every column is searched.
-        object[] arrayA = ((IEnumerable)InputRg.GetValue()).Cast<object>().ToArray();
+        // The range values are flattened into one list, so every cell in every column is searched;
+        // a one-cell range gives its single value, which is searched as one value.
+        object values = InputRg.GetValue();
+        object[] arrayA = values is object[,] ? ((IEnumerable)values).Cast<object>().ToArray() : new[] { values };
+        // An item given as a cell reference is compared by its value.
+        ExcelReference itemRg = item as ExcelReference;
+        object itemValue = itemRg != null ? itemRg.GetValue() : item;
         // This uses object.Equals, so the type must match as well as the value. Excel numbers
         // arrive as double, so the text "1" does not equal a cell that holds the number 1.
-        if (arrayA.Contains(item))
+        if (arrayA.Contains(itemValue))
         {
             return true;
         }

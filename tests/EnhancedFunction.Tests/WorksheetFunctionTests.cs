@@ -98,6 +98,10 @@ public class WorksheetFunctionTests
         Assert.Equal(false, Eval("=Contains(A1:B2,\"1\")"));
         Assert.True(EnhancedFunctions.Contains(_functionsRange("A1:B2"), 1.0));
         Assert.False(EnhancedFunctions.Contains("A1:B2", "x"));
+        Set("C1", "y");
+        Assert.Equal(true, Eval("=Contains(A1:B2,C1)"));
+        Assert.Equal(true, Eval("=Contains(B2,2)"));
+        Assert.Equal(true, Eval("=Contains(B1,\"x\")"));
     }
 
     private ExcelReference _functionsRange(string address)
