@@ -136,6 +136,30 @@ Public Class FileToolTests
     End Sub
 
     <Fact>
+    Public Sub FileRenameWithoutIgnoreExistRenamesInPlaceAndRefusesAnExistingTarget()
+        Dim source = NewFile("a.txt"), other = NewFile("c.txt")
+        _sheet.Range("A1:B1").Value = New Object(,) {{source, Path.Combine(_dir, "b.txt")}}
+        Using form As New FormRenameFiles(), answers As New DialogAnswers(DialogResult.Yes)
+            CType(Field(form, "CheckIgnoreExist"), CheckBox).Checked = False
+            Field(form, "ComboSearchRange").Text = "A1"
+            Field(form, "ComboReplaceRange").Text = "B1"
+            Run(form, "cmdOK_Click")
+            Assert.Equal("作業が終了しました.", answers.Texts.Last())
+        End Using
+        Assert.True(System.IO.File.Exists(Path.Combine(_dir, "b.txt")))
+        Assert.True(System.IO.File.Exists(other))
+
+        _sheet.Range("A1:B1").Value = New Object(,) {{other, Path.Combine(_dir, "b.txt")}}
+        Using form As New FormRenameFiles(), answers As New DialogAnswers()
+            CType(Field(form, "CheckIgnoreExist"), CheckBox).Checked = False
+            Field(form, "ComboSearchRange").Text = "A1"
+            Field(form, "ComboReplaceRange").Text = "B1"
+            Run(form, "cmdOK_Click")
+            Assert.Equal({"新しいパスが存在する必要があります." & Path.Combine(_dir, "b.txt")}, answers.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FileCheckColoursTheCellsWhosePathsAreMissing()
         _sheet.Range("A1:A2").Value = New Object(,) {{NewFile("here.txt")}, {Path.Combine(_dir, "gone.txt")}}
         _sheet.Range("A1:A2").Select()

@@ -125,20 +125,43 @@ Public Class GrepTests
         Assert.Contains("same row", Column(_app.ActiveWorkbook.Worksheets(1), 9))
     End Sub
 
+    ''' <summary>The list is picked on a sheet of its own: its columns fill the search and replace
+    ''' boxes, the other sheets are changed and the list sheet is left alone.</summary>
     <Fact>
     Public Sub RangeModeReplacesEachSearchStringWithItsReplaceCell()
         Dim sheet As Worksheet = _book.Worksheets(1)
-        sheet.Range("A1:B2").Value = New Object(,) {{"cat", "dog"}, {"red", "blue"}}
         sheet.Range("D5:D6").Value = New Object(,) {{"a cat"}, {"red hat"}}
-        Using form = NewForm("", 0, ""), answers As New DialogAnswers(DialogResult.Yes)
+        Dim list As Worksheet = _book.Worksheets.Add(After:=sheet)
+        list.Name = "List"
+        list.Range("E1:F2").Value = New Object(,) {{"cat", "dog"}, {"red", "blue"}}
+        list.Range("E1:F2").Select()
+        Using form = NewForm("", 1, ""), answers As New DialogAnswers(DialogResult.OK, DialogResult.Yes)
             form.OptionSearchRange.Checked = True
-            form.txtSearchRange.Text = "Sheet1!A1:A2"
-            form.txtReplaceRange.Text = "Sheet1!B1:B2"
-            form.txtCommentRange.Text = ""
+            Run(form, "cmdSelectSearchRange_Click")
+            Assert.Equal({"'List'!$E$1:$E$2", "'List'!$F$1:$F$2", ""}, {form.txtSearchRange.Text, form.txtReplaceRange.Text, form.txtCommentRange.Text})
+            sheet.Range("A1").Select()
             Run(form, "RunSelectedOperation")
         End Using
         Assert.Equal("a dog", sheet.Range("D5").Value)
         Assert.Equal("blue hat", sheet.Range("D6").Value)
+        Assert.Equal("cat", list.Range("E1").Value)
+    End Sub
+
+    <Fact>
+    Public Sub RangeModeListsTheHitsOfEachSearchStringOnceInTheActiveSheetAndInAllSheets()
+        Dim sheet As Worksheet = _book.Worksheets(1)
+        sheet.Range("A1:A2").Value = New Object(,) {{"cat"}, {"red"}}
+        sheet.Range("D5:D6").Value = New Object(,) {{"a cat"}, {"red hat"}}
+        For Each target In {0, 1}
+            Using form = NewForm("", target), answers As New DialogAnswers()
+                form.OptionSearchRange.Checked = True
+                form.txtSearchRange.Text = "Sheet1!A1:A2"
+                form.txtCommentRange.Text = ""
+                Run(form, "RunSelectedOperation")
+            End Using
+            Dim values = Column(_app.ActiveWorkbook.Worksheets(1), 4)
+            Assert.Equal({"a cat", "cat", "red", "red hat"}, values.Skip(1).OrderBy(Function(v) v, StringComparer.Ordinal))
+        Next
     End Sub
 
     <Fact>

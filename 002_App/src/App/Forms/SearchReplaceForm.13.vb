@@ -14,10 +14,18 @@ Partial Friend Class SearchReplaceForm
     Private Const RegexHelpUrl As String = "hh.exe "
     Private Const RegexHelp As String = "GrepExcel_Help.chm"
 
-    ''' <summary>Range mode: the search range is picked on the sheet (InputBox type 8).</summary>
+    ''' <summary>Range mode: the list is picked on the sheet (InputBox type 8). Its first column
+    ''' gives the search strings, its second the replacements and its third the notes; a column
+    ''' not picked leaves its box empty. The list's sheet is _outputPath, which is never searched.</summary>
     Private Sub cmdSelectSearchRange_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSelectSearchRange.Click
-        Dim selected As Object = GalviNor.GarviLia.Globle.ExcelApp.InputBox("Select the search range.", AppTitle, txtSearchRange.Text, Nothing, Nothing, Nothing, Nothing, 8)
-        If selected <> False Then txtSearchRange.Text = selected.Address
+        Dim selected As Object = GalviNor.GarviLia.Globle.ExcelApp.InputBox("Select the search range.", AppTitle, Nothing, Nothing, Nothing, Nothing, Nothing, 8)
+        If selected <> False Then
+            _outputPath = selected.Worksheet.Name
+            Dim boxes = {txtSearchRange, txtReplaceRange, txtCommentRange}
+            For c = 0 To 2
+                boxes(c).Text = If(c < selected.Columns.Count, "'" & _outputPath & "'!" & selected.Columns(c + 1).Address, "")
+            Next
+        End If
     End Sub
 
     Private Function GetFolderBrowserDialog() As System.Windows.Forms.FolderBrowserDialog

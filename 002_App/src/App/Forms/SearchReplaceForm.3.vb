@@ -350,6 +350,9 @@ Partial Friend Class SearchReplaceForm
                         ' from it.
                         Searchs(Index) = Replace(Searchs(Index), vbLf, "")
                         Dim Regex = New Regex(Searchs(Index), RegexOption)
+                        ' Cleared for each string, so earlier hits are not exported again.
+                        Me._lastRunTicks = 0
+                        Me._rangeItems = Nothing
                         If Not SearchSheet(WorkBooks, Searchs(Index), Replaces(Index), Comments(Index), Regex) Then
                             Return False
                         End If
@@ -374,10 +377,6 @@ Partial Friend Class SearchReplaceForm
                         ' A sheet whose name equals _outputPath is never searched, and it does not
                         ' move the progress bar.
                         If sh.Name <> Me._outputPath Then
-                            ' These are cleared per sheet so that one sheet's hits are not carried
-                            ' into the next sheet's export.
-                            Me._lastRunTicks = 0
-                            Me._rangeItems = Nothing
                             ' An empty sheet-name filter takes every sheet. Otherwise it is a VB
                             ' Like pattern compared in upper case, so "DATA*" matches "Data_1".
                             If Trim(Me.txtSheetName.Text) = "" Or UCase(sh.Name) Like UCase(Me.txtSheetName.Text) Then
@@ -392,6 +391,10 @@ Partial Friend Class SearchReplaceForm
                                     ' stripped again with no change.
                                     Searchs(Index) = Replace(Searchs(Index), vbLf, "")
                                     Dim Regex = New Regex(Searchs(Index), RegexOption)
+                                    ' These are cleared per sheet and search string so that earlier
+                                    ' hits are not carried into the next export.
+                                    Me._lastRunTicks = 0
+                                    Me._rangeItems = Nothing
                                     If Not SearchSheet(sh, Searchs(Index), Replaces(Index), Comments(Index), Regex) Then
                                         Return False
                                     End If

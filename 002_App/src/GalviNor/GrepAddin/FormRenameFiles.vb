@@ -128,7 +128,7 @@ Public Class FormRenameFiles
                 If DataGridViewPaths.Rows(itemCount).Cells(0).Value <> "" Then
                     ' This check is skipped while CheckIgnoreExist is checked, which is the
                     ' default.
-                    If (System.IO.File.Exists(DataGridViewPaths.Rows(itemCount).Cells(0).Value) Or System.IO.Directory.Exists(DataGridViewPaths.Rows(itemCount).Cells(1).Value)) And Not (CheckIgnoreExist.CheckState = CheckState.Checked) Then
+                    If (System.IO.File.Exists(DataGridViewPaths.Rows(itemCount).Cells(1).Value) Or System.IO.Directory.Exists(DataGridViewPaths.Rows(itemCount).Cells(1).Value)) And Not (CheckIgnoreExist.CheckState = CheckState.Checked) Then
                         MsgBox("新しいパスが存在する必要があります." & DataGridViewPaths.Rows(itemCount).Cells(1).Value, MsgBoxStyle.Critical, "GrepAddin")
                         DataGridViewPaths.Rows(itemCount).Cells(0).Selected = True
                         Exit Sub
@@ -189,11 +189,11 @@ Public Class FormRenameFiles
             Next itemCount
 
             ' After the ascending sort, walking backwards removes child folders before their
-            ' parents. Delete without recursion needs an empty folder; a non-empty one raises an
-            ' exception that ends the handler through the outer Catch.
+            ' parents. Only the folders that the moves emptied are removed; a folder that still
+            ' holds entries stays.
             lstDirs.Sort()
             For i As Long = lstDirs.Count - 1 To 0 Step -1
-                If System.IO.Directory.Exists(lstDirs(i)) Then
+                If System.IO.Directory.Exists(lstDirs(i)) AndAlso Not System.IO.Directory.EnumerateFileSystemEntries(lstDirs(i)).Any() Then
                     System.IO.Directory.Delete(lstDirs(i))
                 End If
             Next i
