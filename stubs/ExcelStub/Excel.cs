@@ -326,7 +326,8 @@ namespace NetOffice.ExcelApi
         public bool Saved { get; set; }
         public bool ReadOnly { get; internal set; }
         public Names Names => new Names(this, null);
-        public Window ActiveWindow => new Window(this);
+        /// <summary>The book's window (one a book here), whichever book is active.</summary>
+        public Window Windows(object Index) => new Window(this);
 
         /// <summary>The 56-colour palette behind ColorIndex, settable as in Excel (Colors(i) = RGB).</summary>
         public ColorsAccessor Colors => new ColorsAccessor(this);

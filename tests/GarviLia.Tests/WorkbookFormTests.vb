@@ -39,8 +39,11 @@ Public Class WorkbookFormTests
         _book.Worksheets(1).Range("A1:A2").Value = New Object(,) {{"North"}, {"South"}}
         Using form As New SheetNameSelector.SheetSelectionForm(), answers As New DialogAnswers()
             form.SetWorkbook(_book)
+            form.Show()
             Field(form, "TextSheetNameRange").Text = "A1:A2"
             Run(form, "cmdOk_Click")
+            Assert.Equal({"Has created 2 sheets."}, answers.Texts)
+            Assert.True(form.IsDisposed)
         End Using
         Assert.Equal({"Sheet1", "North", "South"}, _book.Worksheets.Cast(Of Worksheet)().Select(Function(s) s.Name))
 
@@ -112,6 +115,17 @@ Public Class WorkbookFormTests
         Assert.Contains("two.xlsx:Data", values)
         Assert.DoesNotContain("two.xlsx:Notes", values)
 
+        ' Ticked, the box keeps the search out of subfolders.
+        Directory.CreateDirectory(Path.Combine(_dir, "sub"))
+        SaveBook(Path.Combine("sub", "three.xlsx"), "Data")
+        Using form As New FormImportSheetsFromWorkbooks(), answers As New DialogAnswers()
+            Field(form, "TextBoxFolderPath").Text = _dir
+            Field(form, "TextBoxSheetName").Text = "Data"
+            CType(Field(form, "CheckIncludeSubFolders"), CheckBox).Checked = True
+            Run(form, "CommandOK_Click")
+        End Using
+        Assert.DoesNotContain(Path.Combine("sub", "three.xlsx") & ":Data", _book.Worksheets.Cast(Of Worksheet)().Select(Function(s) CStr(s.Range("A1").Value)))
+
         Using form As New FormImportSheetsFromWorkbooks(), answers As New DialogAnswers()
             Field(form, "TextBoxFolderPath").Text = Path.Combine(_dir, "missing")
             Run(form, "CommandOK_Click")
@@ -150,19 +164,20 @@ Public Class WorkbookFormTests
             Assert.Equal({String.Format("The file {0} already exists. Overwrite it?", Path.Combine(_dir, "East.xlsx")), "The process was canceled."}, answers.Texts)
         End Using
 
-        ' Into the existing files, after their sheets (the canceled run left its copy active).
-        _book.Activate()
+        ' The selected sheet into the existing files, after their sheets (the canceled run left
+        ' its copy active).
+        _book.Worksheets("West").Select()
         Using form As New FormSplitWorkbookToSheets(), answers As New DialogAnswers()
             Run(form, "FormSplitWorkbookToSheets_Load")
             Field(form, "TextBoxFolderPath").Text = _dir
             Field(form, "TextBoxFileName").Text = "East.xlsx"
-            CType(Field(form, "CheckSelectedSheetsOnly"), CheckBox).Checked = False
+            CType(Field(form, "CheckSelectedSheetsOnly"), CheckBox).Checked = True
             CType(Field(form, "CheckAddToExistFiles"), CheckBox).Checked = True
             CType(Field(form, "optAfter"), RadioButton).Checked = True
             Run(form, "CommandOK_Click")
         End Using
         Dim east = New Application().Workbooks.Open(Path.Combine(_dir, "East.xlsx"))
-        Assert.Equal({"East", "East (2)", "West"}, east.Worksheets.Cast(Of Worksheet)().Select(Function(ws) ws.Name))
+        Assert.Equal({"East", "West"}, east.Worksheets.Cast(Of Worksheet)().Select(Function(ws) ws.Name))
     End Sub
 
     <Fact>

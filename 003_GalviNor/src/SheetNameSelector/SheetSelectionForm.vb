@@ -60,8 +60,8 @@ Friend Class SheetSelectionForm
                 MessageBox.Show(Me, String.Format("Has created {0} sheets.", ToNumber), "Norsator", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            Me.Close()
             MessageBox.Show(Me, String.Format("Has created {0} sheets.", ToNumber), "Norsator", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Me.Close()
         Catch ex As Exception
             Globle.ShowMessage("", ex, False)
         End Try

@@ -63,7 +63,7 @@ Public Class FormImportSheetsFromWorkbooks
             End With
 
             'ファイル検索
-            xlsFiles = FileHelper.GetFilesRecursive(Me.TextBoxFolderPath.Text, "*.xls*", True)
+            xlsFiles = FileHelper.GetFilesRecursive(Me.TextBoxFolderPath.Text, "*.xls*", Not Me.CheckIncludeSubFolders.Checked)
             If xlsFiles.Count = 0 Then
                 MessageBox.Show("エクセルファイルがありません。", "情報", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub

@@ -197,7 +197,7 @@ Public Class FormSplitWorkbookToSheets
                 ' The pattern is tested against the file name only, not the folder path.
                 If (System.IO.Path.GetFileName(objFile) Like IIf(Me.TextBoxFileName.Text.Trim = "", "*", Me.TextBoxFileName.Text.Trim)) Then
                     objWb = targetWb.Application.Workbooks.Open(objFile, False, False)
-                    For Each objSheet As NetOffice.ExcelApi.Worksheet In IIf(Me.CheckSelectedSheetsOnly.Checked, targetWb.Application.ActiveWindow.SelectedSheets, targetWb.Worksheets)
+                    For Each objSheet As NetOffice.ExcelApi.Worksheet In IIf(Me.CheckSelectedSheetsOnly.Checked, targetWb.Windows(1).SelectedSheets, targetWb.Worksheets)
                         If (Me.optBefore.Checked = True) Then
                             ' Each copy goes before whatever is first at that moment, so the
                             ' copies end up in reverse order. For example, copying A then B gives
