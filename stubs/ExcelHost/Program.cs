@@ -145,6 +145,9 @@ namespace ExcelHost
         public static void Main(string[] args)
         {
             System.Windows.Forms.Application.EnableVisualStyles();
+            // As in Excel: an add-in's unhandled error shows the .NET error dialog (Continue
+            // goes on) instead of ending the host, which is what Mono does without a handler.
+            System.Windows.Forms.Application.ThreadException += (s, e) => { using (var d = new ThreadExceptionDialog(e.Exception)) d.ShowDialog(); };
             var app = new Application();
             ExcelDnaUtil.Application = app;
             foreach (var path in args) app.Workbooks.Open(path);

@@ -34,8 +34,10 @@ Public Class DataInputTests
     <Fact>
     Public Sub TheFormShowsTheSelectedRecordAndMovesBetweenRecords()
         Using answers As New DialogAnswers()
-            Dim form = Open("A2")
+            ' On the whole table, the first record below the title row.
+            Dim form = Open("A1:C3")
             Assert.Equal({"Ann", "31", "Oslo"}, Boxes(form))
+            Assert.Equal("2", form.TextCurrentRow.Text)
             Run(form, "ShowNextRow")
             Assert.Equal({"Bob", "42", "Rome"}, Boxes(form))
             Assert.Empty(answers.Texts)
@@ -51,9 +53,34 @@ Public Class DataInputTests
             Dim form = Open("A2")
             Run(form, "OnNextClicked")
             Assert.Equal({Nothing, "Ann", "Bob"}, {_sheet.Range("A2").Value, _sheet.Range("A3").Value, _sheet.Range("A4").Value})
-            Assert.Equal({"Ann", "31", "Oslo"}, Boxes(form))
+            Assert.Equal({"", "", ""}, Boxes(form))
             Run(form, "OnSaveRowClicked")
-            Assert.Equal({Nothing, "Bob"}, {_sheet.Range("A2").Value, _sheet.Range("A3").Value})
+            Assert.Equal({"Ann", "Bob"}, {_sheet.Range("A2").Value, _sheet.Range("A3").Value})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BackFromMappingTheRecordIsShownAgain()
+        Using answers As New DialogAnswers()
+            Dim form = Open("A2")
+            form.OptionMapping.Checked = True
+            Run(form, "ShowMappingPanel", form.OptionMapping)
+            Assert.Equal({"", "", ""}, Boxes(form))
+            form.OptionDataInput.Checked = True
+            Assert.Equal({"Ann", "31", "Oslo"}, Boxes(form))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ATitleRowTypedInRelabelsTheFieldsAndShowsTheRecordBelowIt()
+        Using answers As New DialogAnswers()
+            Dim form = Open("A2")
+            form.TextTitleRow.Text = "2"
+            Run(form, "ValidateTitleRow")
+            Dim labels = Field(form, "GroupBoxInputColumns").Controls.OfType(Of Label)().OrderBy(Function(l) l.Left).Select(Function(l) l.Text).ToList()
+            Assert.StartsWith("Ann", labels(0))
+            Assert.Equal({"Bob", "42", "Rome"}, Boxes(form))
+            Assert.Empty(answers.Texts)
         End Using
     End Sub
 

@@ -126,6 +126,10 @@ Partial Public Class FormDataInput
 
             End If
 
+            ' A valid header row becomes the title row; the labels and the record are read again.
+            AddinState.Session.SheetSettings.StartRow = CLng(Me.TextTitleRow.Text)
+            UpdateColumnLabels()
+
         Catch ex As System.Exception
             Globle.ShowMessage("", ex, False)
 

@@ -29,6 +29,9 @@ Partial Public Class FormDataInput
             ComboBoxImportType.SelectedIndex = 0
         End If
         ShowImportSource(sender, e)
+        ' Back in data input the current record is shown again, as on opening (the designer's
+        ' first check comes before the boxes exist).
+        If input AndAlso _valueBoxes.Count > 0 Then UpdateColumnLabels()
     End Sub
 
     ''' <summary>Import from every workbook of a folder (0) or from a sheet of this workbook (1).</summary>
@@ -72,8 +75,8 @@ Partial Public Class FormDataInput
         HideCalendarOnLeave(sender, e)
     End Sub
 
-    ''' <summary>The header row typed in is checked when the box is left (ValidateTitleRow); typing
-    ''' shows the same hint as entering the box.</summary>
+    ''' <summary>The header row typed in is checked and taken when the box is left (ValidateTitleRow);
+    ''' typing shows the same hint as entering the box.</summary>
     Private Sub ShowTitleRowHint(ByVal sender As Object, ByVal e As EventArgs) Handles TextTitleRow.TextChanged
         TextTitleRow_Enter(sender, e)
     End Sub

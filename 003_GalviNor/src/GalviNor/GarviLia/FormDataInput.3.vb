@@ -27,6 +27,9 @@ Namespace GalviNor.GarviLia
                 If rowCurrent <= AddinState.Session.SheetSettings.StartRow Then
                     rowCurrent = AddinState.Session.SheetSettings.StartRow + 1
                 End If
+                ' The record shown, and the row that browsing, new row and delete work from.
+                AddinState.Session.SheetSettings.CurrentRow = rowCurrent
+                TextCurrentRow.Text = CStr(rowCurrent)
 
                 With _workbook.Sheets(AddinState.Session.SheetSettings.SheetIndex)
                     ' The label, value box and button lists are indexed in parallel and each needs
