@@ -19,8 +19,9 @@ namespace ExcelHost
         private readonly Functions _functions;
         private readonly DataGridView _grid = new DataGridView { Dock = DockStyle.Fill, AllowUserToAddRows = false, AllowUserToDeleteRows = false, RowHeadersWidth = 60 };
         private readonly ComboBox _books = new ComboBox { DropDownStyle = ComboBoxStyle.DropDownList, Width = 220 };
-        // The sheet tabs: Ctrl/Shift+click selects several, as the application's selected sheets.
-        private readonly ListBox _sheets = new ListBox { SelectionMode = SelectionMode.MultiExtended, MultiColumn = true, ColumnWidth = 110, Width = 560, Height = 22 };
+        // The sheet tabs, in columns scrolled sideways when they do not fit: Ctrl/Shift+click selects
+        // several, as the application's selected sheets.
+        private readonly ListBox _sheets = new ListBox { SelectionMode = SelectionMode.MultiExtended, MultiColumn = true, ColumnWidth = 110, Width = 560, Height = 40, IntegralHeight = false };
         private readonly FlowLayoutPanel _ribbon = new FlowLayoutPanel { Dock = DockStyle.Top, AutoSize = true, WrapContents = true };
         private readonly ToolTip _tips = new ToolTip();
         private bool _filling;

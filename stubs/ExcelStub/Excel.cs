@@ -322,7 +322,8 @@ namespace NetOffice.ExcelApi
         public string Path => _fullName == null ? "" : System.IO.Path.GetDirectoryName(_fullName);
         public Sheets Worksheets { get; }
         public Sheets Sheets => Worksheets;
-        public Worksheet ActiveSheet { get => _active ?? Worksheets.List.FirstOrDefault(); internal set => _active = value; }
+        // Activating a sheet outside the selected group ungroups: it is then selected alone.
+        public Worksheet ActiveSheet { get => _active ?? Worksheets.List.FirstOrDefault(); internal set { if (!SelectedSheets.Contains(value)) SelectedSheets.Clear(); _active = value; } }
         public bool Saved { get; set; }
         public bool ReadOnly { get; internal set; }
         public Names Names => new Names(this, null);

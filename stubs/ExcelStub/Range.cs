@@ -114,9 +114,9 @@ namespace NetOffice.ExcelApi
         public void Activate() { Book.Activate(); Book.ActiveSheet = this; }
         public void Select(object Replace = null)
         {
-            Activate();
             if (Replace != null && !Convert.ToBoolean(Replace)) { if (!Book.SelectedSheets.Contains(this)) Book.SelectedSheets.Add(this); }
             else { Book.SelectedSheets.Clear(); Book.SelectedSheets.Add(this); }
+            Activate();
         }
 
         public void Delete()

@@ -165,8 +165,9 @@ Public Class WorkbookFormTests
         End Using
 
         ' The selected sheet into the existing files, after their sheets (the canceled run left
-        ' its copy active).
-        _book.Worksheets("West").Select()
+        ' its copy active). Activating West outside the group {East} leaves West selected alone.
+        _book.Worksheets("East").Select()
+        _book.Worksheets("West").Activate()
         Using form As New FormSplitWorkbookToSheets(), answers As New DialogAnswers()
             Run(form, "FormSplitWorkbookToSheets_Load")
             Field(form, "TextBoxFolderPath").Text = _dir
