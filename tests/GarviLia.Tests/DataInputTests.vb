@@ -51,6 +51,8 @@ Public Class DataInputTests
     Public Sub NewRowInsertsABlankRecordAndDeleteRowRemovesTheCurrentOne()
         Using answers As New DialogAnswers(DialogResult.Yes)
             Dim form = Open("A2")
+            ' A refused row number (not below the title row) leaves the current row at 2.
+            form.TextCurrentRow.Text = "1"
             Run(form, "OnNextClicked")
             Assert.Equal({Nothing, "Ann", "Bob"}, {_sheet.Range("A2").Value, _sheet.Range("A3").Value, _sheet.Range("A4").Value})
             Assert.Equal({"", "", ""}, Boxes(form))

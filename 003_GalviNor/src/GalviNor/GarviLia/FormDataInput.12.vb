@@ -10,7 +10,8 @@ Partial Public Class FormDataInput
             If AddinState.Session.SheetSettings.CurrentRow > _workbook.Application.ActiveSheet.Rows.Count Then Exit Sub
 
             _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Rows(AddinState.Session.SheetSettings.CurrentRow).Insert()
-            ' The new blank row now stands at the current row: show it.
+            ' The new blank row now stands at the current row: show it, whatever the box held.
+            TextCurrentRow.Text = AddinState.Session.SheetSettings.CurrentRow
             Call ApplyCurrentRow(TextCurrentRow, New EventArgs)
         Catch ex As Exception
             Call ShowMessage("", ex, False)
