@@ -75,6 +75,13 @@ Public Class FileToolTests
     End Sub
 
     <Fact>
+    Public Sub HelpFileIsACompiledHelpFileInTheAddinFolder()
+        ' The path that OpenHelp starts.
+        Dim help = Path.Combine(Globle.DllFolder, "GrepExcel_Help.chm")
+        Assert.Equal("ITSF", System.Text.Encoding.ASCII.GetString(System.IO.File.ReadAllBytes(help), 0, 4))
+    End Sub
+
+    <Fact>
     Public Sub MakeDirsCreatesTheFoldersOfARangeAndRefusesDuplicates()
         _sheet.Range("A1:A2").Value = New Object(,) {{"one"}, {"two/three"}}
         Using form As New FormMakeDirs(), answers As New DialogAnswers()
