@@ -68,7 +68,7 @@ Partial Friend Class SearchReplaceForm
         {ControlMessage.ButtonReplaceText, "Replace"},
         {StatusMessage.Ready, "Ready."},
         {StatusMessage.CurrentSheet, "Searches the active sheet."},
-        {StatusMessage.NoOutput, "The hits are not listed."},
+        {StatusMessage.NoOutput, "The hits are listed in a new workbook; their cells are left unmarked."},
         {StatusMessage.OutputMessage, "The hits are listed in a new workbook."},
         {StatusMessage.Not3D, "Searches one sheet at a time."},
         {StatusMessage.ReplaceRangeHelp, "Each cell of the search range is replaced by the cell beside it in the replace range."},
