@@ -83,23 +83,36 @@ Public Class FileToolTests
 
     <Fact>
     Public Sub MakeDirsCreatesTheFoldersOfARangeAndRefusesDuplicates()
-        _sheet.Range("A1:A2").Value = New Object(,) {{"one"}, {"two/three"}}
+        _sheet.Range("A1:A3").Value = New Object(,) {{"one"}, {"two/three"}, {2024}}
         Using form As New FormMakeDirs(), answers As New DialogAnswers()
             Field(form, "TextBoxRootFolder").Text = _dir
-            Field(form, "TextBoxPathRange").Text = "a1:a2"
+            Field(form, "TextBoxPathRange").Text = "a1:a3"
             Run(form, "ButtonNext_Click")
             Run(form, "ButtonOK_Click")
             Assert.Equal({"确定要建立目录吗？", "建立目录已经完成！"}, answers.Texts)
         End Using
         Assert.True(Directory.Exists(Path.Combine(_dir, "one")))
         Assert.True(Directory.Exists(Path.Combine(_dir, "two", "three")))
+        Assert.True(Directory.Exists(Path.Combine(_dir, "2024")))
 
-        _sheet.Range("A3").Value = "one"
+        _sheet.Range("A4").Value = "one"
         Using form As New FormMakeDirs(), answers As New DialogAnswers()
             Field(form, "TextBoxRootFolder").Text = _dir
-            Field(form, "TextBoxPathRange").Text = "A1:A3"
+            Field(form, "TextBoxPathRange").Text = "A1:A4"
             Run(form, "ButtonNext_Click")
             Assert.Equal({"你选择了相同的路径!"}, answers.Texts)
+        End Using
+
+        ' A folder that can't be made (a file holds its parent's name) is reported.
+        NewFile("taken")
+        _sheet.Range("A5").Value = "taken/x"
+        Using form As New FormMakeDirs(), answers As New DialogAnswers()
+            Field(form, "TextBoxRootFolder").Text = _dir
+            Field(form, "TextBoxPathRange").Text = "A5"
+            Run(form, "ButtonNext_Click")
+            Run(form, "ButtonOK_Click")
+            Assert.Equal(2, answers.Texts.Count)
+            Assert.DoesNotContain("建立目录已经完成！", answers.Texts)
         End Using
     End Sub
 
@@ -168,12 +181,24 @@ Public Class FileToolTests
 
     <Fact>
     Public Sub FileCheckColoursTheCellsWhosePathsAreMissing()
-        _sheet.Range("A1:A2").Value = New Object(,) {{NewFile("here.txt")}, {Path.Combine(_dir, "gone.txt")}}
+        Dim here = NewFile("here.txt")
+        _sheet.Range("A1:A2").Value = New Object(,) {{here}, {Path.Combine(_dir, "gone.txt")}}
         _sheet.Range("A1:A2").Select()
         Using form As New FormCheckFiles(), answers As New DialogAnswers()
             Run(form, "ButtonNext_Click")
             Assert.Equal({"終了しました"}, answers.Texts)
             Assert.Equal(Drawing.ColorTranslator.ToOle(Field(form, "LabelColor").BackColor), _sheet.Range("A2").Interior.Color)
+        End Using
+        Assert.Equal(16777215, _sheet.Range("A1").Interior.Color)
+
+        ' With only the other separator chosen, a cell is split on it.
+        _sheet.Range("A1").Value = here & ";" & here
+        _sheet.Range("A1").Select()
+        Using form As New FormCheckFiles(), answers As New DialogAnswers()
+            CType(Field(form, "CheckBoxCrlf"), CheckBox).Checked = False
+            CType(Field(form, "CheckBoxOther"), CheckBox).Checked = True
+            Field(form, "TextBoxOther").Text = ";"
+            Run(form, "ButtonNext_Click")
         End Using
         Assert.Equal(16777215, _sheet.Range("A1").Interior.Color)
     End Sub
@@ -192,6 +217,18 @@ Public Class FileToolTests
         End Using
         Assert.False(System.IO.File.Exists(first))
         Assert.False(System.IO.File.Exists(second))
+
+        ' With only the other separator chosen, a cell is split on it.
+        Dim third = NewFile("three.txt"), fourth = NewFile("four.txt")
+        _sheet.Range("A1").Value = third & ";" & fourth
+        _sheet.Range("A1").Select()
+        Using form As New FormDeleteFiles(), answers As New DialogAnswers(DialogResult.OK)
+            CType(Field(form, "CheckBoxCrlf"), CheckBox).Checked = False
+            CType(Field(form, "CheckBoxOther"), CheckBox).Checked = True
+            Field(form, "TextBoxOther").Text = ";"
+            Run(form, "ButtonNext_Click")
+        End Using
+        Assert.False(System.IO.File.Exists(third) Or System.IO.File.Exists(fourth))
     End Sub
 
     <Fact>
@@ -209,6 +246,32 @@ Public Class FileToolTests
         Assert.Contains(listed, Function(v) v IsNot Nothing AndAlso v.EndsWith("a.txt"))
         Assert.Contains(listed, Function(v) v IsNot Nothing AndAlso v.EndsWith("b.txt"))
         Assert.DoesNotContain(listed, Function(v) v IsNot Nothing AndAlso v.EndsWith("c.log"))
+
+        ' The date filter takes its times from the time pickers, and the files are sorted by the
+        ' date that is listed (written last, c.txt is also the file made last).
+        System.IO.File.SetLastWriteTime(NewFile("b.txt"), Date.Today.AddHours(20))
+        System.IO.File.SetLastWriteTime(NewFile("c.txt"), Date.Today.AddHours(14))
+        System.IO.File.SetLastWriteTime(Path.Combine(_dir, "a.txt"), Date.Today.AddHours(8))
+        Using form As New FileGrepForms.SearchOptionsForm(), answers As New DialogAnswers()
+            SetTimes(form)
+            Field(form, "txtFolderPath").Text = _dir
+            Field(form, "txtPattern1").Text = "*.txt"
+            CType(Field(form, "chkDateFlag"), CheckBox).Checked = True
+            CType(Field(form, "chkSortByDate"), CheckBox).Checked = True
+            Run(form, "cmdOutputList_Click")
+        End Using
+        Dim sheet = _app.ActiveWorkbook.ActiveSheet
+        Assert.Equal({Path.Combine(_dir, "c.txt"), Path.Combine(_dir, "b.txt"), Nothing}, {sheet.Cells(1, 1).Value, sheet.Cells(2, 1).Value, sheet.Cells(3, 1).Value})
+    End Sub
+
+    ''' <summary>Shows the form (its Load reads the saved settings, and the pickers have their
+    ''' text once shown), then sets a date range of today from noon (the time pickers) to 23:00.</summary>
+    Private Shared Sub SetTimes(form As Form)
+        form.Show()
+        CType(Field(form, "StartDate"), DateTimePicker).Value = Date.Today
+        CType(Field(form, "StartTime"), DateTimePicker).Value = Date.Today.AddHours(12)
+        CType(Field(form, "EndDate"), DateTimePicker).Value = Date.Today
+        CType(Field(form, "EndTime"), DateTimePicker).Value = Date.Today.AddHours(23)
     End Sub
 
     <Fact>
@@ -224,6 +287,19 @@ Public Class FileToolTests
         Dim rows = Enumerable.Range(2, 2).Select(Function(r) New String() {CStr(ws.Cells(r, 3).Value), CStr(ws.Cells(r, 4).Value)}).ToList()
         Assert.Contains(rows, Function(r) {first, second}.Contains(r(0)) AndAlso {first, second}.Contains(r(1)))
         Assert.Equal(3, rows.Sum(Function(r) r.Count(Function(v) v IsNot Nothing)))
+
+        ' The date filter takes its times from the time pickers, and saves them.
+        System.IO.File.SetLastWriteTime(first, Date.Today.AddHours(8))
+        System.IO.File.SetLastWriteTime(Path.Combine(_dir, "y.txt"), Date.Today.AddHours(20))
+        Using form As New FileSearchAddin.FileSearchForm(), answers As New DialogAnswers()
+            SetTimes(form)
+            Field(form, "txtFolderPath").Text = _dir
+            Field(form, "txtPattern1").Text = "y.txt"
+            CType(Field(form, "chkDateFlag"), CheckBox).Checked = True
+            Run(form, "cmdOutputList_Click")
+        End Using
+        Assert.Equal(Path.Combine(_dir, "y.txt"), _app.ActiveWorkbook.ActiveSheet.Cells(2, 3).Value)
+        Assert.Equal(Date.Today.AddHours(12).ToString("yyyy/MM/dd HH:mm:ss"), GetSetting("GalviNor.GrepAddin", "FileSearchForm", "StartDate"))
     End Sub
 
     <Fact>

@@ -58,6 +58,68 @@ Public Class GrepTests
         Assert.NotSame(_book, results)
         Dim values = Column(results.Worksheets(1), 4)
         Assert.Equal({"Apple", "apple pie", "pineapple"}, values.Skip(1).OrderBy(Function(v) v, StringComparer.Ordinal))
+        Assert.Equal(_book.FullName, results.Worksheets(1).Range("A2").Value)
+    End Sub
+
+    <Fact>
+    Public Sub ThePasswordIsSavedEncryptedAndReadBackOnOpening()
+        _book.Worksheets(1).Range("A1:A2").Value = New Object(,) {{"x"}, {"y"}}
+        Using form = NewForm("x", 0), answers As New DialogAnswers()
+            form.txtPassword.Text = "secret"
+            Run(form, "RunSelectedOperation")
+        End Using
+        Assert.NotEqual("secret", GetSetting("GalviNor.GrepAddin", "Option", "PassWord"))
+        Using form = NewForm("x", 0)
+            Assert.Equal("secret", form.txtPassword.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheColourPickerShowsTheFormAgainWhenItFails()
+        Using form = NewForm("x", 0), answers As New DialogAnswers()
+            form.Show()
+            _book.Close()
+            Run(form, "PickLabelColor")
+            Assert.True(form.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ASelectionOutsideThePrintAreaLeavesNoCellToSearch()
+        Dim sheet As Worksheet = _book.Worksheets(1)
+        sheet.Range("B1:D2").Value = New Object(,) {{"apple", "apple", "apple"}, {"", "", ""}}
+        sheet.PageSetup.PrintArea = "$D$1:$D$2"
+        sheet.Range("B1:B2").Select()
+        Using form = NewForm("apple", 0, "pear"), answers As New DialogAnswers()
+            form.ckbSearchPrintAreaOnly.Checked = True
+            Run(form, "RunSelectedOperation")
+        End Using
+        Assert.Equal({"apple", "apple", "apple"}, {sheet.Range("B1").Value, sheet.Range("C1").Value, sheet.Range("D1").Value})
+    End Sub
+
+    <Fact>
+    Public Sub AStoppedRunPutsBackTheUsersCalculation()
+        _book.Worksheets(1).Range("A1").Value = "apple"
+        _app.Calculation = Enums.XlCalculation.xlCalculationAutomatic
+        Using form = NewForm("apple", 0), answers As New DialogAnswers(DialogResult.No)
+            Run(form, "RunSelectedOperation")
+        End Using
+        Assert.Equal(Enums.XlCalculation.xlCalculationAutomatic, _app.Calculation)
+    End Sub
+
+    <Fact>
+    Public Sub RegexOnASingleCellFollowsTheChosenTargets()
+        Dim sheet As Worksheet = _book.Worksheets(1)
+        sheet.Range("A1").Value = "old value"
+        sheet.Range("A1").AddComment("old note")
+        Using form = NewForm("o.d", 0, "new"), answers As New DialogAnswers(DialogResult.Yes)
+            form.chkRegExp.Checked = True
+            form.ckbSearchCells.Checked = False
+            form.ckbSearchComment.Checked = True
+            Run(form, "RunSelectedOperation")
+        End Using
+        Assert.Equal("old value", sheet.Range("A1").Value)
+        Assert.Equal("new note", sheet.Range("A1").Comment.Text())
     End Sub
 
     <Fact>
@@ -93,24 +155,28 @@ Public Class GrepTests
     End Sub
 
     ''' <summary>The books are read from files in a second Excel: their links and names are
-    ''' searched too, and each hit's row is copied through the clipboard into the results.</summary>
+    ''' searched too, and each hit's row is copied through the clipboard into the results. A book
+    ''' of the same name in a subfolder is saved in that subfolder of the output.</summary>
     <Fact>
     Public Sub FolderModeSearchesEveryWorkbookAndSavesTheCopies()
         Dim source As New Application()
-        For Each name In {"one.xlsx", "two.xlsx"}
+        Dim sourceFolder = Path.Combine(_dir, "in")
+        Directory.CreateDirectory(Path.Combine(sourceFolder, "sub"))
+        For Each name In {"one.xlsx", Path.Combine("sub", "one.xlsx")}
             Dim wb = source.Workbooks.Add()
             Dim sheet As Worksheet = wb.Worksheets(1)
             sheet.Range("A1:B1").Value = New Object(,) {{"find me in " & name, "same row"}}
             sheet.Hyperlinks.Add(sheet.Range("A3"), "http://localhost/a", "", Nothing, "find link")
             sheet.Names.Add("findName", sheet.Range("B1"))
-            wb.SaveAs(Path.Combine(_dir, name))
+            wb.SaveAs(Path.Combine(sourceFolder, name))
             wb.Close()
         Next
         Dim saveFolder = Path.Combine(_dir, "out")
         Directory.CreateDirectory(saveFolder)
         Using form = NewForm("find", 2, "found"), answers As New DialogAnswers(DialogResult.Yes)
-            form.txtDirectory.Text = _dir
+            form.txtDirectory.Text = sourceFolder
             form.txtFileSaveFolder.Text = saveFolder
+            form.ckbSubDir.Checked = True
             form.ckbSearchLink.Checked = True
             form.ckbSearchName.Checked = True
             form.Check3D.Checked = True
@@ -118,7 +184,8 @@ Public Class GrepTests
         End Using
         Dim copies = Directory.GetFiles(saveFolder, "*.xlsx", SearchOption.AllDirectories)
         Assert.Equal(2, copies.Length)
-        Dim copy = source.Workbooks.Open(copies.Single(Function(f) f.EndsWith("one.xlsx")))
+        Assert.Equal("found me in " & Path.Combine("sub", "one.xlsx"), source.Workbooks.Open(Path.Combine(saveFolder, "sub", "one.xlsx")).Worksheets(1).Range("A1").Value)
+        Dim copy = source.Workbooks.Open(Path.Combine(saveFolder, "one.xlsx"))
         Assert.Equal("found me in one.xlsx", copy.Worksheets(1).Range("A1").Value)
         Assert.Equal("found link", copy.Worksheets(1).Range("A3").Value)
         Assert.Equal("foundName", copy.Worksheets(1).Names(1).Name)
@@ -145,6 +212,20 @@ Public Class GrepTests
         Assert.Equal("a dog", sheet.Range("D5").Value)
         Assert.Equal("blue hat", sheet.Range("D6").Value)
         Assert.Equal("cat", list.Range("E1").Value)
+
+        ' Addresses typed without a sheet take the list's sheet; the blank note box stays blank.
+        list.Range("E3:F3").Value = New Object(,) {{"dog", "fox"}}
+        _book.Activate()
+        list.Range("E3:F3").Select()
+        Using form = NewForm("", 1, ""), answers As New DialogAnswers(DialogResult.OK, DialogResult.Yes)
+            form.OptionSearchRange.Checked = True
+            Run(form, "cmdSelectSearchRange_Click")
+            form.txtSearchRange.Text = "E3"
+            form.txtReplaceRange.Text = "F3"
+            sheet.Range("A1").Select()
+            Run(form, "RunSelectedOperation")
+        End Using
+        Assert.Equal("a fox", sheet.Range("D5").Value)
     End Sub
 
     <Fact>

@@ -55,6 +55,10 @@ Friend Class SearchOptionsForm
         Try
             ' Clears any stop request left over from an earlier run.
             Globle.IsCanceled = False
+            ' While a run goes on, neither it nor the close button can be started again (Finally
+            ' enables both).
+            cmdOutputList.Enabled = False
+            cmdClose.Enabled = False
 
             Dim oBook As Object
             Dim oSheet As Object
@@ -72,7 +76,7 @@ Friend Class SearchOptionsForm
                     MsgBox("終了更新日時の開始を指定してください。", vbCritical)
                     Exit Sub
                 End If
-                If Trim(EndDate.Text) = "" And Trim(EndDate.Text) = "" Then
+                If Trim(EndDate.Text) = "" And Trim(EndTime.Text) = "" Then
                     MsgBox("終了更新日時の終了を指定してください。", vbCritical)
                     Exit Sub
                 End If
@@ -150,10 +154,10 @@ Friend Class SearchOptionsForm
                 Dim DateORG1 As Date
                 Dim DateORG2 As Date
 
-                ' Only the date pickers are saved. ToShortTimeString drops the seconds, so
-                ' 14:05:37 is stored as 14:05:00.
-                Date.TryParse(Me.StartDate.Value.ToShortDateString() + " " + Me.StartDate.Value.ToShortTimeString, DateORG1)
-                Date.TryParse(Me.EndDate.Value.ToShortDateString() + " " + Me.EndDate.Value.ToShortTimeString, DateORG2)
+                ' The date pickers' days are saved with the time pickers' times. ToShortTimeString
+                ' drops the seconds, so 14:05:37 is stored as 14:05:00.
+                Date.TryParse(Me.StartDate.Value.ToShortDateString() + " " + Me.StartTime.Value.ToShortTimeString, DateORG1)
+                Date.TryParse(Me.EndDate.Value.ToShortDateString() + " " + Me.EndTime.Value.ToShortTimeString, DateORG2)
 
                 ' In a custom format, "/" is the current culture's date separator. Load reads the
                 ' value back with culture-dependent Date.TryParse.
@@ -176,6 +180,8 @@ Friend Class SearchOptionsForm
             Globle.ShowMessage("", ex, False)
         Finally
             Globle.ExcelApp.ScreenUpdating = True
+            cmdOutputList.Enabled = True
+            cmdClose.Enabled = True
         End Try
 
     End Sub
@@ -267,16 +273,18 @@ Friend Class SearchOptionsForm
                 fileList = fileList.Where(Function(o) o.Length > 0).ToList()
             End If
 
+            Dim rangeStart As Date = StartDate.Value.Date + StartTime.Value.TimeOfDay
+            Dim rangeEnd As Date = EndDate.Value.Date + EndTime.Value.TimeOfDay
             If chkDateFlag.Checked And chkSizeSetting.Checked Then
 
                 ' The text box is in KB and the limit is inclusive. For example, 10000 means a
                 ' file may be at most 10,240,000 bytes. Both ends of the date range are inclusive
-                ' and use only the date pickers' values.
-                fileList = fileList.Where(Function(o) o.Length <= (chkSize.Text * 1024) And (o.LastWriteTime >= StartDate.Value) And (o.LastWriteTime <= EndDate.Value)).ToList()
+                ' and take their days from the date pickers and their times from the time pickers.
+                fileList = fileList.Where(Function(o) o.Length <= (chkSize.Text * 1024) And (o.LastWriteTime >= rangeStart) And (o.LastWriteTime <= rangeEnd)).ToList()
 
             ElseIf chkDateFlag.Checked Then
 
-                fileList = fileList.Where(Function(o) (o.LastWriteTime >= StartDate.Value) And (o.LastWriteTime <= EndDate.Value)).ToList()
+                fileList = fileList.Where(Function(o) (o.LastWriteTime >= rangeStart) And (o.LastWriteTime <= rangeEnd)).ToList()
 
             ElseIf chkSizeSetting.Checked Then
 
@@ -287,10 +295,10 @@ Friend Class SearchOptionsForm
             If chkSortByDate.Checked Then
                 If optAsc.Checked Then
                     ' Sorting happens within one folder, so the order across folders follows the
-                    ' traversal. The sort key is CreationTime.
-                    fileList = fileList.OrderBy(Function(o) o.CreationTime).ToList()
+                    ' traversal. The sort key is LastWriteTime, the date that is listed.
+                    fileList = fileList.OrderBy(Function(o) o.LastWriteTime).ToList()
                 Else
-                    fileList = fileList.OrderByDescending(Function(o) o.CreationTime).ToList()
+                    fileList = fileList.OrderByDescending(Function(o) o.LastWriteTime).ToList()
                 End If
             End If
 

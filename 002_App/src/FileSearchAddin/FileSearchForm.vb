@@ -41,7 +41,7 @@ Partial Friend Class FileSearchForm
           MsgBox("開始の日付、時刻の両方を入力してください。", MsgBoxStyle.Critical)
           Exit Sub
         End If
-        If Trim(EndDate.Text) = "" And Trim(EndDate.Text) = "" Then
+        If Trim(EndDate.Text) = "" And Trim(EndTime.Text) = "" Then
           MsgBox("終了の日付、時刻の両方を入力してください。", MsgBoxStyle.Critical)
           Exit Sub
         End If
@@ -112,9 +112,9 @@ Partial Friend Class FileSearchForm
 
         ' 時刻まで考慮した日付の保存・読込を行うため、文字列化して保存する。
         Dim dtwkStart As Date
-        Date.TryParse(StartDate.Value.ToShortDateString & " " & StartDate.Value.ToShortTimeString, dtwkStart)
+        Date.TryParse(StartDate.Value.ToShortDateString & " " & StartTime.Value.ToShortTimeString, dtwkStart)
         Dim dtwkEnd As Date
-        Date.TryParse(EndDate.Value.ToShortDateString & " " & EndDate.Value.ToShortTimeString, dtwkEnd)
+        Date.TryParse(EndDate.Value.ToShortDateString & " " & EndTime.Value.ToShortTimeString, dtwkEnd)
 
         SaveSetting(APP_NAME, CONFIG_FOLDER, "StartDate", dtwkStart.ToString("yyyy/MM/dd HH:mm:ss"))
         SaveSetting(APP_NAME, CONFIG_FOLDER, "EndDate", dtwkEnd.ToString("yyyy/MM/dd HH:mm:ss"))
@@ -168,10 +168,13 @@ Partial Friend Class FileSearchForm
       If chkExcludeZeroByteFiles.Checked Then
         patternFileInfos = patternFileInfos.Where(Function(x) x.Length > 0).ToList
       End If
+      ' The date range takes its days from the date pickers and its times from the time pickers.
+      Dim rangeStart As Date = StartDate.Value.Date + StartTime.Value.TimeOfDay
+      Dim rangeEnd As Date = EndDate.Value.Date + EndTime.Value.TimeOfDay
       If chkDateFlag.Checked = True And chkSizeSetting.Checked = True Then
-        patternFileInfos = patternFileInfos.Where(Function(x) x.Length <= CDbl(chkSize.Text) * 1024 And x.LastWriteTime >= StartDate.Value And x.LastWriteTime <= EndDate.Value).ToList
+        patternFileInfos = patternFileInfos.Where(Function(x) x.Length <= CDbl(chkSize.Text) * 1024 And x.LastWriteTime >= rangeStart And x.LastWriteTime <= rangeEnd).ToList
       ElseIf chkDateFlag.Checked = True Then
-        patternFileInfos = patternFileInfos.Where(Function(x) x.LastWriteTime >= StartDate.Value And x.LastWriteTime <= EndDate.Value).ToList
+        patternFileInfos = patternFileInfos.Where(Function(x) x.LastWriteTime >= rangeStart And x.LastWriteTime <= rangeEnd).ToList
       ElseIf chkSizeSetting.Checked = True Then
         ' The box is in KB and the limit is inclusive, e.g. 100 allows files up to 102400 bytes.
         patternFileInfos = patternFileInfos.Where(Function(x) x.Length <= CDbl(chkSize.Text) * 1024).ToList
@@ -211,7 +214,7 @@ Partial Friend Class FileSearchForm
               Dim result As New System.Text.StringBuilder()
               Dim i As Integer
               For i = 0 To bs.Length - 1
-                result.Append(bs(i).ToString(""))
+                result.Append(bs(i).ToString("x2"))
               Next
               Dim strKeyMd5 As String = result.ToString()
               ' The first path becomes the value and later paths are appended with a tab. A key

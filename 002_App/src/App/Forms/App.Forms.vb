@@ -36,7 +36,13 @@ Partial Friend Class SearchReplaceForm
 
         Me.txtColumns.Text = GetSetting(AppTitle, "Option", "Columns", "")
         Me.txtRows.Text = GetSetting(AppTitle, "Option", "Rows", "")
-        Me.txtPassword.Text = GetSetting(AppTitle, "Option", "PassWord", "")
+        ' The password is saved encrypted (ExecuteSearch). A value that does not decrypt, such as
+        ' one saved in plain text before, is left out.
+        Try
+            Me.txtPassword.Text = System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(GetSetting(AppTitle, "Option", "PassWord", "")), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            Me.txtPassword.Text = ""
+        End Try
 
         Dim targetitems As String() = {
             "ظ¤ éûî┐",

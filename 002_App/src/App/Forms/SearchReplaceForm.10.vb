@@ -36,8 +36,9 @@ Partial Friend Class SearchReplaceForm
                 Return False
             End If
 
+            ' No cell within the limits: nothing on this sheet to search, which is no failure.
             Dim rng As Object = GetScanRange(sheet)
-            If rng Is Nothing Then Return False
+            If rng Is Nothing Then Return True
 
             'イベントループ
             System.Windows.Forms.Application.DoEvents()
@@ -61,12 +62,11 @@ Partial Friend Class SearchReplaceForm
 
             Return True
         Catch ex As Exception
-            ' Once the user answers Yes, later errors return False silently. In both cases the
-            ' False makes SearchDirectory stop.
-            If _ignoreErrors Then Return False
+            ' Yes ignores this error and every later one: the sheet is skipped and the run goes on.
+            If _ignoreErrors Then Return True
             If MessageBox.Show(Me, My.Resources.I7 & Err.Number & My.Resources.I8 & Err.Description & My.Resources.I9, My.Resources.I10, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning) = System.Windows.Forms.DialogResult.Yes Then
                 _ignoreErrors = True
-                Return False
+                Return True
             Else
                 Throw ex
             End If
@@ -129,7 +129,7 @@ Partial Friend Class SearchReplaceForm
                             .ScreenUpdating = False
                             .Calculation = XlCalculation.xlCalculationManual
                             ' With alerts off, SaveAs replaces an existing file in the output
-                            ' folder without prompting.
+                            ' folder without prompting (one from an earlier run).
                             .DisplayAlerts = False
                         End With
 
@@ -189,13 +189,14 @@ Partial Friend Class SearchReplaceForm
                             Dim sOldFileName As String
                             Dim sNewFileName As String
 
-                            ' This holds the output directory, not a file name. Copies from every
-                            ' subfolder go straight into txtFileSaveFolder, so books with the same
-                            ' name land on one path.
-                            sOldFileName = System.IO.Path.GetDirectoryName(IO.Path.Combine(txtFileSaveFolder.Text, IO.Path.GetFileName(th)))
+                            ' This holds the output directory, not a file name. A copy keeps the
+                            ' book's subfolder below the searched folder, so books with the same
+                            ' name in two subfolders land on two paths.
+                            Dim relativePath As String = th.Substring(txtDirectory.Text.Length).TrimStart("\"c, "/"c)
+                            sOldFileName = System.IO.Path.GetDirectoryName(IO.Path.Combine(txtFileSaveFolder.Text, relativePath))
                             If Not IO.Directory.Exists(sOldFileName) Then IO.Directory.CreateDirectory(sOldFileName)
 
-                            sNewFileName = IO.Path.Combine(txtFileSaveFolder.Text, IO.Path.GetFileName(th))
+                            sNewFileName = IO.Path.Combine(txtFileSaveFolder.Text, relativePath)
 
                             wkb.SaveAs(sNewFileName)
                             'イベントループ

@@ -131,11 +131,11 @@ Partial Friend Class SearchReplaceForm
 
     Private Sub AddResult(ByVal sheet As Worksheet, ByVal row As Long, ByVal column As Long, ByVal cellValue As String, ByVal formula As String, ByVal replaceText As String, ByVal remark As String, Optional ByVal sourceText As String = "")
         Dim index As Long
-        ' When several columns match on one row, they are merged into one entry keyed by workbook,
-        ' sheet and row. Column numbers, values and non-empty replacements are appended with
+        ' The workbook is recorded by its full name, which the result's link opens. When several
+        ' columns match on one row, they are merged into one entry keyed by workbook, sheet and row. Column numbers, values and non-empty replacements are appended with
         ' commas.
         If remark = "Ret也" And Me.Check3D.Checked = True Then
-            index = FindResultIndex(CStr(sheet.Parent.Name & "[" & sheet.Parent.Name), sheet.Name, row)
+            index = FindResultIndex(CStr(sheet.Parent.FullName), sheet.Name, row)
             If index >= 0 Then
                 _rangeItems(index).Comment &= "," & column '保存出现过的行列
                 _rangeItems(index).Directory &= "," & cellValue 'zhi
@@ -144,7 +144,7 @@ Partial Friend Class SearchReplaceForm
                 ' This keeps one spare slot at the end. With _lastRunTicks = 2 the bounds become
                 ' 0..3 and the entry goes to index 2, which is why the loops stop at UBound - 1.
                 ReDim Preserve _rangeItems(_lastRunTicks + 1)
-                _rangeItems(_lastRunTicks).SearchText = CStr(sheet.Parent.Name & "[" & sheet.Parent.Name)
+                _rangeItems(_lastRunTicks).SearchText = CStr(sheet.Parent.FullName)
                 _rangeItems(_lastRunTicks).ReplaceText = sheet.Name
                 _rangeItems(_lastRunTicks).SavedTicks = row '行
                 _rangeItems(_lastRunTicks).Comment = CStr(column) '列，保存出现过的行列
@@ -159,7 +159,7 @@ Partial Friend Class SearchReplaceForm
             End If
         Else
             ReDim Preserve _rangeItems(_lastRunTicks + 1)
-            _rangeItems(_lastRunTicks).SearchText = CStr(sheet.Parent.Name & "[" & sheet.Parent.name)
+            _rangeItems(_lastRunTicks).SearchText = CStr(sheet.Parent.FullName)
             _rangeItems(_lastRunTicks).ReplaceText = sheet.Name
             ' When sourceText is given, the row and column stay unset, so this hit gets no cell
             ' address, hyperlink or copied row.

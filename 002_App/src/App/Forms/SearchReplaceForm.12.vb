@@ -22,15 +22,15 @@ Partial Friend Class SearchReplaceForm
     Private Sub PickLabelColor(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelColor.Click
         Try
             ' The form is hidden while Excel's own dialog is up and shown again once the colour
-            ' has been read.
+            ' has been read, or when that fails (Finally).
             Me.Hide()
 
             ' Palette slot 40 is borrowed for the colour picker and restored afterwards, so the
             ' workbook's own palette stays as it was.
             Dim Prevcolor = ExcelApp.ActiveWorkbook.Colors(40)
             ' Opens Excel's colour dialog on slot 40 with red (255, 0, 0) as the starting colour;
-            ' the result is read back from the palette.
-            ExcelApp.Dialogs(Enums.XlBuiltInDialog.xlDialogEditColor).Show(40, 255, 0, 0)
+            ' the result is read back from the palette. Cancel leaves the label's colour as it was.
+            Dim picked As Boolean = ExcelApp.Dialogs(Enums.XlBuiltInDialog.xlDialogEditColor).Show(40, 255, 0, 0)
             Dim Newcolor = ExcelApp.ActiveWorkbook.Colors(40)
             ExcelApp.ActiveWorkbook.Colors(40) = Prevcolor
 
@@ -40,12 +40,13 @@ Partial Friend Class SearchReplaceForm
             Dim dw_g = (Newcolor \ 256) And 255
             Dim dw_b = (Newcolor \ 65536.0) And 255
 
-            Me.Show()
-            LabelColor.BackColor = Color.FromArgb(CInt(dw_r), CInt(dw_g), CInt(dw_b))
+            If picked Then LabelColor.BackColor = Color.FromArgb(CInt(dw_r), CInt(dw_g), CInt(dw_b))
 
 
         Catch ex As Exception
             ShowMessage("", ex, False)
+        Finally
+            Me.Show()
         End Try
 
     End Sub

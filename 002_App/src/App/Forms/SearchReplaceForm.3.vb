@@ -14,7 +14,7 @@ Partial Friend Class SearchReplaceForm
         Dim Calculation As Integer
         Dim DisplayAlerts As Boolean
         ' The user's ScreenUpdating, Calculation and DisplayAlerts are read before anything
-        ' changes. Finally restores the first and last on every exit, including early returns.
+        ' changes. Finally restores all three on every exit, including early returns.
         Try
             With GalviNor.GarviLia.Globle.ExcelApp
                 ScreenUpdating = .ScreenUpdating
@@ -47,7 +47,8 @@ Partial Friend Class SearchReplaceForm
             SaveSetting(AppName, "Option", "Columns", Me.txtColumns.Text)
             SaveSetting(AppName, "Option", "Rows", Me.txtRows.Text)
             SaveSetting(AppName, "Option", "RegExp", CStr(Me.chkRegExp.CheckState))
-            SaveSetting(AppName, "Option", "PassWord", Me.txtPassword.Text)
+            ' The password is kept encrypted for the current user; LoadSettings decrypts it.
+            SaveSetting(AppName, "Option", "PassWord", Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(Me.txtPassword.Text), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser)))
 
             Dim WorkBook As Object
             Try
@@ -93,13 +94,13 @@ Partial Friend Class SearchReplaceForm
                     End If
                     Me._targetSheetName = WorkBooks.Name
                 End If
-                ' Only the search range text decides whether a sheet qualifier is missing. All
-                ' three texts are then prefixed together, so "A1:A5" becomes the _outputPath value
-                ' followed by "!A1:A5".
+                ' Only the search range text decides whether a sheet qualifier is missing. The
+                ' texts that are not blank are then prefixed together, so "A1:A5" becomes the
+                ' _outputPath value followed by "!A1:A5", and a blank one stays blank.
                 If InStr(1, Me.txtSearchRange.Text, "!") <= 0 Then
                     Me.txtSearchRange.Text = Me._outputPath & "!" & Me.txtSearchRange.Text
-                    Me.txtReplaceRange.Text = Me._outputPath & "!" & Me.txtReplaceRange.Text
-                    Me.txtCommentRange.Text = Me._outputPath & "!" & Me.txtCommentRange.Text
+                    If Trim(Me.txtReplaceRange.Text) <> "" Then Me.txtReplaceRange.Text = Me._outputPath & "!" & Me.txtReplaceRange.Text
+                    If Trim(Me.txtCommentRange.Text) <> "" Then Me.txtCommentRange.Text = Me._outputPath & "!" & Me.txtCommentRange.Text
                 End If
                 ' "$A$1" is treated the same as an empty range text.
                 If Me.txtSearchRange.Text = "" Or Me.txtSearchRange.Text = "$A$1" Then
@@ -526,22 +527,19 @@ Partial Friend Class SearchReplaceForm
                         Return False
                     End If
             End Select
-            ' Calculation is only written back when the code gets this far. Excel rejects setting
-            ' Calculation while no workbook is open, hence the count check.
-            If GalviNor.GarviLia.Globle.ExcelApp.Workbooks.Count > 0 Then
-                GalviNor.GarviLia.Globle.ExcelApp.Calculation = Calculation
-            End If
             Return True
         Catch ex As Exception
             GalviNor.GarviLia.Globle.ShowMessage("", ex, False)
             Return False
         Finally
-            ' Runs on every exit, success, failure or early return, and puts back the two values
-            ' read at the start.
+            ' Runs on every exit, success, failure or early return, and puts back the three values
+            ' read at the start. Excel rejects setting Calculation while no workbook is open, hence
+            ' the count check.
             If Not GalviNor.GarviLia.Globle.ExcelApp Is Nothing Then
                 With GalviNor.GarviLia.Globle.ExcelApp
                     .ScreenUpdating = ScreenUpdating
                     .DisplayAlerts = DisplayAlerts
+                    If .Workbooks.Count > 0 Then .Calculation = Calculation
                 End With
             End If
         End Try

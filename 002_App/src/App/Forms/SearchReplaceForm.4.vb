@@ -9,7 +9,7 @@ Partial Friend Class SearchReplaceForm
     '******************************************************************************
     '* FUNCTIONS
     '******************************************************************************
-    'Get maximum range in the worksheet
+    'Get maximum range in the worksheet (Nothing where the limits leave no cell)
     Private Function GetScanRange(ByVal o As Excel.Worksheet) As Excel.Range
         Try
             Dim rr As Excel.Range = o.UsedRange
@@ -58,6 +58,8 @@ Partial Friend Class SearchReplaceForm
                 If ec > _limitRange.MaxCol Then ec = _limitRange.MaxCol
             End If
 
+            ' Limits that do not overlap leave nothing to scan.
+            If sr > er Or sc > ec Then Return Nothing
             With o
                 GetScanRange = .Range(.Cells(CType(sr, Object), CType(sc, Object)), .Cells(CType(er, Object), CType(ec, Object)))
             End With

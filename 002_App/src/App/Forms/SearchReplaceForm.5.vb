@@ -191,9 +191,15 @@ Partial Friend Class SearchReplaceForm
         '正規表現の場合、ワークシート関数FIND関数は使えない
         If chkRegExp.Checked Then
             ' A multi-cell Value is a 1-based 2-D array, and a single cell gives a scalar.
-            ' Matching and cell values in the array branch use this snapshot, so replacements made
-            ' during the walk do not change what is tested later.
+            ' Matching and cell values below use this snapshot, so replacements made during the
+            ' walk do not change what is tested later.
             Dim obj As Object = CType(r.Value, Object)
+            ' A single cell's value is put in a 1-based 1x1 array, so its comment, formula and
+            ' cell options are applied as for any other range.
+            If Not TypeOf (obj) Is System.Array Then
+                obj = System.Array.CreateInstance(GetType(Object), {1, 1}, {1, 1})
+                obj(1, 1) = r.Value
+            End If
             If TypeOf (obj) Is System.Array Then
                 For kJ As Long = 1 To r.Rows.Count
                     ' kJ and kH index the array, while kI and kG are sheet coordinates. For a
@@ -273,21 +279,6 @@ Partial Friend Class SearchReplaceForm
                         End If
                     Next kH
                 Next kJ
-            Else
-                ' The range is a single cell here. Only its value is matched, whatever the
-                ' comment, formula or cell options say.
-                kI = r.Row
-                kG = r.Column
-                If ag.IsMatch(CStr(obj)) Then
-                    Dim ws As Worksheet = o
-                    AddResult(o, kI, kG, CStr(JoinMatches(ag, v, CStr(obj))), af, ae, _
-                            StringResource.UI_HitKindCells, _
-                            "")
-                    If RadioButtonReplace.Checked Then
-                        ws.Cells(kI, kG).Value = ag.Replace(CStr(obj), ae)
-                    End If
-                    ApplyOutputFormat(ws.Cells(kI, kG))
-                End If
             End If
         End If
     End Sub
@@ -303,8 +294,9 @@ Partial Friend Class SearchReplaceForm
                 Return
             End If
 
-            ' Only names held by this worksheet's Names collection are searched.
-            For Each vv As Name In o.Names
+            ' Only names held by this worksheet's Names collection are searched, from a copy of
+            ' the list, since a replace may delete names.
+            For Each vv As Name In o.Names.Cast(Of Name)().ToList()
                 System.Windows.Forms.Application.DoEvents()
                 ToolStripStatusLabelSearch.Text = String.Format( _
                     StringResource.UI_StatusMsgSearching2, _
@@ -321,6 +313,8 @@ Partial Friend Class SearchReplaceForm
                     ' does for Replace.
                     If chkRegExp.Checked = False AndAlso vv.Name.IndexOf(v, 0, vvl, _stringComparison) >= 0 Then
                         AddResult(o, 0, 0, vv.Name, af, ae, StringResource.UI_HitKindObject, "")
+                        ' The name's cells are marked first, while the name still exists.
+                        ApplyOutputFormat(o.Range(vv))
                         If RadioButtonReplace.Checked Then
                             ' A replacement that is empty or only spaces deletes the name instead
                             ' of renaming it.
@@ -330,11 +324,10 @@ Partial Friend Class SearchReplaceForm
                                 vv.Name = Replace(vv.Name, v, ae, , , _compareMode)
                             End If
                         End If
-
-                        ApplyOutputFormat(o.Range(vv))
                     End If
                     If chkRegExp.Checked = True AndAlso ag.IsMatch(vv.Name) = True Then
                         AddResult(o, 0, 0, CStr(JoinMatches(ag, v, vv.Name)), af, ae, StringResource.UI_HitKindObject, "")
+                        ApplyOutputFormat(o.Range(vv))
                         If RadioButtonReplace.Checked Then
                             If Trim(ae) = "" Then
                                 vv.Delete()
@@ -342,8 +335,6 @@ Partial Friend Class SearchReplaceForm
                                 vv.Name = ag.Replace(vv.Name, ae)
                             End If
                         End If
-
-                        ApplyOutputFormat(o.Range(vv))
                     End If
                 End If
             Next

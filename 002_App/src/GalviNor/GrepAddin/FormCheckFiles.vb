@@ -31,8 +31,8 @@ Public Class FormCheckFiles
                 Exit Sub
             End Try
 
-            ' With two or more separators the cell text is split; with only one entry, the whole
-            ' trimmed cell text is checked as a single path.
+            ' With line breaks or the other separator chosen the cell text is split; with neither,
+            ' the whole trimmed cell text is checked as a single path.
             Dim FIND_CHARS As String() = New String() {}
 
             If Me.CheckBoxCrlf.Checked And Me.CheckBoxOther.Checked Then
@@ -82,7 +82,7 @@ Public Class FormCheckFiles
                                 Exit Sub
                             End If
 
-                            If FIND_CHARS.Length > 1 Then
+                            If FIND_CHARS.Length > 1 OrElse Me.CheckBoxOther.Checked Then
 
                                 arrayOfFindWholeText = firstCell.Text.ToString().Split(FIND_CHARS, System.StringSplitOptions.None)
 

@@ -79,7 +79,7 @@ Public Class FormDeleteFiles
                 ' 行っていく操作を定める。
                 For Each c As Excel.Range In rng.Cells
                     If c.Text <> "" Then
-                        If myArray.Length > 1 Then
+                        If myArray.Length > 1 OrElse CheckBoxOther.Checked Then
 
                             ' With StringSplitOptions.None, empty items are kept; they fail the
                             ' path-character test below and are skipped.

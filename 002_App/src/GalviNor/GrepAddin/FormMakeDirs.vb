@@ -27,7 +27,7 @@ Public Class FormMakeDirs
                 strPathRange = Nothing
             End If
             ' The form is hidden so the user can click cells in the worksheet. It is shown again
-            ' after the input box returns.
+            ' after the input box returns, or when a step fails (Finally).
             Me.Hide()
             ' Type 8 makes Excel return a Range object, or False when the user cancels. That is
             ' why the result is compared with False before using Address.
@@ -36,9 +36,10 @@ Public Class FormMakeDirs
                 Me.TextBoxPathRange.Text = ObjRange.Address
                 ObjRange.Select()
             End If
-            Me.Show()
         Catch ex As Exception
             Globle.ShowMessage("", ex, False)
+        Finally
+            Me.Show()
         End Try
     End Sub
 
@@ -138,7 +139,8 @@ Public Class FormMakeDirs
             Me.DataGridViewPaths.Rows.Clear()
             For intRowNo = 1 To objPathRange.Rows.Count
                 For intColNo = 1 To objPathRange.Columns.Count
-                    If objPathRange.Cells(intRowNo, intColNo).Value <> "" Then
+                    ' Compared as text, so a number such as a year is a folder name too.
+                    If CStr(objPathRange.Cells(intRowNo, intColNo).Value) <> "" Then
                         ' This counts every non-empty cell, duplicates included, and the count is
                         ' shown as the row header. For cells "a", "b", "a" the count ends at 3 but
                         ' only 2 rows are added.
@@ -224,7 +226,14 @@ Public Class FormMakeDirs
                     Exit Sub
                 End If
             End If
-            Directory.CreateDirectory(Me.DataGridViewPaths.Rows(i).Cells(0).Value)
+            ' A folder that can't be made (no access, a file of that name) is reported and ends the
+            ' run; the folders made before it stay.
+            Try
+                Directory.CreateDirectory(Me.DataGridViewPaths.Rows(i).Cells(0).Value)
+            Catch ex As Exception
+                Globle.ShowMessage("", ex, False)
+                Exit Sub
+            End Try
             Me.ToolStripProgressBarMakeDirs.Value += 1
         Next
         Globle.IsCanceled = False

@@ -222,14 +222,15 @@ Public Class FormRenameFiles
 
             Me.Hide()
             ' Type 8 makes Excel return a Range, or False on cancel. The form is hidden while the
-            ' user picks cells.
+            ' user picks cells and shown again in Finally.
             retRange = Globle.ExcelApp.InputBox("検索範囲を取得するセルを選択してください.", "検索範囲の選択", selectedRange, Nothing, Nothing, Nothing, Nothing, 8)
             If retRange <> False Then
                 ComboSearchRange.Text = retRange.Address()
             End If
-            Me.Show()
         Catch ex As Exception
             Globle.ShowMessage("", ex, False)
+        Finally
+            Me.Show()
         End Try
     End Sub
 
@@ -252,9 +253,10 @@ Public Class FormRenameFiles
             If retRange <> False Then
                 ComboReplaceRange.Text = retRange.Address()
             End If
-            Me.Show()
         Catch ex As Exception
             Globle.ShowMessage("", ex, False)
+        Finally
+            Me.Show()
         End Try
     End Sub
 

@@ -63,6 +63,11 @@ Public Class MaxRange
                     MessageBox.Show(ERROR_MSG_12, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return False
                 End If
+                ' Rejects a reversed range, as GetColScope does.
+                If MinRow > MaxRow Then
+                    MessageBox.Show(ERROR_INVALID_INPUT, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Return False
+                End If
             End If
 
 
