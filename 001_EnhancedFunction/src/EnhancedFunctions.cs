@@ -469,8 +469,8 @@ public class EnhancedFunctions
               inputRange.Address);
         }
 
-        // Value2 returns a single value for one cell and an object[,] for more than one, so there
-        // are two branches below.
+        // Value2 returns a single value for one cell (null for an empty one, shown as nothing) and
+        // an object[,] for more than one, so there are two branches below.
         object xlsValue = xlsInputRange.Value2;
         object[,] xlsVals = xlsValue as object[,];
         if (xlsVals == null)
@@ -480,7 +480,7 @@ public class EnhancedFunctions
               usedRange.Address,
               inputRange.Address,
               xlsInputRange.Address,
-              xlsValue.ToString());
+              xlsValue);
         }
         else
         {   // we got an array back

@@ -118,6 +118,8 @@ public class WorksheetFunctionTests
         Assert.EndsWith("returned an array of size 2 x 2", (string)Eval("=UsedRangeCheck(A1:C3)"));
         Assert.EndsWith("Intersection was empty.", (string)Eval("=UsedRangeCheck(D9)"));
         Assert.Equal("!!! Not a sheet reference", EnhancedFunctions.UsedRangeCheck("A1"));
+        Set("C3", 5);
+        Assert.EndsWith("Intersection was $B$3 and returned the value ", (string)Eval("=UsedRangeCheck(B3)"));
     }
 
     [Fact]
@@ -131,6 +133,16 @@ public class WorksheetFunctionTests
         Assert.Equal(true, Eval("=IsConditionMatch(A2,\"IN\",\"pear;apple\")"));
         Assert.Equal(false, Eval("=IsConditionMatch(A2,\"IN\",\"pear, apple\")"));
         Assert.Equal(true, Eval("=IsConditionMatch(A2,\"!=\",\"pear\")"));
+        // Text is ordered as the value against the condition.
+        Assert.Equal(true, Eval("=IsConditionMatch(A2,\">\",\"ant\")"));
+        Assert.Equal(true, Eval("=IsConditionMatch(A2,\"<\",\"banana\")"));
+        Assert.Equal(true, Eval("=IsConditionMatch(A2,\">=\",\"ant\")"));
+        Assert.Equal(true, Eval("=IsConditionMatch(A2,\"<=\",\"banana\")"));
+        // An empty condition cell is compared as text; a list of cells is an IN list.
+        Assert.Equal(false, Eval("=IsConditionMatch(A2,\"=\",B9)"));
+        Set("C1:C2", new object[,] { { "pear" }, { "apple" } });
+        Assert.Equal(true, Eval("=IsConditionMatch(A2,\"IN\",C1:C2)"));
+        Assert.False(EnhancedUtils.IsConditionMatch("10.0", "<>", 10.0));
         // VlookupByConditions passes plain values rather than references.
         Assert.True(EnhancedUtils.IsConditionMatch(10.0, "==", 10));
         Assert.True(EnhancedUtils.IsConditionMatch("10", ">=", 5.0));

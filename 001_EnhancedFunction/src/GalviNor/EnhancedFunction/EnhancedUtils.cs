@@ -63,18 +63,19 @@ namespace GalviNor.EnhancedFunction
                 isDoubleCondValue = false;
             }
             string temp_string_object = "";
-            // Non-numeric conditions are flattened to text for LIKE and IN. An array value is
-            // joined with commas; anything that cannot be cast falls back to a plain string cast.
+            // Non-numeric conditions are flattened to text for LIKE and IN. The values of a
+            // multi-cell reference are joined with commas; anything that is not a reference falls
+            // back to its text.
             if (!isDoubleCondValue)
             {
                 try
                 {
-                    ExcelReference temp_cond_excel_reference = (ExcelReference)CondValue;
-                    var test = temp_cond_excel_reference.GetType();
+                    ExcelReference temp_cond_excel_reference = (ExcelReference)conditionRange;
+                    var test = CondValue.GetType();
                     if (test.IsArray)
                     {
                         Object[,] cond_arr_value = (Object[,])(temp_cond_excel_reference.GetValue());
-                        temp_string_object = String.Join(",", cond_arr_value);
+                        temp_string_object = String.Join(",", cond_arr_value.Cast<object>());
                     }
                     else
                     {
@@ -83,7 +84,7 @@ namespace GalviNor.EnhancedFunction
                 }
                 catch (Exception)
                 {
-                    temp_string_object = (string)CondValue;
+                    temp_string_object = CondValue.ToString();
                 }
             }
 
@@ -119,10 +120,6 @@ namespace GalviNor.EnhancedFunction
                         {
                             return true;
                         }
-                        else if (!CondValue.ToString().Equals(CurrentValue.ToString()))
-                        {
-                            return true;
-                        }
                     }
                     else if (!CondValue.ToString().Equals(CurrentValue.ToString()))
                     {
@@ -140,7 +137,7 @@ namespace GalviNor.EnhancedFunction
                             return true;
                         }
                     }
-                    else if (CondValue.ToString().CompareTo(CurrentValue.ToString()) > 0)
+                    else if (CurrentValue.ToString().CompareTo(CondValue.ToString()) > 0)
                     {
                         return true;
                     }
@@ -154,7 +151,7 @@ namespace GalviNor.EnhancedFunction
                             return true;
                         }
                     }
-                    else if (CondValue.ToString().CompareTo(CurrentValue.ToString()) < 0)
+                    else if (CurrentValue.ToString().CompareTo(CondValue.ToString()) < 0)
                     {
                         return true;
                     }
@@ -168,7 +165,7 @@ namespace GalviNor.EnhancedFunction
                             return true;
                         }
                     }
-                    else if (CondValue.ToString().CompareTo(CurrentValue.ToString()) > 0
+                    else if (CurrentValue.ToString().CompareTo(CondValue.ToString()) > 0
                         || CondValue.ToString().Equals(CurrentValue.ToString()))
                     {
                         return true;
@@ -183,7 +180,7 @@ namespace GalviNor.EnhancedFunction
                             return true;
                         }
                     }
-                    else if (CondValue.ToString().CompareTo(CurrentValue.ToString()) < 0
+                    else if (CurrentValue.ToString().CompareTo(CondValue.ToString()) < 0
                         || CondValue.ToString().Equals(CurrentValue.ToString()))
                     {
                         return true;
