@@ -23,6 +23,20 @@ Public Class AddinTests
         Assert.False(Common.IsKeyAvailable)
         Assert.Equal(1999L, Globle.MAX_PROCESS_ROWS)
         Assert.Equal(50L, Globle.MAX_PROCESS_FILES)
+
+        ' Where "16.0" is not a number of the user's culture, connecting still works.
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
+        Try
+            Using answers As New DialogAnswers()
+                Dim custom As Array = New Object() {}
+                Call New Addin().OnConnection(_app, Extensibility.ext_ConnectMode.ext_cm_Startup, Nothing, custom)
+                Assert.Empty(answers.Texts)
+            End Using
+            Assert.Equal(1048576L, Globle.ExcelMaxRows)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
     <Fact>
@@ -94,6 +108,11 @@ Public Class AddinTests
         Addin.RegisterFunction(GetType(Addin))
         Using key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(addinKey)
             Assert.Equal(3, key.GetValue("LoadBehavior"))
+        End Using
+        ' The server key keeps its default (the runtime loader) and gets the assembly's CodeBase.
+        Using key = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("CLSID\" & GetType(Addin).GUID.ToString().ToUpper() & "\InprocServer32")
+            Assert.Null(key.GetValue(""))
+            Assert.NotNull(key.GetValue("CodeBase"))
         End Using
         Addin.UnregisterFunction(GetType(Addin))
         Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey(addinKey))

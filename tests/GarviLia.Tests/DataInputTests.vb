@@ -48,6 +48,17 @@ Public Class DataInputTests
     End Sub
 
     <Fact>
+    Public Sub ThePickerOfAnEmptyNumberFieldShowsTheCalendar()
+        _sheet.Range("B3").Value = Nothing
+        Using answers As New DialogAnswers()
+            Dim form = Open("A3")
+            Dim agePicker = Field(form, "GroupBoxInputColumns").Controls.OfType(Of Button)().Single(Function(b) TypeOf b.Tag Is DataField AndAlso CType(b.Tag, DataField).Index = 1)
+            Run(form, "OnPickerClicked", agePicker)
+            Assert.True(Field(form, "MonthCalendarSelectValue").Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NewRowInsertsABlankRecordAndDeleteRowRemovesTheCurrentOne()
         Using answers As New DialogAnswers(DialogResult.Yes)
             Dim form = Open("A2")
@@ -83,6 +94,23 @@ Public Class DataInputTests
             Assert.StartsWith("Ann", labels(0))
             Assert.Equal({"Bob", "42", "Rome"}, Boxes(form))
             Assert.Empty(answers.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AMappingSheetWithATextCodeOrNoFieldNameIsTaken()
+        Dim map = _sheet.Parent.Worksheets.Add(After:=_sheet)
+        map.Name = "Map"
+        map.Range("A1:B3").Value = New Object(,) {{Constant.GRID_RangeSetting_Row, Constant.GRID_RangeSetting_Column}, {2, Nothing}, {"x", "B2"}}
+        _sheet.Activate()
+        Using answers As New DialogAnswers()
+            Dim form = Open("A2")
+            form.OptionMapping.Checked = True
+            Run(form, "ShowMappingPanel", form.OptionMapping)
+            form.ComboMappingSheetName.Text = "Map"
+            Run(form, "OnMappingSheetChanged")
+            Assert.Empty(answers.Texts)
+            Assert.Equal("Map", AddinState.Session.SheetSettings.MappingSheetName)
         End Using
     End Sub
 
@@ -142,6 +170,56 @@ Public Class DataInputTests
         End Try
     End Sub
 
+    ''' <summary>Imports a new folder's books, each given as (address, value) pairs, through a
+    ''' mapping sheet holding the rows given; the imported rows' first three columns, as text.</summary>
+    Private Function ImportRows(mapping As Object(,), ParamArray books()(,) As Object) As String()
+        Dim dir = Path.Combine(Path.GetTempPath(), "import-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Try
+            Dim other As New Application()
+            For i = 0 To books.Length - 1
+                Dim wb = other.Workbooks.Add()
+                For cell = 0 To books(i).GetLength(0) - 1
+                    wb.Worksheets(1).Range(books(i)(cell, 0)).Value = books(i)(cell, 1)
+                Next
+                wb.SaveAs(Path.Combine(dir, "book" & i & ".xlsx"))
+            Next
+            Dim map = _sheet.Parent.Worksheets.Add(After:=_sheet)
+            map.Name = "Map"
+            map.Range("A1:B1").Value = New Object(,) {{Constant.GRID_RangeSetting_Row, Constant.GRID_RangeSetting_Column}}
+            map.Range("A2").Resize(mapping.GetLength(0), 2).Value = mapping
+            _sheet.Activate()
+            Using answers As New DialogAnswers()
+                Dim form = Open("A2")
+                form.OptionDataImport.Checked = True
+                form.ComboMappingSheetName.Text = "Map"
+                form.TextImportFolder.Text = dir
+                Run(form, "ImportButton_Click")
+            End Using
+            Return Enumerable.Range(4, 4).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(_sheet.Cells(r, c).Value)))).ToArray()
+        Finally
+            Directory.Delete(dir, True)
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub ImportGivesARowToEachFilledSlotOfARowBlockWithItsSingleCells()
+        Dim rows = ImportRows(New Object(,) {{1, "B2"}, {2, "E5:G5"}},
+                              New Object(,) {{"B2", "Carl"}, {"E5", "x"}, {"G5", "z"}})
+        Assert.Equal({"Carl|x|", "Carl|z|", "||"}, rows.Take(3))
+    End Sub
+
+    ''' <summary>Two slots a record: a group left open when a book ends keeps its row, and a blank
+    ''' last slot after a full group adds no row.</summary>
+    <Fact>
+    Public Sub ImportClosesAnOpenGroupAtTheEndOfABook()
+        Dim rows = ImportRows(New Object(,) {{1, "B2"}, {2, "E5:E7-((1:))"}, {3, "E5:E7-((2:))"}},
+                              New Object(,) {{"B2", "Anna"}, {"E5", "a"}, {"E6", "b"}, {"E7", "c"}},
+                              New Object(,) {{"B2", "Bert"}, {"E5", "d"}, {"E6", "e"}})
+        Assert.Equal({"Anna|a|b", "Anna|c|", "Bert|d|e"}, rows.Take(3).OrderBy(Function(r) r, StringComparer.Ordinal))
+        Assert.Equal("||", rows(3))
+    End Sub
+
     <Fact>
     Public Sub OutputAndImportRefuseAMissingMappingSheet()
         Using answers As New DialogAnswers()
@@ -182,6 +260,36 @@ Public Class DataInputTests
         ' city, one slot each.
         Assert.Equal("Oslo", output.Range("B2").Value)
         Assert.Equal({"Ann", "Cid", Nothing}, {output.Range("B4").Value, output.Range("B5").Value, output.Range("B6").Value})
+    End Sub
+
+    ''' <summary>Cancel changes nothing; a full block goes on in a continuation page; a record with
+    ''' an empty key lists the records whose key is empty.</summary>
+    <Fact>
+    Public Sub OutputGoesOnInANewPageAndTakesAnEmptyKey()
+        _sheet.Range("A1:D7").Value = New Object(,) {{"Mark", "Name", "Age", "City"}, {"keep", "Ann", 31, "Oslo"}, {"", "Bob", 42, "Rome"}, {"", "Cid", 25, "Oslo"}, {"", "Dan", 50, "Oslo"}, {"", "Eve", 60, "Oslo"}, {"", "Fay", 70, Nothing}}
+        Dim book = _sheet.Parent
+        book.Worksheets.Add(After:=_sheet).Name = "Template"
+        Dim map = book.Worksheets.Add(After:=book.Worksheets("Template"))
+        map.Name = "Map"
+        map.Range("A1:B3").Value = New Object(,) {{Constant.GRID_RangeSetting_Row, Constant.GRID_RangeSetting_Column}, {4, "B2"}, {2, "B4:B6"}}
+        _sheet.Activate()
+        Using answers As New DialogAnswers(DialogResult.Cancel, DialogResult.Yes, DialogResult.OK, DialogResult.Yes)
+            Dim form = Open("B2")
+            form.OptionDataOutput.Checked = True
+            form.ComboMappingSheetName.Text = "Map"
+            form.ComboOutputSheetName.Text = "Template"
+            form.TextCurrentRow.Text = "2"
+            Run(form, "RunMapping_Click")
+            Assert.Equal("keep", _sheet.Range("A2").Value)
+            Run(form, "RunMapping_Click")
+            Dim pages = _app.Workbooks(2).Worksheets.Cast(Of Worksheet)().ToList()
+            Assert.Equal({"Ann", "Cid", "Dan"}, {pages(pages.Count - 2).Range("B4").Value, pages(pages.Count - 2).Range("B5").Value, pages(pages.Count - 2).Range("B6").Value})
+            Assert.Equal({"Eve", Nothing}, {pages.Last().Range("B4").Value, pages.Last().Range("B5").Value})
+            form.TextCurrentRow.Text = "7"
+            Run(form, "RunMapping_Click")
+            Assert.Equal("The data has been imported.", answers.Texts.Last())
+            Assert.Equal("Fay", _app.Workbooks(3).Worksheets.Cast(Of Worksheet)().Last().Range("B4").Value)
+        End Using
     End Sub
 
     <Fact>

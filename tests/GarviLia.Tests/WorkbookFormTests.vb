@@ -59,7 +59,35 @@ Public Class WorkbookFormTests
         Dim register = System.Windows.Forms.Application.OpenForms.OfType(Of FormRegisterEnterprise)().Single()
         register.Close()
         Assert.Equal(3, _book.Worksheets.Count)
+
+        ' A number is a name too.
+        _book.Worksheets(1).Range("C1").Value = 2024
+        _book.Worksheets(1).Activate()
+        Using form As New SheetNameSelector.SheetSelectionForm(), answers As New DialogAnswers()
+            form.SetWorkbook(_book)
+            Field(form, "TextSheetNameRange").Text = "C1"
+            Run(form, "cmdOk_Click")
+            Assert.Equal({"Has created 1 sheets."}, answers.Texts)
+        End Using
+        Assert.Equal("2024", _book.Worksheets(4).Name)
     End Sub
+
+    ''' <summary>The rename form on ranges of the active sheet: Next (and, when backAndOn, Back and
+    ''' Next again), then Rename; the messages it showed.</summary>
+    Private Function RenameSheets(searchRange As String, replaceRange As String, Optional backAndOn As Boolean = False) As List(Of String)
+        Using form As New ExcelSearchReplace.SearchReplaceForm(), answers As New DialogAnswers()
+            form.SetWorkbook(_book)
+            Field(form, "TextBoxSearchRange").Text = searchRange
+            Field(form, "TextBoxReplaceRange").Text = replaceRange
+            Run(form, "ButtonStep1Next_Click")
+            If backAndOn Then
+                Run(form, "ButtonStep2Prev_Click")
+                Run(form, "ButtonStep1Next_Click")
+            End If
+            Run(form, "ButtonStep2Next_Click")
+            Return answers.Texts
+        End Using
+    End Function
 
     <Fact>
     Public Sub RenameSheetsFollowsTheListAndRefusesBadNames()
@@ -67,41 +95,34 @@ Public Class WorkbookFormTests
         Dim list As Worksheet = _book.Worksheets(1)
         list.Range("A1:B1").Value = New Object(,) {{"Old", "New"}}
         list.Activate()
-        Using form As New ExcelSearchReplace.SearchReplaceForm(), answers As New DialogAnswers()
-            form.SetWorkbook(_book)
-            Field(form, "TextBoxSearchRange").Text = "$A$1:$A$1"
-            Field(form, "TextBoxReplaceRange").Text = "$B$1:$B$1"
-            Run(form, "ButtonStep1Next_Click")
-            Run(form, "ButtonStep2Next_Click")
-        End Using
+        RenameSheets("$A$1:$A$1", "$B$1:$B$1")
         Assert.Equal("New", _book.Worksheets(2).Name)
 
         list.Range("A1:B1").Value = New Object(,) {{"New", "a/b"}}
         list.Activate()
-        Using form As New ExcelSearchReplace.SearchReplaceForm(), answers As New DialogAnswers()
-            form.SetWorkbook(_book)
-            Field(form, "TextBoxSearchRange").Text = "A1:A1"
-            Field(form, "TextBoxReplaceRange").Text = "B1:B1"
-            Run(form, "ButtonStep1Next_Click")
-            Run(form, "ButtonStep2Next_Click")
-            Assert.StartsWith("Sheet name 'a/b'", answers.Texts.Single())
-        End Using
+        Assert.StartsWith("Sheet name 'a/b'", RenameSheets("A1:A1", "B1:B1").Single())
 
         list.Range("A1:B2").Value = New Object(,) {{"New", "Same"}, {"Sheet1", "Same"}}
         list.Activate()
-        Using form As New ExcelSearchReplace.SearchReplaceForm(), answers As New DialogAnswers()
-            form.SetWorkbook(_book)
-            Field(form, "TextBoxSearchRange").Text = "A1:A2"
-            Field(form, "TextBoxReplaceRange").Text = "B1:B2"
-            Run(form, "ButtonStep1Next_Click")
-            Run(form, "ButtonStep2Next_Click")
-            Assert.StartsWith("Sheet name Same duplicate", answers.Texts.Single())
-        End Using
+        Assert.StartsWith("Sheet name Same duplicate", RenameSheets("A1:A2", "B1:B2").Single())
         Assert.Equal("New", _book.Worksheets(2).Name)
+
+        ' Back and on again lists each pair once; a number is a name too.
+        list.Range("A1:B1").Value = New Object(,) {{"New", 2024}}
+        list.Activate()
+        RenameSheets("A1:A1", "B1:B1", backAndOn:=True)
+        Assert.Equal("2024", _book.Worksheets(2).Name)
+
+        ' A new name that another sheet has already is refused before any sheet is renamed.
+        _book.Worksheets.Add(After:=_book.Worksheets(2)).Name = "Other"
+        list.Range("A1:B2").Value = New Object(,) {{"2024", "Fresh"}, {"Other", "SHEET1"}}
+        list.Activate()
+        Assert.StartsWith("Sheet name SHEET1 already exists", RenameSheets("A1:A2", "B1:B2").Single())
+        Assert.Equal("2024", _book.Worksheets(2).Name)
     End Sub
 
     <Fact>
-    Public Sub ImportSheetsMovesTheMatchingSheetsOfAFolderIntoTheActiveBook()
+    Public Sub ImportSheetsCopiesTheMatchingSheetsOfAFolderIntoTheActiveBook()
         SaveBook("one.xlsx", "Data")
         SaveBook("two.xlsx", "Data", "Notes")
         Using form As New FormImportSheetsFromWorkbooks(), answers As New DialogAnswers()
@@ -264,7 +285,8 @@ Public Class WorkbookFormTests
             Assert.True(answers.Texts.Count > 1)
         End Using
         Assert.Equal("sheet1", _app.Workbooks(2).Worksheets(1).Name)
-        Assert.Equal("one.xlsx", _app.Workbooks(3).Name)
+        ' The book it opened is closed again after the stop.
+        Assert.Equal(2, _app.Workbooks.Count)
 
         Using form As New FormMutipleBooksToOneSheet(), answers As New DialogAnswers()
             Field(form, "TextBoxFolderPath").Text = Path.Combine(_dir, "missing")

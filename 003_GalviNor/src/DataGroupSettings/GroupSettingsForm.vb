@@ -95,6 +95,9 @@ Partial Class GroupSettingsForm
         End If
 
         If Len(Trim(TextBoxTextBoxWidth.Text)) Then
+            ' Cleared first, so a number too large for Short (skipped by Resume Next) fails the
+            ' range check instead of keeping the label width.
+            nPtr2 = 0
             If IsNumeric(TextBoxTextBoxWidth.Text) Then
                 nPtr2 = CShort(TextBoxTextBoxWidth.Text)
             Else

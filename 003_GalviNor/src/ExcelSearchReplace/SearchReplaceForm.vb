@@ -89,12 +89,14 @@ Friend Class SearchReplaceForm
 
 
             ReplaceRange = Globle.ExcelApp.Range(TextBoxReplaceRange.Text)
-            ' Hiding the grid while it fills avoids a repaint for each added row.
+            ' Hiding the grid while it fills avoids a repaint for each added row. It is filled
+            ' anew each time, so coming back to this step lists each pair once.
             Me.DataGridViewSearchReplaceList.Visible = False
+            Me.DataGridViewSearchReplaceList.Rows.Clear()
             For i = 1 To SearchRange.Rows.Count
                 ' A pair with either cell empty is skipped, so the grid can hold fewer rows than
-                ' the ranges.
-                If SearchRange.Cells(i, 1).value <> "" And ReplaceRange.Cells(i, 1).value <> "" Then
+                ' the ranges. Cells are compared as text, so numbers and dates are names too.
+                If CStr(SearchRange.Cells(i, 1).value) <> "" And CStr(ReplaceRange.Cells(i, 1).value) <> "" Then
                     Me.DataGridViewSearchReplaceList.Rows.Add(New Object() {SearchRange.Cells(i, 1).value, ReplaceRange.Cells(i, 1).value})
                 End If
             Next
@@ -246,10 +248,18 @@ Friend Class SearchReplaceForm
 
                     Exit Sub
                 End If
-                ' Only the new names are compared with each other, and each row is skipped against
-                ' itself.
+                ' A new name must not be another sheet's name already, and the new names must differ
+                ' from each other; Excel compares sheet names without case.
+                For Each existingSheet In targetWorkbook.Worksheets
+                    If StrComp(existingSheet.Name, sheetName, CompareMethod.Text) = 0 And StrComp(existingSheet.Name, sheetOldName, CompareMethod.Text) <> 0 Then
+                        MessageBox.Show(Me, "Sheet name " + sheetName + " already exists." + Chr(13) + _
+                                     "Worksheet names must be unique.", g_ProductTitle, _
+                                     MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Exit Sub
+                    End If
+                Next
                 For i = 0 To Me.DataGridViewSearchReplaceList.Rows.Count - 1
-                    If i <> itmX And sheetName = Me.DataGridViewSearchReplaceList.Rows.Item(i).Cells(1).Value Then
+                    If i <> itmX And StrComp(sheetName, Me.DataGridViewSearchReplaceList.Rows.Item(i).Cells(1).Value, CompareMethod.Text) = 0 Then
                         MessageBox.Show(Me, "Sheet name " + sheetName + " duplicate in other range name." + Chr(13) + _
                                      "Worksheet names must be unique.", g_ProductTitle, _
                                      MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -174,12 +174,14 @@ Namespace ExcelSheetConsolidation
                                 Catch ex As Exception
                                     ' Running out of memory ends the whole run. Only an
                                     ' OutOfMemoryException wrapped as the inner exception is
-                                    ' recognised.
+                                    ' recognised. Any other error is reported by the outer Catch
+                                    ' and ends the run too.
                                     If TypeOf ex.InnerException Is OutOfMemoryException Then
                                         Globle.IsCanceled = True
                                         MsgBox(StringTable.GetString(42142), MsgBoxStyle.Critical, StringTable.GetString(4106))
                                         Return
                                     End If
+                                    Throw
                                 Finally
                                     CallByName(destinationCell, StringTable.GetString(42266), CallType.Method)
                                     destinationCell = Nothing
@@ -471,14 +473,18 @@ Namespace ExcelSheetConsolidation
                             blockCount = CLng(Math.Ceiling(totalRows / blockSize) - 1)
                             If blockCount > 0 Then
                                 For blockIndex = 0 To blockCount
+                                    ' Blocks start at dataStartRow of the source; headerLastRow is
+                                    ' the target's and counts the label row too.
                                     If blockIndex = blockCount Then
-                                        blockStart = blockIndex * blockSize + headerLastRow + 1
+                                        blockStart = blockIndex * blockSize + dataStartRow
                                         blockEnd = usedLastRow
                                     Else
-                                        blockStart = blockIndex * blockSize + headerLastRow + 1
+                                        blockStart = blockIndex * blockSize + dataStartRow
                                         blockEnd = blockStart + blockSize - 1
                                     End If
-                                    If addSourceInfo Then
+                                    ' One label above the sheet's first block; later blocks follow
+                                    ' the previous one with no row between.
+                                    If addSourceInfo AndAlso blockIndex = 0 Then
                                         CallByName(CallByName(targetSheet, StringTable.GetString(3740), CallType.Get, nextRow - 1, 1), StringTable.GetString(9292), CallType.Let, workbookPath)
                                         CallByName(CallByName(targetSheet, StringTable.GetString(3740), CallType.Get, nextRow - 1, 2), StringTable.GetString(9292), CallType.Let, sheetName)
                                     End If

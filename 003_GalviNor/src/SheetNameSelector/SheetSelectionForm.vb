@@ -40,15 +40,16 @@ Friend Class SheetSelectionForm
                 Return
             End If
             For Each CellRange As Object In oSelectResult
-                If CellRange.Value <> "" Then
+                ' Compared as text, so a number is a sheet name too.
+                If CStr(CellRange.Value) <> "" Then
                     If ComboTemplateSheetName.Text = "" Then
-                        ' The new sheet goes after the last worksheet, so it takes the last
-                        ' worksheet index and is named through it.
+                        ' The new sheet goes after the last worksheet, so it is the last worksheet
+                        ' and is named through the worksheet list (chart sheets aside).
                         OneWorkBook.Worksheets.Add(Nothing, OneWorkBook.Worksheets(OneWorkBook.Worksheets.Count))
-                        OneWorkBook.Sheets(OneWorkBook.Worksheets.Count).Name = CellRange.Value
+                        OneWorkBook.Worksheets(OneWorkBook.Worksheets.Count).Name = CellRange.Value
                     Else
                         OneWorkBook.Worksheets(ComboTemplateSheetName.Text).Copy(Nothing, After:=OneWorkBook.Worksheets(OneWorkBook.Worksheets.Count))
-                        OneWorkBook.Sheets(OneWorkBook.Worksheets.Count).Name = CellRange.Value
+                        OneWorkBook.Worksheets(OneWorkBook.Worksheets.Count).Name = CellRange.Value
                     End If
                     ToolStripProgressBarProcessing.Value = ToolStripProgressBarProcessing.Value + 1
                     ToNumber = ToNumber + 1

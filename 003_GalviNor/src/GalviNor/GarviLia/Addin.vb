@@ -60,7 +60,7 @@ Public Class Addin
             End If
 
             '  get max excel capability
-            Globle.ExcelMaxRows = CType(Globle.ExcelApp.Version, Long)
+            Globle.ExcelMaxRows = CLng(Val(Globle.ExcelApp.Version))
             ' Both branches set the grid size Excel supports. Version 12 and later get 1048576
             ' rows by 16384 columns and the xlsx extension. Anything lower gets 65536 rows by 256
             ' columns and xls. For example, "14.0" gives 1048576 x 16384, and "11.0" gives 65536 x
@@ -225,8 +225,9 @@ Public Class Addin
             Dim assembly As System.Reflection.Assembly = System.Reflection.Assembly.GetAssembly(GetType(Addin))
 
             key = Registry.ClassesRoot.CreateSubKey(COM & type.GUID.ToString.ToUpper & PSA)
-            ' The default value of InprocServer32 is set to the assembly's CodeBase.
-            key.SetValue("", assembly.CodeBase)
+            ' CodeBase tells COM where to load the assembly from; the default value stays the
+            ' runtime loader that regasm writes.
+            key.SetValue("CodeBase", assembly.CodeBase)
             key.Close()
 
             key = Registry.ClassesRoot.CreateSubKey(COM & type.GUID.ToString.ToUpper & "\ProgId")

@@ -75,7 +75,7 @@ Namespace GalviNor.GarviLia
                             checkResult = True
                             For n = 1 To UBound(Session.CellTargets)
                                 target = Session.CellTargets(n)
-                                If Not _workbook.Worksheets(Session.SheetSettings.SheetIndex).Cells(startRow, target.intInColumn).Value.Equals(_workbook.Worksheets(Session.SheetSettings.SheetIndex).Cells(k, target.intInColumn).Value) Then
+                                If Not Object.Equals(_workbook.Worksheets(Session.SheetSettings.SheetIndex).Cells(startRow, target.intInColumn).Value, _workbook.Worksheets(Session.SheetSettings.SheetIndex).Cells(k, target.intInColumn).Value) Then
                                     checkResult = False
                                     Exit For
                                 End If
@@ -147,8 +147,8 @@ Namespace GalviNor.GarviLia
                                 _workbook.Sheets(Session.SheetSettings.SheetIndex).Cells(k, 1).Value = StringTable.GetString(4264)
                                 copiedCount = copiedCount + 1
 
-                                If (UBound(Session.ColumnBlocks) >= 1 And Session.GetPageSize() > 0) AndAlso (copiedCount Mod Session.GetPageSize() = 0 And copiedCount < Session.GetPageSize()) Then
-                                    ' The filled sheet is copied as a continuation page. Its block
+                                If (UBound(Session.ColumnBlocks) >= 1 And Session.GetPageSize() > 0) AndAlso (copiedCount Mod Session.GetPageSize() = 0) Then
+                                    ' Each full page is copied as a continuation page. Its block
                                     ' cells and slot markers are then cleared, so later matches
                                     ' start again at the first slot. Target cells are kept.
                                     newSheet.Copy(After:=wbOut.Sheets(wbOut.Sheets.Count))

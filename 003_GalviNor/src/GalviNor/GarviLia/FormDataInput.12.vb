@@ -45,8 +45,8 @@ Partial Public Class FormDataInput
                     MonthCalendarSelectValue.Tag = nIndex
                     If IsDate(_valueBoxes(nIndex).Text) Then
                         MonthCalendarSelectValue.SelectionStart = CDate(_valueBoxes(nIndex).Text)
-                        MonthCalendarSelectValue.Visible = True
                     End If
+                    MonthCalendarSelectValue.Visible = True
                     Exit Sub
                 End If
                 Dim oDialog As TextInputForm = New TextInputForm()

@@ -84,8 +84,8 @@ Partial Public Class FormDataInput
                 ' name. Subtracting FieldOffset gives the value box index: with FieldOffset 1, a 3
                 ' in column A fills box 2.
                 For fieldIndex As Integer = 2 To AddinState.Session.SheetSettings.Columns.Count + 2
-                    If Pool.Cells(fieldIndex, 1).Value IsNot Nothing AndAlso (Pool.Cells(fieldIndex, 1).Value.ToString() <> "" And _
-                        IsNumeric(Pool.Cells(fieldIndex, 1).Value) And _
+                    If Pool.Cells(fieldIndex, 1).Value IsNot Nothing AndAlso (Pool.Cells(fieldIndex, 1).Value.ToString() <> "" AndAlso _
+                        IsNumeric(Pool.Cells(fieldIndex, 1).Value) AndAlso _
                         Pool.Cells(fieldIndex, 1).Value - AddinState.Session.SheetSettings.StartColumn < AddinState.Session.SheetSettings.Columns.Count) Then
                         _valueBoxes(CInt(Pool.Cells(fieldIndex, 1).Value - AddinState.Session.SheetSettings.StartColumn)).Text = CStr(Pool.Cells(fieldIndex, 2).Value)
                     End If

@@ -170,9 +170,9 @@ Partial Public Class FormDataInput
                         ' offset 1 and code 3 fill box 2. Results not below Columns.Count are
                         ' skipped.
                         If Not z.Cells(i, 1).Value Is Nothing AndAlso z.Cells(i, 1).Text <> "" _
-                            And IsNumeric(z.Cells(i, 1).Text) _
-                            And z.Cells(i, 1).Value - AddinState.Session.SheetSettings.StartColumn < AddinState.Session.SheetSettings.Columns.Count Then
-                            _valueBoxes(CInt(z.Cells(i, 1).Value - AddinState.Session.SheetSettings.StartColumn)).Text = z.Cells(i, 2).Value.ToString()
+                            AndAlso IsNumeric(z.Cells(i, 1).Text) _
+                            AndAlso z.Cells(i, 1).Value - AddinState.Session.SheetSettings.StartColumn < AddinState.Session.SheetSettings.Columns.Count Then
+                            _valueBoxes(CInt(z.Cells(i, 1).Value - AddinState.Session.SheetSettings.StartColumn)).Text = CStr(z.Cells(i, 2).Value)
                         End If
                     Next
                 End If

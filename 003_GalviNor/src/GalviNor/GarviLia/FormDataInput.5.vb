@@ -24,6 +24,7 @@ Partial Public Class FormDataInput
                 ApplyCurrentRow(TextCurrentRow, New System.EventArgs())
             End If
         Catch ex As Exception
+            _workbook.Application.ScreenUpdating = True
             Globle.ShowMessage("", ex, False)
         End Try
     End Sub

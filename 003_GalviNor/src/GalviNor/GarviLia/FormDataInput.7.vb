@@ -101,9 +101,10 @@ Partial Public Class FormDataInput
                             End If
                         Next
                         ' At this point rowEmpty reflects only the last position of the block. If
-                        ' that position was empty, a row with the fixed cells and source names is
-                        ' still written and counted toward the group.
-                        If rowEmpty = True Then
+                        ' that position was empty while a group is open, the open row gets the
+                        ' fixed cells and source names and the position counts toward the group; no
+                        ' new row is started.
+                        If rowEmpty = True AndAlso groupCount > 0 Then
                             For item = 1 To UBound(AddinState.Session.CellTargets)
                                 Dim target = AddinState.Session.CellTargets(item)
                                 If sheet.Range(target.strOutColumn).Value Is Nothing = False Then
@@ -147,23 +148,13 @@ Partial Public Class FormDataInput
                                     End If
                                 End If
                             Next
-                            If rowEmpty = False Then
-                                If omitSource = False Then
-                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 1).Value = sheet.Parent.Name
-                                    _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, AddinState.Session.InputDataColumnCount + 2).Value = sheet.Name
-                                End If
-                                groupCount += 1
-                                If (groupCount = block.RecordCount) Or (block.RecordCount = 0) Then
-                                    row += 1
-                                    groupCount = 0
-                                End If
-                            End If
+                            ' As for rows: fixed cells go only to a row that received block data,
+                            ' before the group may move on to the next row.
                             For item = 1 To UBound(AddinState.Session.CellTargets)
                                 Dim target = AddinState.Session.CellTargets(item)
-                                If sheet.Range(target.strOutColumn).Value Is Nothing = False Then
+                                If rowEmpty = False AndAlso sheet.Range(target.strOutColumn).Value Is Nothing = False Then
                                     If sheet.Range(target.strOutColumn).Value.ToString <> "" Then
                                         _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(row, target.intInColumn).Value = sheet.Range(target.strOutColumn).Value
-                                        If rowEmpty = True Then rowEmpty = False
                                     End If
                                 End If
                             Next
@@ -182,6 +173,9 @@ Partial Public Class FormDataInput
                     End If
 
                 Next
+                ' A group still open when the sheet ends keeps its row, so the next sheet starts
+                ' on a row of its own.
+                If groupCount > 0 Then row += 1
             End If
 
         End If

@@ -181,6 +181,9 @@ Namespace GalviNor.GarviLia
                 ' 1 gives the row after it. On a sheet with no values, Find returns Nothing, so
                 ' .Row throws and the outer Catch reports the error.
                 data_max_row = _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells.Find(resources.getResString("common.find.anyValue"), _workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(1, 1), XlFindLookIn.xlValues, XlLookAt.xlPart, XlSearchOrder.xlByRows, XlSearchDirection.xlPrevious).Row + 1
+                err_row = MessageBox.Show(Me, resources.getResString("FormDataInput.Msg.InputDatatoCurrentSheet.Read"), resources.getResString("common.word.question"), MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+                ' Cancel leaves the sheet as it was.
+                If err_row = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
                 I = CInt(AddinState.Session.SheetSettings.StartRow + 1)
                 ' This blanks column 1 from the row after StartRow. It stops after the last used
                 ' row, or earlier if IsRowEnd reports an end row.
@@ -189,7 +192,6 @@ Namespace GalviNor.GarviLia
                     I += 1
                 Loop
 
-                err_row = MessageBox.Show(Me, resources.getResString("FormDataInput.Msg.InputDatatoCurrentSheet.Read"), resources.getResString("common.word.question"), MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 ToolStripStatusLabelInout.Text = resources.getResString("FormDataInput.Status.InputData")
 
                 ' Yes imports starting from the row typed in TextCurrentRow, and No uses the

@@ -9,12 +9,13 @@ Partial Class FormImportSheetsFromWorkbooks
 		InitializeComponent()
 	End Sub
 	'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
-	<System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Sub Dispose(ByVal Disposing As Boolean)
+	<System.Diagnostics.DebuggerNonUserCode()> Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
 		If Disposing Then
 			If Not components Is Nothing Then
 				components.Dispose()
 			End If
 		End If
+		MyBase.Dispose(Disposing)
 	End Sub
 	'Windows フォーム デザイナで必要です。
 	Private components As System.ComponentModel.IContainer

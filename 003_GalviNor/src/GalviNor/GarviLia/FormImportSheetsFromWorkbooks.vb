@@ -108,9 +108,9 @@ Public Class FormImportSheetsFromWorkbooks
                             ' where they are.
                             If SourceBook.Name.Equals(ActiveBookName) = False Then
                                 SourceBook.Activate() '操作対象をアクティブに
-                                ' Each sheet goes after the current last worksheet, so imported
-                                ' sheets keep their source order.
-                                SourceBook.Sheets(TragetSheet.Name).Move(After:=TargetBook.Sheets(TargetBook.Worksheets.Count))
+                                ' Each sheet is copied after the current last worksheet, so imported
+                                ' sheets keep their source order and the source book keeps its own.
+                                SourceBook.Sheets(TragetSheet.Name).Copy(After:=TargetBook.Sheets(TargetBook.Worksheets.Count))
                             End If
                         End If
                     Next

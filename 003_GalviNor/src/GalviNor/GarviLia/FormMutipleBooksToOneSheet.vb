@@ -151,15 +151,18 @@ Public Class FormMutipleBooksToOneSheet
                     End If
 
                     If wb Is Nothing Or newWb Is Nothing Then Exit For
-                    ExcelSheetConsolidation.SheetConsolidator.CopyMatchingSheets(wb, newTargetSheet, RadioButtonCopyFormulas.Checked, processStartrow, IIf(TextBoxSheetName.Text.Trim = "", "*", TextBoxSheetName.Text.Trim), isFirstFile, CheckOutputOriginalNames.Checked)
-
-                    ' Only workbooks this loop opened are closed, and changes are never saved.
-                    ' Workbooks that were already open stay as the user had them.
-                    If isAlreadyOpen = False Then
-                        'close this targetBook
-                        wb.Close(SaveChanges:=False)
-                        wb = Nothing
-                    End If
+                    Try
+                        ExcelSheetConsolidation.SheetConsolidator.CopyMatchingSheets(wb, newTargetSheet, RadioButtonCopyFormulas.Checked, processStartrow, IIf(TextBoxSheetName.Text.Trim = "", "*", TextBoxSheetName.Text.Trim), isFirstFile, CheckOutputOriginalNames.Checked)
+                    Finally
+                        ' Only workbooks this loop opened are closed, also after an error, and
+                        ' changes are never saved. Workbooks that were already open stay as the
+                        ' user had them.
+                        If isAlreadyOpen = False Then
+                            'close this targetBook
+                            wb.Close(SaveChanges:=False)
+                            wb = Nothing
+                        End If
+                    End Try
                 End If
                 ToolStripProgressBarProcessing.Value = ToolStripProgressBarProcessing.Value + 1
                 ' The loop runs on the UI thread. DoEvents lets the Stop link set

@@ -108,18 +108,17 @@ Public Class XlsUtil
         Dim lastRow As Long = ws.Rows(ws.Rows.Count).Row '获取最后一行索引
         ' 右
         rngLeft = ws.Range(ws.Cells(cel.Row, cel.Column), ws.Cells(cel.Row, lastCol))
-        ' 下
+        ' 下: the whole rows below cel
         If cel.Row < lastRow Then
-            rngDown = ws.Range(ws.Cells(cel.Row, 1), ws.Cells(lastRow, lastCol))
+            rngDown = ws.Range(ws.Cells(cel.Row + 1, 1), ws.Cells(lastRow, lastCol))
         Else
             rngDown = Nothing
         End If
         If rngDown Is Nothing Then
             rngSelected = rngLeft
         Else
-            ' Range of two ranges spans the rectangle covering both, here from column 1 of cel's
-            ' row to the sheet's last cell.
-            rngSelected = Globle.ExcelApp.Range(rngLeft, rngDown)
+            ' Union keeps the two parts, so no cell left of cel on its row is included.
+            rngSelected = Globle.ExcelApp.Union(rngLeft, rngDown)
         End If
 
 
@@ -134,8 +133,9 @@ Public Class XlsUtil
         Dim cel As Excel.Range
         Dim num As Long
         For Each cel In r.Cells
-            ' Text holding a number such as "12" passes IsNumeric and is not counted.
-            If Not IsNumeric(cel.Value) Then
+            ' Text holding a number such as "12" passes IsNumeric and is not counted; nor are
+            ' empty cells.
+            If cel.Value IsNot Nothing AndAlso Not IsNumeric(cel.Value) Then
                 num = num + 1
             End If
 
