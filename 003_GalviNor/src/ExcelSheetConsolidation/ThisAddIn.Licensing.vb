@@ -464,7 +464,9 @@ Namespace ExcelSheetConsolidation
                             nextRow = dataStartRow + 1
                             targetSheet = CallByName(CallByName(CallByName(targetSheet, StringTable.GetString(42126), CallType.Get), StringTable.GetString(10716), CallType.Get), StringTable.GetString(42552), CallType.Get)
                         End If
-                        If usedLastRow > headerLastRow Then
+                        ' Rows from dataStartRow on are data (headerLastRow also counts the target's
+                        ' label row).
+                        If usedLastRow >= dataStartRow Then
                             totalRows = usedLastRow - dataStartRow + 1
                             blockSize = 10000
                             ' Uses the same block split as ConsolidateWorkbook. For example, 25000
