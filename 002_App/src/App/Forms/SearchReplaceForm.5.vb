@@ -200,86 +200,84 @@ Partial Friend Class SearchReplaceForm
                 obj = System.Array.CreateInstance(GetType(Object), {1, 1}, {1, 1})
                 obj(1, 1) = r.Value
             End If
-            If TypeOf (obj) Is System.Array Then
-                For kJ As Long = 1 To r.Rows.Count
-                    ' kJ and kH index the array, while kI and kG are sheet coordinates. For a
-                    ' range starting at row 5, kJ = 1 gives kI = 5.
-                    kI = kJ + r.Row - 1
+            For kJ As Long = 1 To r.Rows.Count
+                ' kJ and kH index the array, while kI and kG are sheet coordinates. For a
+                ' range starting at row 5, kJ = 1 gives kI = 5.
+                kI = kJ + r.Row - 1
 
-                    For kH As Long = 1 To r.Columns.Count
-                        kG = kH + r.Column - 1
+                For kH As Long = 1 To r.Columns.Count
+                    kG = kH + r.Column - 1
 
-                        System.Windows.Forms.Application.DoEvents()
-                        ToolStripStatusLabelSearch.Text = String.Format( _
-                            StringResource.UI_StatusMsgSearching1, _
-                            o.Name, _
-                            kI, _
-                            v, _
-                            kG, _
-                            o.Parent.Name _
-                            )
+                    System.Windows.Forms.Application.DoEvents()
+                    ToolStripStatusLabelSearch.Text = String.Format( _
+                        StringResource.UI_StatusMsgSearching1, _
+                        o.Name, _
+                        kI, _
+                        v, _
+                        kG, _
+                        o.Parent.Name _
+                        )
 
-                        If Globle.IsCanceled Then
-                            Return
-                        End If
+                    If Globle.IsCanceled Then
+                        Return
+                    End If
 
-                        If ckbSearchCells.Checked = True Then
-                            'セルの値
-                            If obj(kJ, kH) Is Nothing = False And _
-                                IsError(obj(kJ, kH)) = False AndAlso _
-                                obj(kJ, kH).ToString() <> "" AndAlso ag.IsMatch(CStr(obj(kJ, kH))) Then
-                                Dim ws As Worksheet = o
-                                ' Regex hits report JoinMatches output instead of the raw cell
-                                ' value.
-                                AddResult(o, kI, kG, CStr(JoinMatches(ag, v, obj(kJ, kH))), af, ae, _
-                                            StringResource.UI_HitKindCells, _
-                                            "")
-                                If RadioButtonReplace.Checked Then
-                                    ' Regex.Replace replaces every match in the cell, not only the
-                                    ' first.
-                                    ws.Cells(kI, kG).Value = ag.Replace(CStr(obj(kJ, kH)), ae)
-                                End If
-
-                                ApplyOutputFormat(ws.Cells(kI, kG))
-                            End If
-                        End If
-
-                        If ckbSearchComment.Checked Then
-                            'コメント
+                    If ckbSearchCells.Checked = True Then
+                        'セルの値
+                        If obj(kJ, kH) Is Nothing = False And _
+                            IsError(obj(kJ, kH)) = False AndAlso _
+                            obj(kJ, kH).ToString() <> "" AndAlso ag.IsMatch(CStr(obj(kJ, kH))) Then
                             Dim ws As Worksheet = o
-                            If ws.Cells(kI, kG).Comment Is Nothing = False AndAlso _
-                                ag.IsMatch(ws.Cells(kI, kG).Comment.Text()) Then
-                                AddResult(o, kI, kG, CStr(JoinMatches(ag, v, ws.Cells(kI, kG).Comment.Text())), af, ae, _
-                                            StringResource.UI_HitKindComment, _
-                                            "")
-                                If RadioButtonReplace.Checked Then
-                                    ws.Cells(kI, kG).Comment.Text(ag.Replace(ws.Cells(kI, kG).Comment.Text(), ae))
-                                End If
-                                ApplyOutputFormat(ws.Cells(kI, kG))
+                            ' Regex hits report JoinMatches output instead of the raw cell
+                            ' value.
+                            AddResult(o, kI, kG, CStr(JoinMatches(ag, v, obj(kJ, kH))), af, ae, _
+                                        StringResource.UI_HitKindCells, _
+                                        "")
+                            If RadioButtonReplace.Checked Then
+                                ' Regex.Replace replaces every match in the cell, not only the
+                                ' first.
+                                ws.Cells(kI, kG).Value = ag.Replace(CStr(obj(kJ, kH)), ae)
                             End If
-                        End If
 
-                        If ckbSearchFormula.Checked Then
-                            '数式
-                            Dim ws As Worksheet = o
-                            ' HasFormula comes first, so constant cells are never tested as
-                            ' formulas.
-                            If ws.Cells(kI, kG).HasFormula AndAlso _
-                                CallByName(ws.Cells(kI, kG).Formula, StringResources.ResourceStrings.kUJ7d0kKSD(21070), CallType.Get, StringResources.ResourceStrings.kUJ7d0kKSD(21088)) = 0 AndAlso _
-                                (ws.Cells(kI, kG).Formula <> "" And _
-                                ag.IsMatch(CStr(ws.Cells(kI, kG).Formula))) Then
-                                AddResult(o, kI, kG, CStr(ws.Cells(kI, kG).Formula), af, ae, _
-                                            StringResource.UI_HitKindFormula, _
-                                            "")
-                                If RadioButtonReplace.Checked Then
-                                    SetFormula(ws.Cells(kI, kG), ag.Replace(CStr(ws.Cells(kI, kG).Formula), ae))
-                                End If
-                                ApplyOutputFormat(ws.Cells(kI, kG))
-                            End If
+                            ApplyOutputFormat(ws.Cells(kI, kG))
                         End If
-                    Next kH
-                Next kJ
-            End If
+                    End If
+
+                    If ckbSearchComment.Checked Then
+                        'コメント
+                        Dim ws As Worksheet = o
+                        If ws.Cells(kI, kG).Comment Is Nothing = False AndAlso _
+                            ag.IsMatch(ws.Cells(kI, kG).Comment.Text()) Then
+                            AddResult(o, kI, kG, CStr(JoinMatches(ag, v, ws.Cells(kI, kG).Comment.Text())), af, ae, _
+                                        StringResource.UI_HitKindComment, _
+                                        "")
+                            If RadioButtonReplace.Checked Then
+                                ws.Cells(kI, kG).Comment.Text(ag.Replace(ws.Cells(kI, kG).Comment.Text(), ae))
+                            End If
+                            ApplyOutputFormat(ws.Cells(kI, kG))
+                        End If
+                    End If
+
+                    If ckbSearchFormula.Checked Then
+                        '数式
+                        Dim ws As Worksheet = o
+                        ' HasFormula comes first, so constant cells are never tested as
+                        ' formulas.
+                        If ws.Cells(kI, kG).HasFormula AndAlso _
+                            CallByName(ws.Cells(kI, kG).Formula, StringResources.ResourceStrings.kUJ7d0kKSD(21070), CallType.Get, StringResources.ResourceStrings.kUJ7d0kKSD(21088)) = 0 AndAlso _
+                            (ws.Cells(kI, kG).Formula <> "" And _
+                            ag.IsMatch(CStr(ws.Cells(kI, kG).Formula))) Then
+                            AddResult(o, kI, kG, CStr(ws.Cells(kI, kG).Formula), af, ae, _
+                                        StringResource.UI_HitKindFormula, _
+                                        "")
+                            If RadioButtonReplace.Checked Then
+                                SetFormula(ws.Cells(kI, kG), ag.Replace(CStr(ws.Cells(kI, kG).Formula), ae))
+                            End If
+                            ApplyOutputFormat(ws.Cells(kI, kG))
+                        End If
+                    End If
+                Next kH
+            Next kJ
         End If
     End Sub
 
