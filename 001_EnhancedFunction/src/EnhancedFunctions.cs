@@ -44,7 +44,7 @@ public class EnhancedFunctions
             var rg = new Regex(RegexPattern, ops);
             // An invalid pattern throws here, and the catch turns that into "ERROR:N/A" instead of
             // letting Excel show #VALUE!.
-            MatchCollection Matches = Regex.Matches(InputString, RegexPattern, ops);
+            MatchCollection Matches = rg.Matches(InputString);
             foreach (Match match in Matches)
             {
                 // The separator goes only between matches, never before the first one. For
@@ -81,7 +81,6 @@ public class EnhancedFunctions
         //Check Regex
         try
         {
-            string sRet = "";
             RegexOptions ops = RegexOptions.None;
             // Same option rules as RegexMatch: an empty argument switches the option on.
             if (IgnoreCase.ToUpper().Equals("TRUE") || IgnoreCase.Equals("1") || IgnoreCase.ToUpper().Equals("YES") || IgnoreCase.ToUpper().Equals("Y") || IgnoreCase.Equals(""))
@@ -95,8 +94,7 @@ public class EnhancedFunctions
             var rg = new Regex(RegexPattern, ops);
             // ReplaceString follows .NET substitution syntax, so $1 or ${name} refer to groups in
             // the pattern.
-            sRet = rg.Replace(InputString, ReplaceString);
-            return sRet;
+            return rg.Replace(InputString, ReplaceString);
         }
         catch (Exception ex)
         {
@@ -364,7 +362,7 @@ public class EnhancedFunctions
                 }
 
 
-                //Set No Checl Condition to True, Passed
+                //Set No Check Condition to True, Passed
                 if (noCheckCondition2)
                 {
                     // A switched-off condition is forced to true so that it does not block the AND

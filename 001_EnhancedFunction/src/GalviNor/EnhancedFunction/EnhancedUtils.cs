@@ -62,7 +62,7 @@ namespace GalviNor.EnhancedFunction
             {
                 isDoubleCondValue = false;
             }
-            string temp_string_object = "";
+            string cond_string_value = "";
             // Non-numeric conditions are flattened to text for LIKE and IN. The values of a
             // multi-cell reference are joined with commas; anything that is not a reference falls
             // back to its text.
@@ -71,20 +71,19 @@ namespace GalviNor.EnhancedFunction
                 try
                 {
                     ExcelReference temp_cond_excel_reference = (ExcelReference)conditionRange;
-                    var test = CondValue.GetType();
-                    if (test.IsArray)
+                    if (CondValue.GetType().IsArray)
                     {
                         Object[,] cond_arr_value = (Object[,])(temp_cond_excel_reference.GetValue());
-                        temp_string_object = String.Join(",", cond_arr_value.Cast<object>());
+                        cond_string_value = String.Join(",", cond_arr_value.Cast<object>());
                     }
                     else
                     {
-                        temp_string_object = CondValue.ToString();
+                        cond_string_value = CondValue.ToString();
                     }
                 }
                 catch (Exception)
                 {
-                    temp_string_object = CondValue.ToString();
+                    cond_string_value = CondValue.ToString();
                 }
             }
 
@@ -191,7 +190,7 @@ namespace GalviNor.EnhancedFunction
                     // give false.
                     if (!isDoubleCurrentValue || !isDoubleCondValue)
                     {
-                        if (IsStringLike(CurrentValue.ToString(), temp_string_object))
+                        if (IsStringLike(CurrentValue.ToString(), cond_string_value))
                         {
                             return true;
                         };
@@ -201,7 +200,7 @@ namespace GalviNor.EnhancedFunction
                     string[] valuestring;
                     // List items are split on commas or semicolons and matched exactly, with no
                     // trimming. Example: "a, b" gives "a" and " b", so "b" is not found.
-                    valuestring = temp_string_object.Split(new Char[] { ',', ';' });
+                    valuestring = cond_string_value.Split(new Char[] { ',', ';' });
                     if (valuestring.Contains(CurrentValue.ToString()))
                     {
                         return true;
