@@ -317,7 +317,7 @@ Public Class FileToolTests
             Assert.False(scope.GetRowScope("5-"))
             Assert.False(scope.GetRowScope("x"))
             Assert.False(scope.GetColScope("D-B"))
-            Assert.Equal({ERROR_MSG_12, ERROR_INVALID_INPUT, ERROR_INVALID_INPUT}, answers.Texts)
+            Assert.Equal({ERROR_INVALID_ROWS, ERROR_INVALID_INPUT, ERROR_INVALID_INPUT}, answers.Texts)
         End Using
     End Sub
 End Class

@@ -5,7 +5,7 @@ Namespace GalviNor.GrepAddin
 Public Module GrepConstants
     Public Const AppTitle As String = "GalviNor.GrepAddin"
     Public Const ERROR_INVALID_INPUT As String = "The input is not valid."
-    Public Const ERROR_MSG_12 As String = "Enter a row number, or two joined by '-', such as 3-10."
-    Public Const ERROR_MSG_13 As String = "The columns could not be read: "
+    Public Const ERROR_INVALID_ROWS As String = "Enter a row number, or two joined by '-', such as 3-10."
+    Public Const ERROR_INVALID_COLUMNS As String = "The columns could not be read: "
 End Module
 End Namespace

@@ -34,33 +34,33 @@ Public Class MaxRange
                 Return False
             End If
 
-            Dim hoge As String() = rowString.Split(New [Char]() {"-"})
+            Dim parts As String() = rowString.Split(New [Char]() {"-"})
             Dim tmp As Long
-            If hoge.Length = 1 Then
+            If parts.Length = 1 Then
                 ' TryParse also fails on digits too large for Long, which shows the same message.
-                If Long.TryParse(hoge(0), tmp) Then
+                If Long.TryParse(parts(0), tmp) Then
 
                     MinRow = tmp
                     MaxRow = tmp
                     Return True
                 Else
-                    MessageBox.Show(ERROR_MSG_12, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(ERROR_INVALID_ROWS, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return False
                 End If
             Else
-                If Long.TryParse(hoge(0), tmp) Then
+                If Long.TryParse(parts(0), tmp) Then
 
                     MinRow = tmp
                 Else
-                    MessageBox.Show(ERROR_MSG_12, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(ERROR_INVALID_ROWS, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return False
                 End If
 
-                If Long.TryParse(hoge(1), tmp) Then
+                If Long.TryParse(parts(1), tmp) Then
 
                     MaxRow = tmp
                 Else
-                    MessageBox.Show(ERROR_MSG_12, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(ERROR_INVALID_ROWS, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return False
                 End If
                 ' Rejects a reversed range, as GetColScope does.
@@ -73,7 +73,7 @@ Public Class MaxRange
 
             Return True
         Catch
-            MessageBox.Show(ERROR_MSG_12, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ERROR_INVALID_ROWS, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
     End Function
@@ -96,22 +96,21 @@ Public Class MaxRange
                 Return False
             End If
 
-            Dim mixColList As New List(Of Integer)()
-            mixColList = GalviNor.Helper.ColumnNumberConverter.ConvertStringToColumnArrayList(colString)
+            Dim columnList As List(Of Integer) = GalviNor.Helper.ColumnNumberConverter.ConvertStringToColumnArrayList(colString)
 
-            If mixColList.Count = 0 Then
+            If columnList.Count = 0 Then
                 MessageBox.Show(ERROR_INVALID_INPUT, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return False
             End If
 
             ' Only the first and last converted columns become the bounds.
-            If mixColList.Count = 1 Then
-                MinCol = mixColList(0)
-                MaxCol = mixColList(0)
+            If columnList.Count = 1 Then
+                MinCol = columnList(0)
+                MaxCol = columnList(0)
             End If
-            If mixColList.Count > 1 Then
-                MinCol = mixColList(0)
-                MaxCol = mixColList(mixColList.Count - 1)
+            If columnList.Count > 1 Then
+                MinCol = columnList(0)
+                MaxCol = columnList(columnList.Count - 1)
             End If
 
             ' Rejects a reversed range, where the first converted column exceeds the last.
@@ -123,7 +122,7 @@ Public Class MaxRange
             Return True
 
         Catch ex As Exception
-            MessageBox.Show(ERROR_MSG_13 + ex.Message, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ERROR_INVALID_COLUMNS + ex.Message, AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
     End Function
