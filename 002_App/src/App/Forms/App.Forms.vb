@@ -7,7 +7,7 @@ Partial Friend Class SearchReplaceForm
     ''' never saved falls back to the default given here, so on a first run only cell text is
     ''' searched.
     ''' </summary>
-    Private Sub LoadSettings(ByVal o As Object, ByVal p As System.EventArgs) Handles Me.Load
+    Private Sub LoadSettings(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Me.txtSearch.Text = GetSetting(AppTitle, "Option", "SearchString", "")
         Me.txtReplace.Text = GetSetting(AppTitle, "Option", "ReplaceString", "")
@@ -75,17 +75,17 @@ Partial Friend Class SearchReplaceForm
     End Sub
 
     Private Structure ResultRow
-        Public SearchText As String
-        Public ReplaceText As String
+        Public BookName As String
+        Public SheetName As String
 
-        Public SavedTicks As Long
-        Public Comment As String
-
-        Public Directory As String
-        Public Password As String
-        Public CaseSensitive As Boolean
+        Public Row As Long
         Public Columns As String
-        Public Rows As String
+
+        Public Value As String
+        Public Formula As String
+        Public HasLink As Boolean
+        Public ReplaceText As String
+        Public Remark As String
     End Structure
 
     ''' <summary>
@@ -93,83 +93,83 @@ Partial Friend Class SearchReplaceForm
     ''' treating that control character as typed input. The same handler body is repeated for each
     ''' input box below.
     ''' </summary>
-    Private Sub SelectAllOnCtrlA(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSearch.KeyPress
+    Private Sub txtSearch_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSearch.KeyPress
 
         If (e.KeyChar = Convert.ToChar(1)) Then
-            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            CType(sender, System.Windows.Forms.TextBox).SelectAll()
             e.Handled = True
         End If
     End Sub
 
 
-    Private Sub SelectAllOnCtrlA2(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtReplace.KeyPress
+    Private Sub txtReplace_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtReplace.KeyPress
 
         If (e.KeyChar = Convert.ToChar(1)) Then
-            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            CType(sender, System.Windows.Forms.TextBox).SelectAll()
             e.Handled = True
         End If
     End Sub
 
-    Private Sub SelectAllOnCtrlA3(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtComment.KeyPress
+    Private Sub txtComment_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtComment.KeyPress
 
         If (e.KeyChar = Convert.ToChar(1)) Then
-            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            CType(sender, System.Windows.Forms.TextBox).SelectAll()
             e.Handled = True
         End If
     End Sub
 
-    Private Sub SelectAllOnCtrlA4(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSheetName.KeyPress
+    Private Sub txtSheetName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSheetName.KeyPress
 
         If (e.KeyChar = Convert.ToChar(1)) Then
-            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            CType(sender, System.Windows.Forms.TextBox).SelectAll()
             e.Handled = True
         End If
     End Sub
 
-    Private Sub SelectAllOnCtrlA5(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtColumns.KeyPress
+    Private Sub txtColumns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtColumns.KeyPress
 
         If (e.KeyChar = Convert.ToChar(1)) Then
-            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            CType(sender, System.Windows.Forms.TextBox).SelectAll()
             e.Handled = True
         End If
     End Sub
 
-    Private Sub SelectAllOnCtrlA6(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtRows.KeyPress
+    Private Sub txtRows_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtRows.KeyPress
 
         If (e.KeyChar = Convert.ToChar(1)) Then
-            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            CType(sender, System.Windows.Forms.TextBox).SelectAll()
             e.Handled = True
         End If
     End Sub
 
-    Private Sub SelectAllOnCtrlA7(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPassword.KeyPress
+    Private Sub txtPassword_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPassword.KeyPress
 
         If (e.KeyChar = Convert.ToChar(1)) Then
-            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            CType(sender, System.Windows.Forms.TextBox).SelectAll()
             e.Handled = True
         End If
     End Sub
 
-    Private Sub SelectAllOnCtrlA8(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFileFilter.KeyPress
+    Private Sub txtFileFilter_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFileFilter.KeyPress
 
         If (e.KeyChar = Convert.ToChar(1)) Then
-            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            CType(sender, System.Windows.Forms.TextBox).SelectAll()
             e.Handled = True
         End If
     End Sub
 
-    Private Sub SelectAllOnCtrlA9(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDirectory.KeyPress
+    Private Sub txtDirectory_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDirectory.KeyPress
 
         If (e.KeyChar = Convert.ToChar(1)) Then
-            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            CType(sender, System.Windows.Forms.TextBox).SelectAll()
             e.Handled = True
         End If
     End Sub
 
-    Private Sub SelectAllOnCtrlA10(ByVal o As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFileSaveFolder.KeyPress
+    Private Sub txtFileSaveFolder_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFileSaveFolder.KeyPress
 
         If (e.KeyChar = Convert.ToChar(1)) Then
-            CType(o, System.Windows.Forms.TextBox).SelectAll()
+            CType(sender, System.Windows.Forms.TextBox).SelectAll()
             e.Handled = True
         End If
     End Sub
@@ -178,7 +178,7 @@ Partial Friend Class SearchReplaceForm
     ''' Only the third target choice, index 2, shows the save folder label, button and text box.
     ''' Every other index hides them, including -1 when nothing is selected.
     ''' </summary>
-    Private Sub UpdateFolderControlsVisibility(ByVal o As Object, ByVal p As System.EventArgs) Handles RadioButtonReplace.CheckedChanged
+    Private Sub UpdateFolderControlsVisibility(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButtonReplace.CheckedChanged
 
         Select Case cmbTarget.SelectedIndex
             Case 2

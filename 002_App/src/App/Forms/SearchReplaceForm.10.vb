@@ -147,8 +147,8 @@ Partial Friend Class SearchReplaceForm
                                 ' repeated.
                                 searchTexts(i) = Replace(searchTexts(i), "*", "")
                                 ' Reset for each sheet and pattern so that only this pass's hits
-                                ' are added to _totalCells below.
-                                _lastRunTicks = 0
+                                ' are added to _totalHits below.
+                                _resultCount = 0
 
                                 Me.ToolStripStatusLabelSearch.Text = String.Format(My.Resources.I18, th, ws.Name, fileCount)
                                 'イベントループ
@@ -169,9 +169,9 @@ Partial Friend Class SearchReplaceForm
                                     If Not SearchSheet(ws, searchTexts(i), replaceTexts(i), commentTexts(i), searchRegex) Then Return False
                                 End If
 
-                                If _lastRunTicks > 0 Then
+                                If _resultCount > 0 Then
                                     ExportToExcel(ws)
-                                    _totalCells = _totalCells + _lastRunTicks
+                                    _totalHits = _totalHits + _resultCount
                                 End If
                                 'イベントループ
                                 System.Windows.Forms.Application.DoEvents()

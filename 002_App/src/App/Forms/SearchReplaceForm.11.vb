@@ -33,7 +33,7 @@ Partial Friend Class SearchReplaceForm
 
 
             'title
-            If _lastRunTicks > 0 Then
+            If _resultCount > 0 Then
                 _worksheet.Cells(1, 1).Value = "工作簿"
                 _worksheet.Cells(1, 2).Value = "工作表"
                 _worksheet.Cells(1, 3).Value = "单元格/图表"
@@ -59,19 +59,19 @@ Partial Friend Class SearchReplaceForm
             End If
 
             Dim rowIndex As Long
-            For i As Long = 0 To UBound(_rangeItems) - 1
+            For i As Long = 0 To UBound(_results) - 1
                 ' Each row is appended below the last used row, so repeated exports add to the
                 ' same sheet.
                 rowIndex = _worksheet.UsedRange.Rows.Count + 1
-                _worksheet.Cells(rowIndex, 1).Value = _rangeItems(i).SearchText
-                _worksheet.Cells(rowIndex, 2).Value = _rangeItems(i).ReplaceText
+                _worksheet.Cells(rowIndex, 1).Value = _results(i).BookName
+                _worksheet.Cells(rowIndex, 2).Value = _results(i).SheetName
 
 
-                Dim tAry As Object = Split(_rangeItems(i).Comment, ",")
+                Dim tAry As Object = Split(_results(i).Columns, ",")
                 For Each j In tAry
                     ' Empty, non-numeric and zero column entries are skipped.
                     If j <> "" AndAlso IsNumeric(j) AndAlso CLng(j) > 0 Then
-                        Dim tStr As String = IIf(_rangeItems(i).SavedTicks > 0, GalviNor.GarviLia.Common.gfGetColIndexString(CInt(j)) & _rangeItems(i).SavedTicks, "")
+                        Dim tStr As String = IIf(_results(i).Row > 0, GalviNor.GarviLia.Common.gfGetColIndexString(CInt(j)) & _results(i).Row, "")
                         If _worksheet.Cells(rowIndex, 3).Value = "" Then
                             SetCellValue(_worksheet.Cells(rowIndex, 3), tStr)
                         Else
@@ -85,24 +85,24 @@ Partial Friend Class SearchReplaceForm
 
 
                 If Me.RadioButtonReplace.Checked = True Then
-                    SetCellValue(_worksheet.Cells(rowIndex, 5), _rangeItems(i).Columns)
+                    SetCellValue(_worksheet.Cells(rowIndex, 5), _results(i).ReplaceText)
                 End If
 
-                _worksheet.Cells(rowIndex, 6).Value = _rangeItems(i).Rows
+                _worksheet.Cells(rowIndex, 6).Value = _results(i).Remark
 
 
-                _worksheet.Cells(rowIndex, 7).Value = _rangeItems(i).Password
-                If Me.Check3D.Checked = True AndAlso _rangeItems(i).SavedTicks > 0 Then
+                _worksheet.Cells(rowIndex, 7).Value = _results(i).Formula
+                If Me.Check3D.Checked = True AndAlso _results(i).Row > 0 Then
                     ' This has to run after column 3 is filled, because the fallback copy in
                     ' CopyRowToSheet reads the hit addresses from that cell.
-                    CopyRowToSheet(CType(sourceSheet, Worksheet), _worksheet, rowIndex, columnCount, _rangeItems(i).SavedTicks)
+                    CopyRowToSheet(CType(sourceSheet, Worksheet), _worksheet, rowIndex, columnCount, _results(i).Row)
                 End If
-                SetCellValue(_worksheet.Cells(rowIndex, 4), _rangeItems(i).Directory)
+                SetCellValue(_worksheet.Cells(rowIndex, 4), _results(i).Value)
 
 
                 ' A link is added only when the workbook name was non-empty and a row was
                 ' recorded.
-                If _rangeItems(i).CaseSensitive = True And _rangeItems(i).SavedTicks > 0 Then _worksheet.Hyperlinks.Add(CType(_worksheet.Cells(rowIndex, 3), Range), CStr(_worksheet.Cells(rowIndex, 1).Value), "[" & _worksheet.Cells(rowIndex, 2).Value & "]" & _worksheet.Cells(rowIndex, 3).Value)
+                If _results(i).HasLink = True And _results(i).Row > 0 Then _worksheet.Hyperlinks.Add(CType(_worksheet.Cells(rowIndex, 3), Range), CStr(_worksheet.Cells(rowIndex, 1).Value), "[" & _worksheet.Cells(rowIndex, 2).Value & "]" & _worksheet.Cells(rowIndex, 3).Value)
 
             Next
 
@@ -137,45 +137,45 @@ Partial Friend Class SearchReplaceForm
         If remark = "Ret也" And Me.Check3D.Checked = True Then
             index = FindResultIndex(CStr(sheet.Parent.FullName), sheet.Name, row)
             If index >= 0 Then
-                _rangeItems(index).Comment &= "," & column '保存出现过的行列
-                _rangeItems(index).Directory &= "," & cellValue 'zhi
-                If replaceText <> "" Then _rangeItems(index).Columns &= "," & replaceText ' 替换 
+                _results(index).Columns &= "," & column '保存出现过的行列
+                _results(index).Value &= "," & cellValue 'zhi
+                If replaceText <> "" Then _results(index).ReplaceText &= "," & replaceText ' 替换 
             Else '空是新加
-                ' This keeps one spare slot at the end. With _lastRunTicks = 2 the bounds become
+                ' This keeps one spare slot at the end. With _resultCount = 2 the bounds become
                 ' 0..3 and the entry goes to index 2, which is why the loops stop at UBound - 1.
-                ReDim Preserve _rangeItems(_lastRunTicks + 1)
-                _rangeItems(_lastRunTicks).SearchText = CStr(sheet.Parent.FullName)
-                _rangeItems(_lastRunTicks).ReplaceText = sheet.Name
-                _rangeItems(_lastRunTicks).SavedTicks = row '行
-                _rangeItems(_lastRunTicks).Comment = CStr(column) '列，保存出现过的行列
-                _rangeItems(_lastRunTicks).Password = formula
-                _rangeItems(_lastRunTicks).Directory = cellValue 'zhi
-                _rangeItems(_lastRunTicks).CaseSensitive = IIf(sheet.Parent.name = "", False, True) '超链接
+                ReDim Preserve _results(_resultCount + 1)
+                _results(_resultCount).BookName = CStr(sheet.Parent.FullName)
+                _results(_resultCount).SheetName = sheet.Name
+                _results(_resultCount).Row = row '行
+                _results(_resultCount).Columns = CStr(column) '列，保存出现过的行列
+                _results(_resultCount).Formula = formula
+                _results(_resultCount).Value = cellValue 'zhi
+                _results(_resultCount).HasLink = IIf(sheet.Parent.name = "", False, True) '超链接
 
-                _rangeItems(_lastRunTicks).Columns = replaceText
+                _results(_resultCount).ReplaceText = replaceText
 
-                _rangeItems(_lastRunTicks).Rows = remark '备注
-                _lastRunTicks += 1
+                _results(_resultCount).Remark = remark '备注
+                _resultCount += 1
             End If
         Else
-            ReDim Preserve _rangeItems(_lastRunTicks + 1)
-            _rangeItems(_lastRunTicks).SearchText = CStr(sheet.Parent.FullName)
-            _rangeItems(_lastRunTicks).ReplaceText = sheet.Name
+            ReDim Preserve _results(_resultCount + 1)
+            _results(_resultCount).BookName = CStr(sheet.Parent.FullName)
+            _results(_resultCount).SheetName = sheet.Name
             ' When sourceText is given, the row and column stay unset, so this hit gets no cell
             ' address, hyperlink or copied row.
             If sourceText = "" Then
-                _rangeItems(_lastRunTicks).SavedTicks = row '行
-                _rangeItems(_lastRunTicks).Comment = CStr(column) '列，保存出现过的行列
-                _rangeItems(_lastRunTicks).Password = CStr(formula) '公式
+                _results(_resultCount).Row = row '行
+                _results(_resultCount).Columns = CStr(column) '列，保存出现过的行列
+                _results(_resultCount).Formula = CStr(formula) '公式
             Else
-                _rangeItems(_lastRunTicks).Password = sourceText '公式
+                _results(_resultCount).Formula = sourceText '公式
             End If
 
-            _rangeItems(_lastRunTicks).Directory = cellValue 'zhi
-            _rangeItems(_lastRunTicks).CaseSensitive = IIf(sheet.Parent.name = "", False, True) '超链接
-            _rangeItems(_lastRunTicks).Columns = replaceText
-            _rangeItems(_lastRunTicks).Rows = remark '备注
-            _lastRunTicks += 1
+            _results(_resultCount).Value = cellValue 'zhi
+            _results(_resultCount).HasLink = IIf(sheet.Parent.name = "", False, True) '超链接
+            _results(_resultCount).ReplaceText = replaceText
+            _results(_resultCount).Remark = remark '备注
+            _resultCount += 1
         End If
     End Sub
 
@@ -185,13 +185,13 @@ Partial Friend Class SearchReplaceForm
     Public Function FindResultIndex(ByVal bookName As String, ByVal sheetName As String, ByVal row As Long) As Long
         FindResultIndex = -1
         ' No result has been added yet, so the array may not be allocated and UBound would fail.
-        If _lastRunTicks = 0 Then Exit Function
+        If _resultCount = 0 Then Exit Function
 
 
         ' The spare last slot is skipped. After 3 results UBound is 3, so indexes 0..2 are
         ' searched.
-        For i As Long = 0 To UBound(_rangeItems) - 1
-            If _rangeItems(i).SearchText = bookName AndAlso _rangeItems(i).ReplaceText = sheetName AndAlso _rangeItems(i).SavedTicks = row Then
+        For i As Long = 0 To UBound(_results) - 1
+            If _results(i).BookName = bookName AndAlso _results(i).SheetName = sheetName AndAlso _results(i).Row = row Then
                 FindResultIndex = i
                 Exit For
             End If

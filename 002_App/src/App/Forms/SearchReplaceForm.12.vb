@@ -9,8 +9,8 @@ Partial Friend Class SearchReplaceForm
     Private Sub BrowseSaveFolder(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSelectReplaceFolder.Click
 
         Try
-            If GetFolderBrowserDialog().ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                txtFileSaveFolder.Text = GetFolderBrowserDialog().SelectedPath
+            If _folderBrowser.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                txtFileSaveFolder.Text = _folderBrowser.SelectedPath
 
             End If
         Catch endEx As Exception
@@ -248,8 +248,8 @@ Partial Friend Class SearchReplaceForm
     Private Sub BrowseDirectory(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDir.Click
 
         Try
-            If GetFolderBrowserDialog().ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                txtDirectory.Text = GetFolderBrowserDialog().SelectedPath
+            If _folderBrowser.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                txtDirectory.Text = _folderBrowser.SelectedPath
 
             End If
         Catch endEx As Exception

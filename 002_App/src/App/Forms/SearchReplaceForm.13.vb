@@ -2,8 +2,6 @@ Namespace App.Forms
 Partial Friend Class SearchReplaceForm
     Inherits System.Windows.Forms.Form
 
-    ' The members the other pieces call that none of them holds.
-
     ''' <summary>The sheet the range mode works on.</summary>
     Private _targetSheetName As String
 
@@ -26,22 +24,6 @@ Partial Friend Class SearchReplaceForm
                 boxes(c).Text = If(c < selected.Columns.Count, "'" & _outputPath & "'!" & selected.Columns(c + 1).Address, "")
             Next
         End If
-    End Sub
-
-    Private Function GetFolderBrowserDialog() As System.Windows.Forms.FolderBrowserDialog
-        Return _folderBrowser
-    End Function
-
-    Private Sub SetFolderBrowserDialog(ByVal dialog As System.Windows.Forms.FolderBrowserDialog)
-        _folderBrowser = dialog
-    End Sub
-
-    Private Function GetToolTip2() As System.Windows.Forms.ToolTip
-        Return _toolTip
-    End Function
-
-    Private Sub SetToolTip2(ByVal toolTip As System.Windows.Forms.ToolTip)
-        _toolTip = toolTip
     End Sub
 
     Private Enum ControlMessage

@@ -65,8 +65,8 @@ Partial Friend Class SearchReplaceForm
         Me.ToolStripStatusLabelSearch = New System.Windows.Forms.ToolStripStatusLabel
         Me.ToolStripProgressBarProcessing = New System.Windows.Forms.ToolStripProgressBar
         Me.ToolStripStatusLabelStop = New System.Windows.Forms.ToolStripStatusLabel
-        SetFolderBrowserDialog(New System.Windows.Forms.FolderBrowserDialog)
-        SetToolTip2(New System.Windows.Forms.ToolTip(Me._components))
+        Me._folderBrowser = New System.Windows.Forms.FolderBrowserDialog
+        Me._toolTip = New System.Windows.Forms.ToolTip(Me._components)
         Me.ButtonCancel = New System.Windows.Forms.Button
         Me.Frame1.SuspendLayout()
         Me.Frame2.SuspendLayout()
@@ -359,7 +359,7 @@ Partial Friend Class SearchReplaceForm
         Me.ckbSearchCells.Size = New System.Drawing.Size(38, 19)
         Me.ckbSearchCells.TabIndex = 4
         Me.ckbSearchCells.Text = "ｾﾙ"
-        GetToolTip2().SetToolTip(Me.ckbSearchCells, "結合セルも含む")
+        Me._toolTip.SetToolTip(Me.ckbSearchCells, "結合セルも含む")
         Me.ckbSearchCells.UseVisualStyleBackColor = False
         '
         'ckbSearchPrintAreaOnly
@@ -541,7 +541,7 @@ Partial Friend Class SearchReplaceForm
         Me.ckbSubDir.Size = New System.Drawing.Size(54, 19)
         Me.ckbSubDir.TabIndex = 25
         Me.ckbSubDir.Text = "再帰"
-        GetToolTip2().SetToolTip(Me.ckbSubDir, "サブディレクトリも再帰的に検索します")
+        Me._toolTip.SetToolTip(Me.ckbSubDir, "サブディレクトリも再帰的に検索します")
         Me.ckbSubDir.UseVisualStyleBackColor = False
         '
         'Label4
@@ -695,7 +695,7 @@ Partial Friend Class SearchReplaceForm
         Me.chkRegExp.Size = New System.Drawing.Size(74, 19)
         Me.chkRegExp.TabIndex = 88
         Me.chkRegExp.Text = "正規表現"
-        GetToolTip2().SetToolTip(Me.chkRegExp, "使用可能な正規表現はEXCELの機能制限により0文字以上の数量指定子（＊と｛ｘ，｝） のみ")
+        Me._toolTip.SetToolTip(Me.chkRegExp, "使用可能な正規表現はEXCELの機能制限により0文字以上の数量指定子（＊と｛ｘ，｝） のみ")
         Me.chkRegExp.UseVisualStyleBackColor = False
         '
         'ckbCaseSensitive

@@ -270,7 +270,7 @@ Partial Friend Class SearchReplaceForm
             End If
             ' 検索文字列などの入力チェック終了
             ' 検索件数を0にする
-            Me._totalCells = 0
+            Me._totalHits = 0
             ' どの検索も指定されていなければエラー
             If Not Me.ckbSearchCells.Checked And Not Me.ckbSearchFormula.Checked And Not Me.ckbSearchShape.Checked And Not Me.ckbSearchComment.Checked And Not Me.ckbSearchLink.Checked And Not Me.ckbSearchGraph.Checked And Not Me.ckbSearchHeader.Checked And Not Me.ckbSearchName.Checked And Not Me.ckbSearchSheetName.Checked Then
                 MessageBox.Show(Me, "検索対象には「セル値」、「数式」、「オートシェイプ」、「コメント」、「ハイパーリンク」、「印刷：ヘッダー/フッター」、「印刷：名前」、「印刷: シート名」、「グラフ」のいずれかを選択してください。", AppName,
@@ -285,18 +285,15 @@ Partial Friend Class SearchReplaceForm
             End If
             ' フィルタオプションを設定する
             If ckbCaseSensitive.Checked Then
-                ' 0 and 1 equal CompareMethod.Binary/Text and
-                ' StringComparison.CurrentCulture/CurrentCultureIgnoreCase, so case-sensitive maps
-                ' to 0 and insensitive to 1.
-                Me._compareMode = 0
-                Me._isCancelled = True
+                Me._compareMode = CompareMethod.Binary
+                Me._matchCase = True
                 ' 大文字小文字を判断する
-                Me._stringComparison = 0
+                Me._stringComparison = StringComparison.CurrentCulture
             Else
-                Me._compareMode = 1
-                Me._isCancelled = False
+                Me._compareMode = CompareMethod.Text
+                Me._matchCase = False
                 ' 大文字小文字を判断する
-                Me._stringComparison = 1
+                Me._stringComparison = StringComparison.CurrentCultureIgnoreCase
             End If
 
             ' IgnoreCase follows the case checkbox. Multiline is always on, so ^ and $ also match
@@ -352,16 +349,16 @@ Partial Friend Class SearchReplaceForm
                         Searchs(Index) = Replace(Searchs(Index), vbLf, "")
                         Dim Regex = New Regex(Searchs(Index), RegexOption)
                         ' Cleared for each string, so earlier hits are not exported again.
-                        Me._lastRunTicks = 0
-                        Me._rangeItems = Nothing
+                        Me._resultCount = 0
+                        Me._results = Nothing
                         If Not SearchSheet(WorkBooks, Searchs(Index), Replaces(Index), Comments(Index), Regex) Then
                             Return False
                         End If
                         ' A positive value after SearchSheet triggers the export and is added to
                         ' the running total. Zero exports nothing for that string.
-                        If Me._lastRunTicks > 0 Then
+                        If Me._resultCount > 0 Then
                             ExportToExcel(WorkBooks)
-                            Me._totalCells += Me._lastRunTicks
+                            Me._totalHits += Me._resultCount
                         End If
                     Next
                     If Not Me._workbook Is Nothing Then
@@ -394,8 +391,8 @@ Partial Friend Class SearchReplaceForm
                                     Dim Regex = New Regex(Searchs(Index), RegexOption)
                                     ' These are cleared per sheet and search string so that earlier
                                     ' hits are not carried into the next export.
-                                    Me._lastRunTicks = 0
-                                    Me._rangeItems = Nothing
+                                    Me._resultCount = 0
+                                    Me._results = Nothing
                                     If Not SearchSheet(sh, Searchs(Index), Replaces(Index), Comments(Index), Regex) Then
                                         Return False
                                     End If
@@ -407,9 +404,9 @@ Partial Friend Class SearchReplaceForm
                                     If GalviNor.GarviLia.Globle.IsCanceled Then
                                         Exit For
                                     End If
-                                    If Me._lastRunTicks > 0 Then
+                                    If Me._resultCount > 0 Then
                                         ExportToExcel(sh)
-                                        Me._totalCells += Me._lastRunTicks
+                                        Me._totalHits += Me._resultCount
                                     End If
                                 Next
                                 System.Windows.Forms.Application.DoEvents()
@@ -460,8 +457,8 @@ Partial Friend Class SearchReplaceForm
                                             wkCalculation = .Calculation()
                                             wkDisplayAlerts = .DisplayAlerts()
                                         End With
-                                        Me._rangeItems = Nothing
-                                        Me._lastRunTicks = 0
+                                        Me._results = Nothing
+                                        Me._resultCount = 0
                                         Me.ToolStripProgressBarProcessing.Maximum = cTotalFiles
                                         Me.ToolStripProgressBarProcessing.Minimum = 0
                                         Me.ToolStripProgressBarProcessing.Value = 0

@@ -10,22 +10,22 @@ Partial Friend Class SearchReplaceForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Searches range r on sheet o for v and, when Replace is selected, writes ae in place of each
+    ''' Searches range rng on the sheet for searchText and, when Replace is selected, writes replaceText in place of each
     ''' hit. Plain mode uses Excel's Find once per enabled kind (values, comments, formulas). Regex
-    ''' mode walks the cells itself and matches with ag. Every hit goes to AddResult and is marked
+    ''' mode walks the cells itself and matches with matcher. Every hit goes to AddResult and is marked
     ''' with ApplyOutputFormat.
     ''' </summary>
-    Private Sub Range検索(o As Worksheet, r As Range, v As String, ae As String, af As String, ag As Text.RegularExpressions.Regex)
-        Dim kG As Long
-        Dim kI As Long
+    Private Sub Range検索(sheet As Worksheet, rng As Range, searchText As String, replaceText As String, commentText As String, matcher As Text.RegularExpressions.Regex)
+        Dim sheetColumn As Long
+        Dim sheetRow As Long
 
-        If r Is Nothing Then
+        If rng Is Nothing Then
             Return
         End If
 
         ' A multi-cell range returns an array here even when all its cells are empty, so this
         ' exits only for a single empty cell.
-        If r.Value Is Nothing Then
+        If rng.Value Is Nothing Then
             Return
         End If
 
@@ -38,132 +38,132 @@ Partial Friend Class SearchReplaceForm
         If chkRegExp.Checked = False Then
             If ckbSearchCells.Checked = True Then
                 'セルの値
-                Dim d1 As Range = r.Find( _
-                                                         What:=v, _
+                Dim foundValue As Range = rng.Find( _
+                                                         What:=searchText, _
                                                          After:=Nothing, _
                                                          LookIn:=XlFindLookIn.xlValues, _
                                                          LookAt:=XlLookAt.xlPart, _
                                                          SearchOrder:=XlSearchOrder.xlByRows, _
                                                          SearchDirection:=XlSearchDirection.xlNext, _
-                                                         MatchCase:=_isCancelled _
+                                                         MatchCase:=_matchCase _
                                                                    )
                 ' Find wraps around the range, so the loop ends when FindNext comes back to the
                 ' first hit's address.
-                If d1 Is Nothing = False Then
+                If foundValue Is Nothing = False Then
                     Dim sFirstAddress As String
-                    sFirstAddress = d1.Address
+                    sFirstAddress = foundValue.Address
                     Do
                         ' DoEvents lets the form handle pending messages, such as the status label
                         ' repaint, before the cancel check below.
                         System.Windows.Forms.Application.DoEvents()
                         ToolStripStatusLabelSearch.Text = String.Format( _
                                                                     StringResource.UI_StatusMsgSearching1, _
-                                                                    o.Name, _
-                                                                    d1.Row, _
-                                                                    v, _
-                                                                    d1.Column, _
-                                                                    o.Parent.Name _
+                                                                    sheet.Name, _
+                                                                    foundValue.Row, _
+                                                                    searchText, _
+                                                                    foundValue.Column, _
+                                                                    sheet.Parent.Name _
                                                                     )
 
                         If Globle.IsCanceled Then
                             Return
                         End If
 
-                        AddResult(o, d1.Row, d1.Column, CStr(d1.Value), af, ae, _
+                        AddResult(sheet, foundValue.Row, foundValue.Column, CStr(foundValue.Value), commentText, replaceText, _
                             StringResource.UI_HitKindCells, _
                             "")
                         If RadioButtonReplace.Checked Then
                             ' A date cell is overwritten with the whole replacement text instead
-                            ' of having v replaced inside its string form.
-                            If IsDate(d1.Value) Then
-                                d1.Value = ae
+                            ' of having searchText replaced inside its string form.
+                            If IsDate(foundValue.Value) Then
+                                foundValue.Value = replaceText
                             Else
                                 ' _compareMode is the Compare argument of Replace, so it decides
                                 ' whether the replacement matches case.
-                                d1.Value = Replace(CStr(d1.Value), v, ae, , , _compareMode)
+                                foundValue.Value = Replace(CStr(foundValue.Value), searchText, replaceText, , , _compareMode)
                             End If
                         End If
-                        ApplyOutputFormat(d1)
+                        ApplyOutputFormat(foundValue)
                         Try
-                            d1 = r.FindNext(d1)
+                            foundValue = rng.FindNext(foundValue)
                         Catch ex As Exception
 
                         End Try
-                    Loop While Not d1 Is Nothing AndAlso d1.Address <> sFirstAddress
+                    Loop While Not foundValue Is Nothing AndAlso foundValue.Address <> sFirstAddress
                 End If
-                d1 = Nothing
+                foundValue = Nothing
             End If
 
 
             If ckbSearchComment.Checked Then
                 'コメント
-                Dim d2 As Range = r.Find( _
-                                            What:=v, _
+                Dim foundComment As Range = rng.Find( _
+                                            What:=searchText, _
                                             After:=Nothing, _
                                             LookIn:=XlFindLookIn.xlComments, _
                                             LookAt:=XlLookAt.xlPart, _
                                             SearchOrder:=XlSearchOrder.xlByRows, _
                                             SearchDirection:=XlSearchDirection.xlNext, _
-                                            MatchCase:=_isCancelled _
+                                            MatchCase:=_matchCase _
                                             )
-                If d2 Is Nothing = False Then
+                If foundComment Is Nothing = False Then
                     Dim sFirstAddress As String
-                    sFirstAddress = d2.Address
+                    sFirstAddress = foundComment.Address
                     Do
                         System.Windows.Forms.Application.DoEvents()
                         ToolStripStatusLabelSearch.Text = String.Format( _
                                                                     StringResource.UI_StatusMsgSearching1, _
-                                                                    o.Name, _
-                                                                    d2.Row, _
-                                                                    v, _
-                                                                    d2.Column, _
-                                                                    o.Parent.Name _
+                                                                    sheet.Name, _
+                                                                    foundComment.Row, _
+                                                                    searchText, _
+                                                                    foundComment.Column, _
+                                                                    sheet.Parent.Name _
                                                                     )
                         If Globle.IsCanceled Then
                             Return
                         End If
 
-                        ' xlComments only finds cells that carry a comment, so d2.Comment is set
+                        ' xlComments only finds cells that carry a comment, so foundComment.Comment is set
                         ' here.
-                        AddResult(o, d2.Row, d2.Column, d2.Comment.Text(), af, ae, _
+                        AddResult(sheet, foundComment.Row, foundComment.Column, foundComment.Comment.Text(), commentText, replaceText, _
                             StringResource.UI_HitKindComment, _
                             "")
                         If RadioButtonReplace.Checked Then
-                            d2.Comment.Text(Replace(d2.Comment.Text(), v, ae, , , _compareMode))
+                            foundComment.Comment.Text(Replace(foundComment.Comment.Text(), searchText, replaceText, , , _compareMode))
                         End If
-                        ApplyOutputFormat(d2)
+                        ApplyOutputFormat(foundComment)
 
-                        d2 = r.FindNext(d2)
-                    Loop While Not d2 Is Nothing AndAlso d2.Address <> sFirstAddress
+                        foundComment = rng.FindNext(foundComment)
+                    Loop While Not foundComment Is Nothing AndAlso foundComment.Address <> sFirstAddress
                 End If
-                d2 = Nothing
+                foundComment = Nothing
             End If
 
             If ckbSearchFormula.Checked Then
                 '数式
-                Dim d3 As Range = r.Find( _
-                                            What:=v, _
+                Dim foundFormula As Range = rng.Find( _
+                                            What:=searchText, _
                                             After:=Nothing, _
                                             LookIn:=XlFindLookIn.xlFormulas, _
                                             LookAt:=XlLookAt.xlPart, _
                                             SearchOrder:=XlSearchOrder.xlByRows, _
                                             SearchDirection:=XlSearchDirection.xlNext, _
-                                            MatchCase:=_isCancelled _
+                                            MatchCase:=_matchCase _
                                             )
-                If d3 Is Nothing = False Then
+                If foundFormula Is Nothing = False Then
                     Dim sFirstAddress As String
-                    sFirstAddress = d3.Address
+                    sFirstAddress = foundFormula.Address
 
                     '-4123 = xlFormulas
                     Do
                         System.Windows.Forms.Application.DoEvents()
                         ToolStripStatusLabelSearch.Text = String.Format( _
                                                                     StringResource.UI_StatusMsgSearching1, _
-                                                                    o.Name, _
-                                                                    d3.Row, _
-                                                                    v, _
-                                                                    d3.Column, _
-                                                                    o.Parent.Name _
+                                                                    sheet.Name, _
+                                                                    foundFormula.Row, _
+                                                                    searchText, _
+                                                                    foundFormula.Column, _
+                                                                    sheet.Parent.Name _
                                                                     )
                         If Globle.IsCanceled Then
                             Return
@@ -171,19 +171,19 @@ Partial Friend Class SearchReplaceForm
 
                         ' Formulas failing this test are neither reported, replaced nor marked,
                         ' but FindNext still moves past them.
-                        If CallByName(d3.Formula, StringResources.ResourceStrings.kUJ7d0kKSD(21070), CallType.Get, StringResources.ResourceStrings.kUJ7d0kKSD(21088)) = 0 Then
-                            AddResult(o, d3.Row, d3.Column, CStr(d3.Formula), af, ae, _
+                        If CallByName(foundFormula.Formula, StringResources.ResourceStrings.kUJ7d0kKSD(21070), CallType.Get, StringResources.ResourceStrings.kUJ7d0kKSD(21088)) = 0 Then
+                            AddResult(sheet, foundFormula.Row, foundFormula.Column, CStr(foundFormula.Formula), commentText, replaceText, _
                                     StringResource.UI_HitKindFormula, _
                                     "")
                             If RadioButtonReplace.Checked Then
-                                SetFormula(d3, Replace(CStr(d3.Formula), v, ae, , , _compareMode))
+                                SetFormula(foundFormula, Replace(CStr(foundFormula.Formula), searchText, replaceText, , , _compareMode))
                             End If
-                            ApplyOutputFormat(d3)
+                            ApplyOutputFormat(foundFormula)
                         End If
-                        d3 = r.FindNext(d3)
-                    Loop While Not d3 Is Nothing AndAlso d3.Address <> sFirstAddress
+                        foundFormula = rng.FindNext(foundFormula)
+                    Loop While Not foundFormula Is Nothing AndAlso foundFormula.Address <> sFirstAddress
                 End If
-                d3 = Nothing
+                foundFormula = Nothing
             End If
         End If
 
@@ -193,29 +193,29 @@ Partial Friend Class SearchReplaceForm
             ' A multi-cell Value is a 1-based 2-D array, and a single cell gives a scalar.
             ' Matching and cell values below use this snapshot, so replacements made during the
             ' walk do not change what is tested later.
-            Dim obj As Object = CType(r.Value, Object)
+            Dim obj As Object = CType(rng.Value, Object)
             ' A single cell's value is put in a 1-based 1x1 array, so its comment, formula and
             ' cell options are applied as for any other range.
             If Not TypeOf (obj) Is System.Array Then
                 obj = System.Array.CreateInstance(GetType(Object), {1, 1}, {1, 1})
-                obj(1, 1) = r.Value
+                obj(1, 1) = rng.Value
             End If
-            For kJ As Long = 1 To r.Rows.Count
-                ' kJ and kH index the array, while kI and kG are sheet coordinates. For a
-                ' range starting at row 5, kJ = 1 gives kI = 5.
-                kI = kJ + r.Row - 1
+            For arrayRow As Long = 1 To rng.Rows.Count
+                ' arrayRow and arrayColumn index the array, while sheetRow and sheetColumn are sheet coordinates. For a
+                ' range starting at row 5, arrayRow = 1 gives sheetRow = 5.
+                sheetRow = arrayRow + rng.Row - 1
 
-                For kH As Long = 1 To r.Columns.Count
-                    kG = kH + r.Column - 1
+                For arrayColumn As Long = 1 To rng.Columns.Count
+                    sheetColumn = arrayColumn + rng.Column - 1
 
                     System.Windows.Forms.Application.DoEvents()
                     ToolStripStatusLabelSearch.Text = String.Format( _
                         StringResource.UI_StatusMsgSearching1, _
-                        o.Name, _
-                        kI, _
-                        v, _
-                        kG, _
-                        o.Parent.Name _
+                        sheet.Name, _
+                        sheetRow, _
+                        searchText, _
+                        sheetColumn, _
+                        sheet.Parent.Name _
                         )
 
                     If Globle.IsCanceled Then
@@ -224,68 +224,68 @@ Partial Friend Class SearchReplaceForm
 
                     If ckbSearchCells.Checked = True Then
                         'セルの値
-                        If obj(kJ, kH) Is Nothing = False And _
-                            IsError(obj(kJ, kH)) = False AndAlso _
-                            obj(kJ, kH).ToString() <> "" AndAlso ag.IsMatch(CStr(obj(kJ, kH))) Then
-                            Dim ws As Worksheet = o
+                        If obj(arrayRow, arrayColumn) Is Nothing = False And _
+                            IsError(obj(arrayRow, arrayColumn)) = False AndAlso _
+                            obj(arrayRow, arrayColumn).ToString() <> "" AndAlso matcher.IsMatch(CStr(obj(arrayRow, arrayColumn))) Then
+                            Dim ws As Worksheet = sheet
                             ' Regex hits report JoinMatches output instead of the raw cell
                             ' value.
-                            AddResult(o, kI, kG, CStr(JoinMatches(ag, v, obj(kJ, kH))), af, ae, _
+                            AddResult(sheet, sheetRow, sheetColumn, CStr(JoinMatches(matcher, searchText, obj(arrayRow, arrayColumn))), commentText, replaceText, _
                                         StringResource.UI_HitKindCells, _
                                         "")
                             If RadioButtonReplace.Checked Then
                                 ' Regex.Replace replaces every match in the cell, not only the
                                 ' first.
-                                ws.Cells(kI, kG).Value = ag.Replace(CStr(obj(kJ, kH)), ae)
+                                ws.Cells(sheetRow, sheetColumn).Value = matcher.Replace(CStr(obj(arrayRow, arrayColumn)), replaceText)
                             End If
 
-                            ApplyOutputFormat(ws.Cells(kI, kG))
+                            ApplyOutputFormat(ws.Cells(sheetRow, sheetColumn))
                         End If
                     End If
 
                     If ckbSearchComment.Checked Then
                         'コメント
-                        Dim ws As Worksheet = o
-                        If ws.Cells(kI, kG).Comment Is Nothing = False AndAlso _
-                            ag.IsMatch(ws.Cells(kI, kG).Comment.Text()) Then
-                            AddResult(o, kI, kG, CStr(JoinMatches(ag, v, ws.Cells(kI, kG).Comment.Text())), af, ae, _
+                        Dim ws As Worksheet = sheet
+                        If ws.Cells(sheetRow, sheetColumn).Comment Is Nothing = False AndAlso _
+                            matcher.IsMatch(ws.Cells(sheetRow, sheetColumn).Comment.Text()) Then
+                            AddResult(sheet, sheetRow, sheetColumn, CStr(JoinMatches(matcher, searchText, ws.Cells(sheetRow, sheetColumn).Comment.Text())), commentText, replaceText, _
                                         StringResource.UI_HitKindComment, _
                                         "")
                             If RadioButtonReplace.Checked Then
-                                ws.Cells(kI, kG).Comment.Text(ag.Replace(ws.Cells(kI, kG).Comment.Text(), ae))
+                                ws.Cells(sheetRow, sheetColumn).Comment.Text(matcher.Replace(ws.Cells(sheetRow, sheetColumn).Comment.Text(), replaceText))
                             End If
-                            ApplyOutputFormat(ws.Cells(kI, kG))
+                            ApplyOutputFormat(ws.Cells(sheetRow, sheetColumn))
                         End If
                     End If
 
                     If ckbSearchFormula.Checked Then
                         '数式
-                        Dim ws As Worksheet = o
+                        Dim ws As Worksheet = sheet
                         ' HasFormula comes first, so constant cells are never tested as
                         ' formulas.
-                        If ws.Cells(kI, kG).HasFormula AndAlso _
-                            CallByName(ws.Cells(kI, kG).Formula, StringResources.ResourceStrings.kUJ7d0kKSD(21070), CallType.Get, StringResources.ResourceStrings.kUJ7d0kKSD(21088)) = 0 AndAlso _
-                            (ws.Cells(kI, kG).Formula <> "" And _
-                            ag.IsMatch(CStr(ws.Cells(kI, kG).Formula))) Then
-                            AddResult(o, kI, kG, CStr(ws.Cells(kI, kG).Formula), af, ae, _
+                        If ws.Cells(sheetRow, sheetColumn).HasFormula AndAlso _
+                            CallByName(ws.Cells(sheetRow, sheetColumn).Formula, StringResources.ResourceStrings.kUJ7d0kKSD(21070), CallType.Get, StringResources.ResourceStrings.kUJ7d0kKSD(21088)) = 0 AndAlso _
+                            (ws.Cells(sheetRow, sheetColumn).Formula <> "" And _
+                            matcher.IsMatch(CStr(ws.Cells(sheetRow, sheetColumn).Formula))) Then
+                            AddResult(sheet, sheetRow, sheetColumn, CStr(ws.Cells(sheetRow, sheetColumn).Formula), commentText, replaceText, _
                                         StringResource.UI_HitKindFormula, _
                                         "")
                             If RadioButtonReplace.Checked Then
-                                SetFormula(ws.Cells(kI, kG), ag.Replace(CStr(ws.Cells(kI, kG).Formula), ae))
+                                SetFormula(ws.Cells(sheetRow, sheetColumn), matcher.Replace(CStr(ws.Cells(sheetRow, sheetColumn).Formula), replaceText))
                             End If
-                            ApplyOutputFormat(ws.Cells(kI, kG))
+                            ApplyOutputFormat(ws.Cells(sheetRow, sheetColumn))
                         End If
                     End If
-                Next kH
-            Next kJ
+                Next arrayColumn
+            Next arrayRow
         End If
     End Sub
 
     ''' <summary>
-    ''' Searches the names of sheet o and the sheet's own name for v. The plain and regex branches
+    ''' Searches the names of the sheet and the sheet's own name for searchText. The plain and regex branches
     ''' exclude each other through chkRegExp, so each object is handled at most once.
     ''' </summary>
-    Private Sub SearchNamesAndSheets(o As Worksheet, r As Range, v As String, ae As String, af As String, ag As Text.RegularExpressions.Regex)
+    Private Sub SearchNamesAndSheets(sheet As Worksheet, rng As Range, searchText As String, replaceText As String, commentText As String, matcher As Text.RegularExpressions.Regex)
         '名前
         If ckbSearchName.Checked Then
             If Globle.IsCanceled Then
@@ -294,43 +294,43 @@ Partial Friend Class SearchReplaceForm
 
             ' Only names held by this worksheet's Names collection are searched, from a copy of
             ' the list, since a replace may delete names.
-            For Each vv As Name In o.Names.Cast(Of Name)().ToList()
+            For Each definedName As Name In sheet.Names.Cast(Of Name)().ToList()
                 System.Windows.Forms.Application.DoEvents()
                 ToolStripStatusLabelSearch.Text = String.Format( _
                     StringResource.UI_StatusMsgSearching2, _
-                    o.Name, _
-                    v, _
-                    o.Parent.Name _
+                    sheet.Name, _
+                    searchText, _
+                    sheet.Parent.Name _
                     )
 
-                If (vv Is Nothing = False) Then
+                If (definedName Is Nothing = False) Then
 
-                    Dim vvl As Long
-                    vvl = vv.Name.Length
+                    Dim nameLength As Long
+                    nameLength = definedName.Name.Length
                     ' _stringComparison decides case matching for names, the same way _compareMode
                     ' does for Replace.
-                    If chkRegExp.Checked = False AndAlso vv.Name.IndexOf(v, 0, vvl, _stringComparison) >= 0 Then
-                        AddResult(o, 0, 0, vv.Name, af, ae, StringResource.UI_HitKindObject, "")
+                    If chkRegExp.Checked = False AndAlso definedName.Name.IndexOf(searchText, 0, nameLength, _stringComparison) >= 0 Then
+                        AddResult(sheet, 0, 0, definedName.Name, commentText, replaceText, StringResource.UI_HitKindObject, "")
                         ' The name's cells are marked first, while the name still exists.
-                        ApplyOutputFormat(o.Range(vv))
+                        ApplyOutputFormat(sheet.Range(definedName))
                         If RadioButtonReplace.Checked Then
                             ' A replacement that is empty or only spaces deletes the name instead
                             ' of renaming it.
-                            If Trim(ae) = "" Then
-                                vv.Delete()
+                            If Trim(replaceText) = "" Then
+                                definedName.Delete()
                             Else
-                                vv.Name = Replace(vv.Name, v, ae, , , _compareMode)
+                                definedName.Name = Replace(definedName.Name, searchText, replaceText, , , _compareMode)
                             End If
                         End If
                     End If
-                    If chkRegExp.Checked = True AndAlso ag.IsMatch(vv.Name) = True Then
-                        AddResult(o, 0, 0, CStr(JoinMatches(ag, v, vv.Name)), af, ae, StringResource.UI_HitKindObject, "")
-                        ApplyOutputFormat(o.Range(vv))
+                    If chkRegExp.Checked = True AndAlso matcher.IsMatch(definedName.Name) = True Then
+                        AddResult(sheet, 0, 0, CStr(JoinMatches(matcher, searchText, definedName.Name)), commentText, replaceText, StringResource.UI_HitKindObject, "")
+                        ApplyOutputFormat(sheet.Range(definedName))
                         If RadioButtonReplace.Checked Then
-                            If Trim(ae) = "" Then
-                                vv.Delete()
+                            If Trim(replaceText) = "" Then
+                                definedName.Delete()
                             Else
-                                vv.Name = ag.Replace(vv.Name, ae)
+                                definedName.Name = matcher.Replace(definedName.Name, replaceText)
                             End If
                         End If
                     End If
@@ -341,30 +341,30 @@ Partial Friend Class SearchReplaceForm
         'シート名が検索対象の場合
         If ckbSearchSheetName.Checked Then
             Dim shName As String
-            shName = o.Name
+            shName = sheet.Name
             ' shName keeps the name as it was before renaming, so the status text and result
             ' always show the original sheet name.
-            If chkRegExp.Checked = False AndAlso shName.IndexOf(v, 0, shName.Length, _stringComparison) >= 0 Then
-                AddResult(o, 0, 0, shName, af, ae, _
+            If chkRegExp.Checked = False AndAlso shName.IndexOf(searchText, 0, shName.Length, _stringComparison) >= 0 Then
+                AddResult(sheet, 0, 0, shName, commentText, replaceText, _
                     StringResource.UI_HitKindWorksheet, _
                     "")
                 If RadioButtonReplace.Checked Then
-                    o.Name = Replace(shName, v, ae, , , _compareMode)
+                    sheet.Name = Replace(shName, searchText, replaceText, , , _compareMode)
                 End If
                 ' The tab is coloured in search mode as well as replace mode, which marks every
                 ' matching sheet.
-                o.Tab.Color = LabelColor.BackColor
+                sheet.Tab.Color = LabelColor.BackColor
             End If
 
-            If chkRegExp.Checked = True AndAlso ag.IsMatch(shName) Then
-                AddResult(o, 0, 0, CStr(JoinMatches(ag, v, shName)), af, ae, _
+            If chkRegExp.Checked = True AndAlso matcher.IsMatch(shName) Then
+                AddResult(sheet, 0, 0, CStr(JoinMatches(matcher, searchText, shName)), commentText, replaceText, _
                     StringResource.UI_HitKindWorksheet, _
                     "")
                 If RadioButtonReplace.Checked Then
                     ' Regex.Replace rewrites every match in the sheet name.
-                    o.Name = ag.Replace(shName, ae)
+                    sheet.Name = matcher.Replace(shName, replaceText)
                 End If
-                o.Tab.Color = LabelColor.BackColor
+                sheet.Tab.Color = LabelColor.BackColor
             End If
         End If
     End Sub

@@ -56,19 +56,19 @@ Partial Friend Class SearchReplaceForm
     Friend WithEvents ButtonCancel As System.Windows.Forms.Button
 
 #Region "変 数"
-    Private _rangeItems() As ResultRow
-    Private _lastRunTicks As Long
+    Private _results() As ResultRow
+    Private _resultCount As Long
     Private _workbook As NetOffice.ExcelApi.Workbook
     Private _worksheet As NetOffice.ExcelApi.Worksheet
     Private _directoryPath As String
     Private _outputPath As String
     Private _commentTextOld As String
     Private _ignoreErrors As Boolean
-    Private _totalCells As Long
-    Private _compareMode As Integer
-    Private _stringComparison As Integer
+    Private _totalHits As Long
+    Private _compareMode As CompareMethod
+    Private _stringComparison As StringComparison
     Private _limitRange As MaxRange
-    Private _isCancelled As Boolean
+    Private _matchCase As Boolean
 #End Region
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
