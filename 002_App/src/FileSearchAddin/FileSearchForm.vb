@@ -13,7 +13,7 @@ Partial Friend Class FileSearchForm
   Private cnt As Int64
 
   ' 終了ボタン
-  Private Sub cmdClose_Click(cmdClose As Object, e As EventArgs) Handles cmdClose.Click
+  Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
     Me.Close()
   End Sub
   ' 実行ボタン
@@ -78,16 +78,16 @@ Partial Friend Class FileSearchForm
       ResultRow = 1
 
       '検索結果格納用辞書　キー：MD5keyバリュー：ファイル名
-      Dim ResultDictionery As New Dictionary(Of String, String)
+      Dim ResultDictionary As New Dictionary(Of String, String)
       'ディレクトリ再帰的探索
-      Call HashFiles(txtFolderPath.Text, ResultDictionery)
+      Call HashFiles(txtFolderPath.Text, ResultDictionary)
       ' Row 1 holds the headings, so results start at row 2.
       ResultRow = 2
       ws.Cells(1, 1).Value = "同じキーの項目は同一のファイルです。"
       ws.Cells(1, 2).Value = "ファイルパス"
       ' 検索結果出力
       Dim kvp As KeyValuePair(Of String, String)
-      For Each kvp In ResultDictionery
+      For Each kvp In ResultDictionary
         ws.Cells(ResultRow, 1).Value = kvp.Key
         Dim arr() As String = kvp.Value.Split(vbTab)
         Dim i As Integer
@@ -145,10 +145,10 @@ Partial Friend Class FileSearchForm
 
   ''' <summary>
   ''' Walks SearchDir, and its subfolders when chkSubFolder is on, adding each hashed file to
-  ''' SearchDictionery under its MD5 key. An exception in one folder skips the rest of that folder
+  ''' SearchDictionary under its MD5 key. An exception in one folder skips the rest of that folder
   ''' and its subfolders, but the parent call carries on with the sibling folders.
   ''' </summary>
-  Public Sub HashFiles(ByVal SearchDir As String, ByRef SearchDictionery As Dictionary(Of String, String))
+  Public Sub HashFiles(ByVal SearchDir As String, ByRef SearchDictionary As Dictionary(Of String, String))
 
     Try
 
@@ -220,12 +220,12 @@ Partial Friend Class FileSearchForm
               ' The first path becomes the value and later paths are appended with a tab. A key
               ' holding a single path is a file with no duplicate, and the output loop splits the
               ' value on that tab.
-              If SearchDictionery.ContainsKey(strKeyMd5) Then
+              If SearchDictionary.ContainsKey(strKeyMd5) Then
                 '辞書にキーが追加されている場合ファイル情報を追加する
-                SearchDictionery.Item(strKeyMd5) = SearchDictionery.Item(strKeyMd5) & vbTab & fiwk.FullName
+                SearchDictionary.Item(strKeyMd5) = SearchDictionary.Item(strKeyMd5) & vbTab & fiwk.FullName
               Else
                 '辞書にキーを追加する処理
-                SearchDictionery.Add(strKeyMd5, fiwk.FullName)
+                SearchDictionary.Add(strKeyMd5, fiwk.FullName)
               End If
             End Using
           End Using
@@ -240,7 +240,7 @@ Partial Friend Class FileSearchForm
         ' サブフォルダの検索
         For Each FoldName In System.IO.Directory.GetDirectories(SearchDir)
           ' 再帰的に自分自身を呼ぶ
-          HashFiles(FoldName, SearchDictionery)
+          HashFiles(FoldName, SearchDictionary)
         Next
       End If
 
@@ -280,7 +280,7 @@ Partial Friend Class FileSearchForm
   End Sub
 
 
-  Private Sub frmFileOutput_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+  Private Sub FileSearchForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
     Try
 
@@ -366,7 +366,7 @@ Partial Friend Class FileSearchForm
     End If
   End Sub
 
-  Private Sub ToolStripStatusLabel1_Click(sender As Object, e As EventArgs) Handles ToolStripStatusLabelStop.Click
+  Private Sub ToolStripStatusLabelStop_Click(sender As Object, e As EventArgs) Handles ToolStripStatusLabelStop.Click
     If MessageBox.Show(Me, "処理を中止しますか？", "停止確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
       ' This only sets the flag. The scan stops when HashFiles next checks it, at the start of a
       ' folder or before the next file.

@@ -269,7 +269,7 @@ Public Class Addin
 
     Public Function GetScreenTip(ByVal control As IRibbonControl) As String
         Try
-            Initialize_Wookbook_Application()
+            Initialize_Workbook_Application()
             Select Case control.Id
                 Case "GrepTextAsExcel"
                     Return "搜索Excel文件内容"
@@ -366,12 +366,12 @@ Public Class Addin
         Return Nothing
     End Function
 
-    Private Sub Initialize_Wookbook_Application()
+    Private Sub Initialize_Workbook_Application()
     End Sub
 
     Public Sub OnAction(ByVal control As IRibbonControl)
         Try
-            Initialize_Wookbook_Application()
+            Initialize_Workbook_Application()
             Try
                 ' Protected view windows block the commands. If this check itself fails, for
                 ' example on a version string CDbl cannot read, the error is ignored and the
@@ -397,7 +397,7 @@ Public Class Addin
                 Case "MakeDirs"
                     FileMkDirs(control)
                 Case "FileDup"
-                    FileDupilate(control)
+                    FileDuplicate(control)
                 Case "FileCheck"
                     FileCheck(control)
                 Case "FileDeleted"
@@ -412,16 +412,16 @@ Public Class Addin
         End Try
     End Sub
 
-    Private Sub FileGrep(ByVal o As IRibbonControl)
+    Private Sub FileGrep(ByVal control As IRibbonControl)
         Try
-            Dim ba As New App.Forms.SearchReplaceForm()
-            ba.Show()
+            Dim form As New App.Forms.SearchReplaceForm()
+            form.Show()
         Catch ex As Exception
             MessageBox.Show(ex.Message, Messagebox_Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
-    Private Sub OpenHelp(ByVal o As IRibbonControl)
+    Private Sub OpenHelp(ByVal control As IRibbonControl)
         Try
             ' Both branches start the same help file.
             If Environment.Is64BitProcess Then
@@ -434,7 +434,7 @@ Public Class Addin
         End Try
     End Sub
 
-    Private Sub FileDeleteNotice(ByVal o As IRibbonControl)
+    Private Sub FileDeleteNotice(ByVal control As IRibbonControl)
         Try
             MessageBox.Show("如果你是列表中，删除文件的操作，请在删除文件前备份", "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
@@ -442,9 +442,9 @@ Public Class Addin
         End Try
     End Sub
 
-    Private Sub RegisterEnterprise(ByVal o As IRibbonControl)
-        Dim ba As New FormRegisterEnterprise()
-        ba.Show()
+    Private Sub RegisterEnterprise(ByVal control As IRibbonControl)
+        Dim form As New FormRegisterEnterprise()
+        form.Show()
     End Sub
 
     Public Function GetCustomUI(ByVal RibbonID As String) As String Implements NetOffice.OfficeApi.IRibbonExtensibility.GetCustomUI
@@ -475,40 +475,40 @@ Public Class Addin
         If IsNothing(resourceReader) = True Then
             Throw New IOException(("[GetResourceText] Error from StreamReader"))
         End If
-        Dim fCtr As String = resourceReader.ReadToEnd()
+        Dim resourceText As String = resourceReader.ReadToEnd()
         resourceStream.Close()
         resourceReader.Close()
-        Return fCtr
+        Return resourceText
     End Function
 
-    Private Sub FileList(ByVal o As IRibbonControl)
-        Dim ba As New FileGrepForms.SearchOptionsForm()
-        ba.Show()
+    Private Sub FileList(ByVal control As IRibbonControl)
+        Dim form As New FileGrepForms.SearchOptionsForm()
+        form.Show()
     End Sub
 
-    Private Sub FileRename(ByVal o As IRibbonControl)
-        Dim ba As New FormRenameFiles()
-        ba.Show()
+    Private Sub FileRename(ByVal control As IRibbonControl)
+        Dim form As New FormRenameFiles()
+        form.Show()
     End Sub
 
-    Private Sub FileMkDirs(ByVal o As IRibbonControl)
-        Dim ba As New FormMakeDirs()
-        ba.Show()
+    Private Sub FileMkDirs(ByVal control As IRibbonControl)
+        Dim form As New FormMakeDirs()
+        form.Show()
     End Sub
 
-    Private Sub FileDupilate(ByVal o As IRibbonControl)
-        Dim ba As New FileSearchAddin.FileSearchForm()
-        ba.Show()
+    Private Sub FileDuplicate(ByVal control As IRibbonControl)
+        Dim form As New FileSearchAddin.FileSearchForm()
+        form.Show()
     End Sub
 
-    Private Sub FileCheck(ByVal o As IRibbonControl)
-        Dim ba As New FormCheckFiles()
-        ba.Show()
+    Private Sub FileCheck(ByVal control As IRibbonControl)
+        Dim form As New FormCheckFiles()
+        form.Show()
     End Sub
 
-    Private Sub FileDeleted(ByVal o As IRibbonControl)
-        Dim ba As New FormDeleteFiles()
-        ba.Show()
+    Private Sub FileDeleted(ByVal control As IRibbonControl)
+        Dim form As New FormDeleteFiles()
+        form.Show()
     End Sub
 #End Region
 
