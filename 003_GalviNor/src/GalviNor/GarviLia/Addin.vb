@@ -256,10 +256,10 @@ Public Class Addin
             key2.SetValue("FriendlyName", CStr(strFriendly))
             key2.Close()
 
-        Catch r As Exception
+        Catch ex As Exception
             Dim strError As String
 
-            strError = String.Format(My.Resources.UnexpectedException, r.Message, System.Environment.NewLine)
+            strError = String.Format(My.Resources.UnexpectedException, ex.Message, System.Environment.NewLine)
             MessageBox.Show(My.Resources.RegisterError & strError, My.Resources.RegisterError_Title & AddInName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -274,10 +274,10 @@ Public Class Addin
 
             Registry.CurrentUser.DeleteSubKey(strRegKey & AddInName, False)
 
-        Catch r As Exception
+        Catch ex As Exception
             Dim strError As String
 
-            strError = String.Format(My.Resources.UnexpectedException, r.Message, System.Environment.NewLine)
+            strError = String.Format(My.Resources.UnexpectedException, ex.Message, System.Environment.NewLine)
             MessageBox.Show(My.Resources.RegisterError & strError, My.Resources.UnregisterError_Title & AddInName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -461,7 +461,7 @@ Public Class Addin
         Return Nothing
     End Function
 
-    Private Declare Auto Function SHGetFileInfo Lib "shell32.dll" Alias "SHGetFileInfo" (ByVal p0 As String, ByVal p1 As Integer, ByRef p2 As ShellFileInfo, ByVal p3 As Integer, ByVal p4 As Integer) As IntPtr
+    Private Declare Auto Function SHGetFileInfo Lib "shell32.dll" Alias "SHGetFileInfo" (ByVal pszPath As String, ByVal dwAttributes As Integer, ByRef psfi As ShellFileInfo, ByVal cbSizeFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
 
     Private Sub PrepareMenuCall()
     End Sub
