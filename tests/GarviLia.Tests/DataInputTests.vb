@@ -64,10 +64,10 @@ Public Class DataInputTests
             Dim form = Open("A2")
             ' A refused row number (not below the title row) leaves the current row at 2.
             form.TextCurrentRow.Text = "1"
-            Run(form, "OnNextClicked")
+            Run(form, "OnNewRowClicked")
             Assert.Equal({Nothing, "Ann", "Bob"}, {_sheet.Range("A2").Value, _sheet.Range("A3").Value, _sheet.Range("A4").Value})
             Assert.Equal({"", "", ""}, Boxes(form))
-            Run(form, "OnSaveRowClicked")
+            Run(form, "OnDeleteRowClicked")
             Assert.Equal({"Ann", "Bob"}, {_sheet.Range("A2").Value, _sheet.Range("A3").Value})
         End Using
     End Sub

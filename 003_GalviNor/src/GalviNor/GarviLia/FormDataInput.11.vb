@@ -10,8 +10,6 @@ Namespace GalviNor.GarviLia
 Partial Public Class FormDataInput
     Inherits System.Windows.Forms.Form
 
-    Private _searchMode As Integer
-
 #Region "------------------------------窗体加载---------------------------------------"
 
 #Region "------------------------------控件数据填充---------------------------------------"
@@ -21,37 +19,37 @@ Partial Public Class FormDataInput
     ''' <summary>
     ''' 满足条件的下一条
     ''' </summary>
-    ''' <param name="sender">发送者</param>
-    ''' <param name="e">事件参数</param>
-    ''' <param name="state">附加参数</param>
+    ''' <param name="ogsheet">发送者</param>
+    ''' <param name="tfsheet">事件参数</param>
+    ''' <param name="wbOut">附加参数</param>
     ''' <remarks></remarks>
-    Private Function SearchNextMatch(ByVal sender As Object, ByVal e As Object, ByVal state As Object) As Boolean
+    Private Function SearchNextMatch(ByVal ogsheet As Object, ByVal tfsheet As Object, ByVal wbOut As Object) As Boolean
         Try
             ' The search starts one row below StartRow; StartRow 5 starts at row 6.
-            Dim lngTemp As Integer = CInt(AddinState.Session.SheetSettings.StartRow + 1L)
+            Dim firstRow As Integer = CInt(AddinState.Session.SheetSettings.StartRow + 1L)
             ' Hidden rows are skipped only in mode 1, and only before the first row is loaded.
-            If Me._searchMode = 1 Then
-                While Me._workbook.Sheets(AddinState.Session.SheetSettings.SheetIndex).Rows(lngTemp).Hidden <> False
-                    lngTemp += 1
+            If Me._showOnlyVisible = 1 Then
+                While Me._workbook.Sheets(AddinState.Session.SheetSettings.SheetIndex).Rows(firstRow).Hidden <> False
+                    firstRow += 1
                 End While
             End If
 
             Me.ToolStripStatusLabelInout.Text = "搜索下一条"
-            Me.TextCurrentRow.Text = CStr(lngTemp)
+            Me.TextCurrentRow.Text = CStr(firstRow)
 
             ' Searching backwards from A1 wraps to the last cell holding a value, so lastRow is
             ' one past it; a last used row of 100 gives lastRow 101 and a bar maximum of 102.
             Dim lastRow As Integer = CInt(Me._workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells.Find("*", Me._workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex).Cells(1, 1), XlFindLookIn.xlValues, XlLookAt.xlPart, XlSearchOrder.xlByRows, XlSearchDirection.xlPrevious).Row + 1)
-            Me.ToolStripProgressBarDataInOut.Minimum = lngTemp
+            Me.ToolStripProgressBarDataInOut.Minimum = firstRow
             Me.ToolStripProgressBarDataInOut.Maximum = lastRow + 1
-            Me.ToolStripProgressBarDataInOut.Value = lngTemp
+            Me.ToolStripProgressBarDataInOut.Value = firstRow
 
             ' The loop runs while any value box holds text; when all are empty, the data has
             ' ended.
             While Not Me.AreRowsEmpty()
 
                 Me.ToolStripStatusLabelInout.Text = Me.TextCurrentRow.Text & "搜索中"
-                If Not Me.ImportSheetData(sender, e, CLng(Me.TextCurrentRow.Text), state) Then
+                If Not Me.ImportSheetData(ogsheet, tfsheet, CLng(Me.TextCurrentRow.Text), wbOut) Then
                     Return False
                 End If
 
@@ -120,7 +118,7 @@ Partial Public Class FormDataInput
     ''' <param name="sender">发送者</param>
     ''' <param name="e">事件参数</param>
     ''' <remarks></remarks>
-    Private Sub OnSaveRowClicked(ByVal sender As Object, ByVal e As EventArgs) Handles CommandDeleteRow.Click
+    Private Sub OnDeleteRowClicked(ByVal sender As Object, ByVal e As EventArgs) Handles CommandDeleteRow.Click
         Try
             If AddinState.Session.SheetSettings.CurrentRow > Me._workbook.Application.ActiveSheet.Rows.Count Then
                 MessageBox.Show(Me, "已经没有当前行可删除。", "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -5,7 +5,7 @@ Namespace GalviNor.GarviLia
 Partial Public Class FormDataInput
     Inherits Form
 
-    Private Sub OnNextClicked(ByVal o As Object, ByVal r As System.EventArgs) Handles CommandNewRow.Click
+    Private Sub OnNewRowClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles CommandNewRow.Click
         Try
             If AddinState.Session.SheetSettings.CurrentRow > _workbook.Application.ActiveSheet.Rows.Count Then Exit Sub
 
@@ -17,9 +17,9 @@ Partial Public Class FormDataInput
             Call ShowMessage("", ex, False)
         End Try
     End Sub
-    Private Sub OnPickerClicked(ByVal o As Object, ByVal r As System.EventArgs)
+    Private Sub OnPickerClicked(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The field's Index must be valid for both _valueBoxes and _buttonList.
-        Dim nCol As DataField = TryCast(o.Tag, DataField)
+        Dim nCol As DataField = TryCast(sender.Tag, DataField)
         Dim nIndex As Integer = nCol.Index
         Dim nText As String
         Try

@@ -8,10 +8,10 @@ Namespace GalviNor.GarviLia
 Partial Public Class FormDataInput
     Inherits System.Windows.Forms.Form
 
-    Private iSUB As Integer
+    Private _showOnlyVisible As Integer
 
     ''' <summary>
-    ''' Moves one row down, skipping hidden rows when iSUB is 1, and selects that row in the active
+    ''' Moves one row down, skipping hidden rows when _showOnlyVisible is 1, and selects that row in the active
     ''' cell's column.
     ''' </summary>
     Private Sub ShowNextRow(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommandNext.Click
@@ -22,7 +22,7 @@ Partial Public Class FormDataInput
                 MessageBox.Show(Me, "資料匯入輸出目前列已經超過最大列數.資料已匯入完成", "錯誤", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
-            If iSUB = 1 Then
+            If _showOnlyVisible = 1 Then
                 Do While _workbook.Sheets(AddinState.Session.SheetSettings.SheetIndex).Rows(iRow).Hidden <> False
                     iRow = iRow + 1
                 Loop
@@ -54,7 +54,7 @@ Partial Public Class FormDataInput
     End Sub
 
     ''' <summary>
-    ''' Moves one row up, skipping hidden rows when iSUB is 1.
+    ''' Moves one row up, skipping hidden rows when _showOnlyVisible is 1.
     ''' </summary>
     Private Sub ShowPreviousRow(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommandPre.Click
         Dim iRow As Integer
@@ -63,7 +63,7 @@ Partial Public Class FormDataInput
             If iRow > _workbook.Application.ActiveSheet.Rows.Count Then
                 Exit Sub
             End If
-            If iSUB = 1 Then
+            If _showOnlyVisible = 1 Then
                 If iRow > AddinState.Session.SheetSettings.StartRow Then
                     Do While _workbook.Sheets(AddinState.Session.SheetSettings.SheetIndex).Rows(iRow).Hidden <> False
                         iRow = iRow - 1

@@ -4,13 +4,13 @@ Namespace GalviNor.GarviLia
 Partial Public Class FormDataInput
     Inherits System.Windows.Forms.Form
 
-    Private Sub ShowMappingPanel(o As Object, r As EventArgs) Handles OptionMapping.Click
+    Private Sub ShowMappingPanel(sender As Object, e As EventArgs) Handles OptionMapping.Click
         ' With no columns there are no value boxes to map.
         If AddinState.Session.SheetSettings.Columns.Count = 0 Then
             Return
         End If
         ' Only acts when the option becomes checked.
-        If CBool(o.Checked) Then
+        If CBool(sender.Checked) Then
             ' Any error while switching jumps to L1. The Return before L1 keeps the success path
             ' out of the handler.
             On Error GoTo L1
@@ -99,8 +99,8 @@ L1:
         End If
     End Sub
 
-    Private Sub OnValueBoxEnter(o As Object, r As EventArgs)
-        Dim MyComboBox As DataField = TryCast(o.Tag, DataField)
+    Private Sub OnValueBoxEnter(sender As Object, e As EventArgs)
+        Dim MyComboBox As DataField = TryCast(sender.Tag, DataField)
         Dim index As Integer = MyComboBox.Index
         Try
             ' 目标字段的文本框为空 不显示下拉框 

@@ -19,12 +19,12 @@ Partial Public Class FormDataInput
             ' This check must stay before any indexing into _valueBoxes.
             If _valueBoxes.Count = 0 Then Exit Sub
             Dim LngLine As Integer, LngLineEnd As Integer
-            ' The value read from the box's Tag, times _firstRow * 20, gives the first index of
-            ' the visible block. For example, 2 with _firstRow 1 gives 40, and the block ends at
+            ' The value read from the box's Tag, times _dataGroups * 20, gives the first index of
+            ' the visible block. For example, 2 with _dataGroups 1 gives 40, and the block ends at
             ' 59.
-            LngLine = CInt(CDbl(CallByName(_valueBoxes(nRowIndex).Tag, Localization.StringTable.GetString(12274), CallType.Get)) * _firstRow * 20) '第一行
+            LngLine = CInt(CDbl(CallByName(_valueBoxes(nRowIndex).Tag, Localization.StringTable.GetString(12274), CallType.Get)) * _dataGroups * 20) '第一行
             '下面2行计算每屏共有几行
-            LngLineEnd = CInt(CDbl(CallByName(_valueBoxes(nRowIndex).Tag, Localization.StringTable.GetString(12274), CallType.Get)) * _firstRow * 20 + _firstRow * 20 - 1)
+            LngLineEnd = CInt(CDbl(CallByName(_valueBoxes(nRowIndex).Tag, Localization.StringTable.GetString(12274), CallType.Get)) * _dataGroups * 20 + _dataGroups * 20 - 1)
             ' The last block can be shorter than the others. With 45 columns, an end of 59 is cut
             ' to 44, so focus never moves to an index past the columns.
             If LngLineEnd > AddinState.Session.SheetSettings.Columns.Count - 1 Then LngLineEnd = AddinState.Session.SheetSettings.Columns.Count - 1
@@ -115,9 +115,9 @@ Partial Public Class FormDataInput
         If AddinState.Session.SheetSettings.CurrentRow > CallByName(CallByName(_workbook.Application.ActiveSheet, Localization.StringTable.GetString(3714), CallType.Get), Localization.StringTable.GetString(3690), CallType.Get) Then Exit Sub
         ' If the StartRow cell in this column reads back as an array, the handler writes nothing.
         If IsArray(ReadCellValue(CallByName(_workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex), Localization.StringTable.GetString(3740), CallType.Get, AddinState.Session.SheetSettings.StartRow, CInt(CallByName(_valueBoxes(nRowIndex).Tag, Localization.StringTable.GetString(3656), CallType.Get))))) Then Exit Sub
-        ' With _savedValueTwo = 1, a trailing CRLF or tab is stripped first, so the Enter or Tab
+        ' With _deleteLastCrlf = 1, a trailing CRLF or tab is stripped first, so the Enter or Tab
         ' key used to leave the box is not written into the cell.
-        If _savedValueTwo = 1 Then
+        If _deleteLastCrlf = 1 Then
             If Len(_valueBoxes(nRowIndex).Text) <> 0 Then
                 If Strings.Right(_valueBoxes(nRowIndex).Text, 2) = vbCrLf Or Strings.Right(_valueBoxes(nRowIndex).Text, 2) = vbCrLf Then
                     ' 如果有回车,移除最后一个回车换行符
@@ -130,7 +130,7 @@ Partial Public Class FormDataInput
         End If
         Dim cell As Object = CallByName(_workbook.Worksheets(AddinState.Session.SheetSettings.SheetIndex), Localization.StringTable.GetString(3740), CallType.Get, AddinState.Session.SheetSettings.CurrentRow, CInt(CallByName(_valueBoxes(nRowIndex).Tag, Localization.StringTable.GetString(3656), CallType.Get)))
         If Not cell.Locked Then
-            If _numericMode = 1 Then
+            If _changeBackgroundIfChange = 1 Then
                 ' When both sides are numeric they are compared as numbers. "1.50" against 1.5
                 ' counts as equal and is not marked.
                 If IsNumeric(cell.Value) And IsNumeric(_valueBoxes(nRowIndex).Text) Then

@@ -4,9 +4,8 @@ Namespace GalviNor.GarviLia
 Partial Public Class FormDataInput
     Inherits Form
 
-    Private rowIndex As Integer
 
-    Private Sub ApplyCurrentRow(ByVal o As System.Object, ByVal r As System.EventArgs) Handles TextCurrentRow.TextChanged
+    Private Sub ApplyCurrentRow(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextCurrentRow.TextChanged
         Try
             ' This runs on every keystroke, so empty or non-numeric text exits quietly and leaves
             ' the current row unchanged.
@@ -32,9 +31,9 @@ Partial Public Class FormDataInput
 
                 Dim sheet As Object = Me._workbook.Sheets(AddinState.Session.SheetSettings.SheetIndex)
 
-                ' Hidden rows are refused only when rowIndex is 1; otherwise hidden rows load like
+                ' Hidden rows are refused only when _showOnlyVisible is 1; otherwise hidden rows load like
                 ' any other.
-                If Me.rowIndex = 1 And sheet.Rows(AddinState.Session.SheetSettings.CurrentRow).Hidden Then
+                If Me._showOnlyVisible = 1 And sheet.Rows(AddinState.Session.SheetSettings.CurrentRow).Hidden Then
                     Me.ToolStripStatusLabelInout.Text = "第 " & AddinState.Session.SheetSettings.CurrentRow & " 行在表格中被隐藏，无法进行编辑 "
 
                 Else
@@ -89,7 +88,7 @@ Partial Public Class FormDataInput
         End Try
     End Sub
 
-    Private Sub TextTitleRow_Enter(ByVal o As System.Object, ByVal r As System.EventArgs) Handles TextTitleRow.Enter
+    Private Sub TextTitleRow_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextTitleRow.Enter
         Try
             Me.ToolStripStatusLabelInout.Text = AddinStringResource.v10018
         Catch ex As Exception
@@ -97,7 +96,7 @@ Partial Public Class FormDataInput
         End Try
     End Sub
 
-    Private Sub ValidateTitleRow(ByVal o As System.Object, ByVal r As System.EventArgs) Handles TextTitleRow.Leave
+    Private Sub ValidateTitleRow(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextTitleRow.Leave
         Try
 
             If Trim(Me.TextTitleRow.Text) = "" Then

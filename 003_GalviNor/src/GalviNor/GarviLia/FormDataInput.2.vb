@@ -10,9 +10,9 @@ Namespace GalviNor.GarviLia
         ''' </summary>
         Dim _labelWidth As Integer = 160 '显示的最小宽度
         ''' <summary>
-        ''' Width of each value box in pixels, despite the name.
+        ''' Width of each value box in pixels.
         ''' </summary>
-        Dim _columnCount As Integer = 200 '显示的最小宽度
+        Dim _textBoxWidth As Integer = 200 '显示的最小宽度
         ''' <summary>
         ''' 标题输入框
         ''' </summary>
@@ -45,20 +45,18 @@ Namespace GalviNor.GarviLia
             Dim formHeightDiff As Integer = (Me.Height - Me.ClientSize.Height) - (2 * widthSpliter)
 
             ' A failed parse sets the target to 0, replacing the field's initial value, so a zero
-            ' _firstRow is treated below as "not set".
+            ' _dataGroups is treated below as "not set".
             ' The settings are the ones GroupSettingsForm saves, with its defaults.
-            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "DataGroups", "2"), _firstRow)
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "DataGroups", "2"), _dataGroups)
             Integer.TryParse(GetSetting(REG_AppName, "OPTION", "DataGroups", "2"), maxGroup)
-            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "DeleteLastCrlf", "1"), _savedValueTwo)
-            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "ChangeBackgroudIfChange", "1"), _numericMode)
-            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "DisplayLastRowWhenLoadForm", "0"), _progressValue)
-            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "ShowColumnName", "1"), _savedValueFive)
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "DeleteLastCrlf", "1"), _deleteLastCrlf)
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "ChangeBackgroudIfChange", "1"), _changeBackgroundIfChange)
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "DisplayLastRowWhenLoadForm", "0"), _displayLastRowWhenLoadForm)
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "ShowColumnName", "1"), _showColumnName)
             Integer.TryParse(GetSetting(REG_AppName, "OPTION", "LabelWidth", "120"), _labelWidth)
-            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "TextBoxWidth", "160"), _columnCount)
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "TextBoxWidth", "160"), _textBoxWidth)
             ' Hidden rows are skipped (moving, searching, loading) when only visible data is shown.
-            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "ShowOnlyVisible", "1"), iSUB)
-            _searchMode = iSUB
-            rowIndex = iSUB
+            Integer.TryParse(GetSetting(REG_AppName, "OPTION", "ShowOnlyVisible", "1"), _showOnlyVisible)
 
             _workbook = currentActiveBook
             '如果显示的文本的最有宽度是占的行数，则最多能显示多少行
@@ -66,36 +64,36 @@ Namespace GalviNor.GarviLia
             Dim GroupHeight As Integer
             ' With no saved group count, use the primary screen width: 1201–1599 gives 4, 1600 and
             ' over gives 5, otherwise 3 (including exactly 1200).
-            If _firstRow = 0 Then
+            If _dataGroups = 0 Then
                 GroupWidth = Screen.PrimaryScreen.Bounds.Width
                 GroupHeight = Screen.PrimaryScreen.Bounds.Height
 
                 If GroupWidth > 1200 And GroupWidth < 1600 Then
-                    _firstRow = 4
+                    _dataGroups = 4
                 ElseIf GroupWidth >= 1600 Then
-                    _firstRow = 5
+                    _dataGroups = 5
                 Else
-                    _firstRow = 3
+                    _dataGroups = 3
                 End If
             End If
             Dim columns As Integer
             Try
                 ' Each group holds 20 fields, so this is the number of groups; 45 mapped columns
                 ' give 3.
-                _currentRow = Math.Ceiling(AddinState.Session.SheetSettings.Columns.Count / 20)
-                ' Show at most _firstRow groups side by side, and never fewer than 2. With no
+                _groupCount = Math.Ceiling(AddinState.Session.SheetSettings.Columns.Count / 20)
+                ' Show at most _dataGroups groups side by side, and never fewer than 2. With no
                 ' mapped columns this stays 0, and the code below ends in the Catch.
-                If _currentRow > _firstRow Then '横向平铺大于指定列暂时竖向平铺
-                    columns = _firstRow
+                If _groupCount > _dataGroups Then '横向平铺大于指定列暂时竖向平铺
+                    columns = _dataGroups
                 Else
-                    columns = _currentRow
+                    columns = _groupCount
                 End If
                 If columns = 1 Then
                     columns = 2
                 End If
                 ' Number of horizontal scroll positions; 7 groups shown 3 at a time give ceil(7/3)
                 ' = 3.
-                AddinState.Session.SheetSettings.GroupColumn = Math.Ceiling(_currentRow / columns)
+                AddinState.Session.SheetSettings.GroupColumn = Math.Ceiling(_groupCount / columns)
                 Dim sizeFont As System.Drawing.Font = New System.Drawing.Font(Me.LabelTitleRow.Font.FontFamily, 26, Me.LabelTitleRow.Font.Style)
                 Dim i As Integer
                 Dim field As DataField
@@ -120,7 +118,7 @@ Namespace GalviNor.GarviLia
                         .Font = LabelMappingSheet.Font
                         ' Group Mod columns reuses the same slots on every page, and the step is
                         ' label + box + 12-pixel button + 4 gaps: 160 + 200 gives 380 pixels.
-                        .Left = 4 + (field.Group Mod columns) * (4 + _labelWidth + _columnCount + 12 + 4)
+                        .Left = 4 + (field.Group Mod columns) * (4 + _labelWidth + _textBoxWidth + 12 + 4)
                         ' A 27-pixel pitch leaves 2 pixels between 25-pixel rows.
                         .Top = 15 + field.GroupRow * 27
                         .Tag = field
@@ -132,7 +130,7 @@ Namespace GalviNor.GarviLia
                     With InputBox
                         .Visible = True
                         .Parent = GroupBoxInputColumns
-                        .Width = _columnCount
+                        .Width = _textBoxWidth
                         .Height = 25
                         .Left = TextInput.Left + 4 + TextInput.Width + 4
                         .Top = TextInput.Top

@@ -49,7 +49,7 @@ Namespace GalviNor.GarviLia
 
                         ' A blank header with this setting gets the address twice, as address,
                         ' colon, colon, space, address.
-                        If _savedValueFive = 1 Then
+                        If _showColumnName = 1 Then
                             _labelList(colTHIndex).Text = _labelList(colTHIndex).Text & ": " & Common.GetColumnAddress(CStr(.Cells(AddinState.Session.SheetSettings.StartRow, _labelList(colTHIndex).Tag.Column).Address), False)
                         End If
 

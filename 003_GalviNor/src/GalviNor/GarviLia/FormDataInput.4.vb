@@ -5,9 +5,9 @@ Partial Public Class FormDataInput
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub OnFieldCellSelect(ByVal o As Object, ByVal r As System.EventArgs)
+    Private Sub OnFieldCellSelect(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            Dim field As DataField = TryCast(CallByName(o, Localization.StringTable.o8TqddY8oe(9576), CallType.Get), DataField)
+            Dim field As DataField = TryCast(CallByName(sender, Localization.StringTable.o8TqddY8oe(9576), CallType.Get), DataField)
             Dim fieldIndex As Integer = field.Index
             ' Rows past a value read by name from the active sheet are ignored.
             If AddinState.Session.SheetSettings.CurrentRow > CallByName(CallByName(_workbook.Application.ActiveSheet, Localization.StringTable.o8TqddY8oe(3714), CallType.Get), Localization.StringTable.o8TqddY8oe(3690), CallType.Get) Then
@@ -53,7 +53,7 @@ Partial Public Class FormDataInput
         End Try
     End Sub
 
-    Private Sub OnComboColumnValueEnter(ByVal o As Object, ByVal r As System.EventArgs) Handles ComboColumnValue.Enter
+    Private Sub OnComboColumnValueEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboColumnValue.Enter
         Try
             ' All text is selected on entry so typing replaces the value.
             ComboColumnValue.SelectionStart = 0
@@ -72,14 +72,14 @@ Partial Public Class FormDataInput
 
     End Sub
 
-    Private Sub OnComboColumnValueKeyDown(ByVal o As Object, ByVal r As System.Windows.Forms.KeyEventArgs) Handles ComboColumnValue.KeyDown
-        If r.KeyCode = System.Windows.Forms.Keys.Escape Then
+    Private Sub OnComboColumnValueKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ComboColumnValue.KeyDown
+        If e.KeyCode = System.Windows.Forms.Keys.Escape Then
             '按下ESC恢复原来的text，并失去焦点。
             ComboColumnValue.Text = _valueBoxes(_activeIndex).Text
             ComboColumnValue.Visible = False
             _valueBoxes(_activeIndex).Focus()
         End If
-        If r.KeyCode = System.Windows.Forms.Keys.Enter Then
+        If e.KeyCode = System.Windows.Forms.Keys.Enter Then
             '回车修改text，并失去焦点。
             _valueBoxes(_activeIndex).Text = ComboColumnValue.Text
             ComboColumnValue.Visible = False
@@ -87,13 +87,13 @@ Partial Public Class FormDataInput
         End If
     End Sub
 
-    Private Sub CommitColumnValue(ByVal o As Object, ByVal r As System.EventArgs) Handles ComboColumnValue.Leave
+    Private Sub CommitColumnValue(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboColumnValue.Leave
 
         Try
             _valueBoxes(_activeIndex).Text = ComboColumnValue.Text
-            ' Only when _savedValueTwo is 1, one trailing CR+LF and then one trailing comma are
+            ' Only when _deleteLastCrlf is 1, one trailing CR+LF and then one trailing comma are
             ' cut, so "a,b," plus CR+LF becomes "a,b".
-            If _savedValueTwo = 1 Then
+            If _deleteLastCrlf = 1 Then
                 If Len(_valueBoxes(_activeIndex).Text) <> 0 Then
                     If Microsoft.VisualBasic.Right(_valueBoxes(_activeIndex).Text, 2) = vbCr & vbLf _
                         Or Microsoft.VisualBasic.Right(_valueBoxes(_activeIndex).Text, 2) = vbCr & vbLf Then
@@ -131,7 +131,7 @@ Partial Public Class FormDataInput
 
     End Sub
 
-    Private Sub OnMappingSheetChanged(ByVal o As Object, ByVal r As System.EventArgs) Handles ComboMappingSheetName.SelectedIndexChanged
+    Private Sub OnMappingSheetChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboMappingSheetName.SelectedIndexChanged
         Try
             Dim z As Object
             Dim i As Integer
@@ -188,7 +188,7 @@ Partial Public Class FormDataInput
         End Try
     End Sub
 
-    Private Sub OnOutputSheetClick(ByVal o As Object, ByVal r As System.EventArgs) Handles ComboOutputSheetName.SelectedIndexChanged
+    Private Sub OnOutputSheetChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboOutputSheetName.SelectedIndexChanged
         Try
             ' The workbook is activated before the sheet so the chosen sheet shows even when
             ' another workbook is in front.

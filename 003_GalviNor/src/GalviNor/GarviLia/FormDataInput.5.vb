@@ -3,7 +3,7 @@ Namespace GalviNor.GarviLia
 Partial Public Class FormDataInput
     Inherits System.Windows.Forms.Form
 
-    Private Sub LocateCurrentRow(ByVal o As System.Object, ByVal r As System.EventArgs) Handles CommandCopy.Click
+    Private Sub CopyActiveRow(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommandCopy.Click
         Try
             Dim newRow As Integer, activeRow As Integer
             ' Searching backwards from A1 wraps to the sheet end, so this finds the last "<<"

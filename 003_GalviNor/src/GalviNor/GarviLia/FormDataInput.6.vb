@@ -11,7 +11,7 @@ Partial Public Class FormDataInput
     ''' Validates the chosen mapping sheet, collects its rows as single-cell or extended-range
     ''' entries, then imports from one worksheet or from every matching workbook in a folder.
     ''' </summary>
-    Private Sub ImportButton_Click(o As System.Object, r As System.EventArgs) Handles CommandDataImport.Click
+    Private Sub ImportButton_Click(sender As System.Object, e As System.EventArgs) Handles CommandDataImport.Click
 
         Dim gridArrayExtendExcel As AddinState.Session.MappingRow
 

@@ -198,13 +198,13 @@ Namespace GalviNor.GarviLia
                 ' new-sheet layout. Both write into a newly added workbook. A non-numeric row text
                 ' throws in CLng and is caught below.
                 If err_row = System.Windows.Forms.DialogResult.Yes Then
-                    _cachedValue = _workbook.Application.Workbooks.Add()
-                    If ImportSheetData(dataSheetIn, dataSheetOut, CInt(CLng(Me.TextCurrentRow.Text)), _cachedValue) = False Then
+                    _outputWorkbook = _workbook.Application.Workbooks.Add()
+                    If ImportSheetData(dataSheetIn, dataSheetOut, CInt(CLng(Me.TextCurrentRow.Text)), _outputWorkbook) = False Then
                         Exit Sub
                     End If
                 ElseIf err_row = System.Windows.Forms.DialogResult.No Then
-                    _cachedValue = _workbook.Application.Workbooks.Add()
-                    If SearchNextMatch(dataSheetIn, dataSheetOut, _cachedValue) = False Then
+                    _outputWorkbook = _workbook.Application.Workbooks.Add()
+                    If SearchNextMatch(dataSheetIn, dataSheetOut, _outputWorkbook) = False Then
                         Exit Sub
                     End If
                 End If

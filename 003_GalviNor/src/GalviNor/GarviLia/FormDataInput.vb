@@ -16,11 +16,8 @@ Partial Public Class FormDataInput
     Friend WithEvents MonthCalendarSelectValue As System.Windows.Forms.MonthCalendar
 
 #Region "変数"
-    Private _firstRow As Integer
-    Private _lastRow As Integer
-    Private _scrollPosition As Integer
-    Private _displayOffset As Integer
-    Private _currentRow As Integer
+    Private _dataGroups As Integer
+    Private _groupCount As Integer
 
     'コントロールの配列を作成する
 
@@ -31,16 +28,13 @@ Partial Public Class FormDataInput
     Private _workbook As Workbook
     Private _activeIndex As Integer
     Private _savedTabIndex As Integer
-    Private _savedValueOne As Integer
-    Private _savedValueTwo As Integer
-    Private _numericMode As Integer
-    Private _progressValue As Integer
-    Private _savedValueFive As Integer
-    Private _errorCount As Integer
+    Private _deleteLastCrlf As Integer
+    Private _changeBackgroundIfChange As Integer
+    Private _displayLastRowWhenLoadForm As Integer
+    Private _showColumnName As Integer
     '
-    Private _fontSize As Single
 
-    Private _cachedValue As Object
+    Private _outputWorkbook As Object
 #End Region
 
     'Form は、コンポーネント一覧に後処理を実行するために dispose をオーバーライドします。

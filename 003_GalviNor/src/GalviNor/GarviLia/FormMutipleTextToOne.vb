@@ -25,11 +25,11 @@ Public Class FormMutipleTextToOne
 
 
 #Region "ボタンを押下時の処理一覧"
-    Private Sub CommandCancel_Click(ByVal o As Object, ByVal r As System.EventArgs) Handles CommandCancel.Click
+    Private Sub CommandCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CommandCancel.Click
         IsCanceled = False
         Me.Close()
     End Sub
-    Private Sub CommandOK_Click(ByVal o As Object, ByVal r As System.EventArgs) Handles CommandOK.Click
+    Private Sub CommandOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CommandOK.Click
 
         Dim csvFile As String
 
@@ -343,7 +343,7 @@ Public Class FormMutipleTextToOne
 
 
     End Sub
-    Private Sub CommandSelectFolder_Click(ByVal o As Object, ByVal r As System.EventArgs) Handles CommandSelectFolder.Click
+    Private Sub CommandSelectFolder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CommandSelectFolder.Click
         Try
             If Me.FolderBrowserDialogOutputFolder.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
 
@@ -362,14 +362,14 @@ Public Class FormMutipleTextToOne
     ''' This only sets the flag. The running loop sees it after its next DoEvents, once the current
     ''' file is done.
     ''' </summary>
-    Private Sub ToolStripStatusLabelStop_Click(ByVal o As Object, ByVal r As System.EventArgs) Handles ToolStripStatusLabelStop.Click
+    Private Sub ToolStripStatusLabelStop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripStatusLabelStop.Click
         If MessageBox.Show(Me, "処理を中止してよろしいでしょうか？ " & Chr(13) & Chr(10) &
                            "  ※途中で停止した除きたい読込みファイルがある場合は、Excelに出力ではなく、テキストに出力した後にExcelで開いて行って下さい。", "ご案内", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             IsCanceled = True
         End If
     End Sub
 
-    Private Sub FormMutipleTextToOne_Load(ByVal o As Object, ByVal r As System.EventArgs) Handles MyBase.Load
+    Private Sub FormMutipleTextToOne_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
         ' The Key is what gets saved and passed to OpenText. The Value is only the text shown in
@@ -585,7 +585,7 @@ Public Class FormMutipleTextToOne
     ''' Only this radio's event is handled. It fires both when the radio is checked and when it is
     ''' unchecked, so selecting fixed width also passes through here.
     ''' </summary>
-    Private Sub RadioButtonDelimited_CheckedChanged(ByVal o As Object, ByVal r As System.EventArgs) Handles RadioButtonDelimited.CheckedChanged
+    Private Sub RadioButtonDelimited_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButtonDelimited.CheckedChanged
 
         If Me.RadioButtonDelimited.Checked Then
             Me.CheckBoxComma.Visible = True
@@ -679,7 +679,7 @@ Public Class FormMutipleTextToOne
     ''' Both output radios run the same logic based on RadioButtonOutputExcel, so whichever event
     ''' fires, the result is the same.
     ''' </summary>
-    Private Sub RadioButtonOutputExcel_CheckedChanged(ByVal o As Object, ByVal r As System.EventArgs) Handles RadioButtonOutputExcel.CheckedChanged
+    Private Sub RadioButtonOutputExcel_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButtonOutputExcel.CheckedChanged
 
         If Me.RadioButtonOutputExcel.Checked Then
             Me.GroupBoxExcelOptions.Visible = True
@@ -692,7 +692,7 @@ Public Class FormMutipleTextToOne
         End If
     End Sub
 
-    Private Sub RadioButtonOutputText_CheckedChanged(ByVal o As Object, ByVal r As System.EventArgs) Handles RadioButtonOutputText.CheckedChanged
+    Private Sub RadioButtonOutputText_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButtonOutputText.CheckedChanged
 
         If Me.RadioButtonOutputExcel.Checked Then
             Me.GroupBoxExcelOptions.Visible = True
@@ -708,7 +708,7 @@ Public Class FormMutipleTextToOne
     ''' The Excel options are shown with this box because OpenText uses them to open the merged
     ''' file.
     ''' </summary>
-    Private Sub CheckBoxOpenByExcel_CheckedChanged(ByVal o As Object, ByVal r As System.EventArgs) Handles CheckBoxOpenByExcel.CheckedChanged
+    Private Sub CheckBoxOpenByExcel_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxOpenByExcel.CheckedChanged
 
         If Me.CheckBoxOpenByExcel.Checked Then
             Me.GroupBoxExcelOptions.Visible = True
@@ -717,7 +717,7 @@ Public Class FormMutipleTextToOne
         End If
     End Sub
 
-    Private Sub GroupBoxExcelOptions_Enter(ByVal o As Object, ByVal r As System.EventArgs) Handles GroupBoxExcelOptions.Enter
+    Private Sub GroupBoxExcelOptions_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupBoxExcelOptions.Enter
 
     End Sub
 End Class
