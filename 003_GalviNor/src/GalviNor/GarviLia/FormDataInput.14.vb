@@ -18,24 +18,24 @@ Partial Public Class FormDataInput
                 Exit Sub
             End If
 
-            Dim rt As Object
+            Dim mappingSheet As Object
             ' Only Yes reuses the existing sheet; No and Cancel both end the save.
             If isSheetExist(_workbook, AddinState.Session.SheetSettings.MappingSheetName) Then
                 Dim dr = MessageBox.Show(Me, Localization.StringTable.GetString(9586) & AddinState.Session.SheetSettings.MappingSheetName & Localization.StringTable.GetString(11696), Localization.StringTable.GetString(3488), MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 If dr = DialogResult.Yes Then
-                    rt = _workbook.Sheets(AddinState.Session.SheetSettings.MappingSheetName)
+                    mappingSheet = _workbook.Sheets(AddinState.Session.SheetSettings.MappingSheetName)
                     ComboMappingSheetName.Items.Add(AddinState.Session.SheetSettings.MappingSheetName)
                 Else
                     Return
                 End If
             Else
-                rt = _workbook.Worksheets.Add()
-                rt.name = AddinState.Session.SheetSettings.MappingSheetName
+                mappingSheet = _workbook.Worksheets.Add()
+                mappingSheet.name = AddinState.Session.SheetSettings.MappingSheetName
             End If
 
-            rt.Cells(1, 1).Value = Localization.StringTable.GetString(9616)
-            rt.Cells(1, 2).Value = Localization.StringTable.GetString(9634)
-            rt.Cells(1, 3).Value = Localization.StringTable.GetString(11740)
+            mappingSheet.Cells(1, 1).Value = Localization.StringTable.GetString(9616)
+            mappingSheet.Cells(1, 2).Value = Localization.StringTable.GetString(9634)
+            mappingSheet.Cells(1, 3).Value = Localization.StringTable.GetString(11740)
             Dim sTmp As String
             ' _valueBoxes and _labelList are indexed by position here, so each must hold at least
             ' Columns.Count items.
@@ -96,10 +96,10 @@ Partial Public Class FormDataInput
 
             Dim srow As Integer
             ' Row 1 keeps the header written above.
-            For srow = 2 To CallByName(rt, Localization.StringTable.GetString(9748), CallType.Get).Rows.Count
-                rt.Cells(srow, 1).Value = ""
-                rt.Cells(srow, 2).Value = ""
-                rt.Cells(srow, 3).Value = ""
+            For srow = 2 To CallByName(mappingSheet, Localization.StringTable.GetString(9748), CallType.Get).Rows.Count
+                mappingSheet.Cells(srow, 1).Value = ""
+                mappingSheet.Cells(srow, 2).Value = ""
+                mappingSheet.Cells(srow, 3).Value = ""
             Next
             ' Output rows are packed from row 2, so a sheet row need not match its box index.
             srow = 2
@@ -111,10 +111,10 @@ Partial Public Class FormDataInput
 
                 ' The number is StartNumber plus the box index, so blank boxes leave gaps. With
                 ' StartNumber 1 and boxes 0 and 2 filled, the values are 1 and 3.
-                rt.cells(srow, 1).value = AddinState.Session.SheetSettings.StartColumn + row
+                mappingSheet.cells(srow, 1).value = AddinState.Session.SheetSettings.StartColumn + row
                 ' The untrimmed text is stored, including any offset suffix.
-                rt.cells(srow, 2).value = _valueBoxes(row).Text
-                rt.cells(srow, 3).value = _labelList(row).Text
+                mappingSheet.cells(srow, 2).value = _valueBoxes(row).Text
+                mappingSheet.cells(srow, 3).value = _labelList(row).Text
                 srow = srow + 1
             Next
 

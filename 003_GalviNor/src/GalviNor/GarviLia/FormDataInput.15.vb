@@ -79,15 +79,15 @@ Partial Public Class FormDataInput
             End If
 
             If Me.ComboMappingSheetName.Text <> "" Then
-                Dim Pool As Object = _workbook.Sheets(Me.ComboMappingSheetName.Text)
+                Dim mappingSheet As Object = _workbook.Sheets(Me.ComboMappingSheetName.Text)
                 ' Column A of rows 2 to Count+2 holds a field number and column B the source field
                 ' name. Subtracting FieldOffset gives the value box index: with FieldOffset 1, a 3
                 ' in column A fills box 2.
                 For fieldIndex As Integer = 2 To AddinState.Session.SheetSettings.Columns.Count + 2
-                    If Pool.Cells(fieldIndex, 1).Value IsNot Nothing AndAlso (Pool.Cells(fieldIndex, 1).Value.ToString() <> "" AndAlso _
-                        IsNumeric(Pool.Cells(fieldIndex, 1).Value) AndAlso _
-                        Pool.Cells(fieldIndex, 1).Value - AddinState.Session.SheetSettings.StartColumn < AddinState.Session.SheetSettings.Columns.Count) Then
-                        _valueBoxes(CInt(Pool.Cells(fieldIndex, 1).Value - AddinState.Session.SheetSettings.StartColumn)).Text = CStr(Pool.Cells(fieldIndex, 2).Value)
+                    If mappingSheet.Cells(fieldIndex, 1).Value IsNot Nothing AndAlso (mappingSheet.Cells(fieldIndex, 1).Value.ToString() <> "" AndAlso _
+                        IsNumeric(mappingSheet.Cells(fieldIndex, 1).Value) AndAlso _
+                        mappingSheet.Cells(fieldIndex, 1).Value - AddinState.Session.SheetSettings.StartColumn < AddinState.Session.SheetSettings.Columns.Count) Then
+                        _valueBoxes(CInt(mappingSheet.Cells(fieldIndex, 1).Value - AddinState.Session.SheetSettings.StartColumn)).Text = CStr(mappingSheet.Cells(fieldIndex, 2).Value)
                     End If
                 Next
             End If
@@ -100,8 +100,8 @@ L1:
     End Sub
 
     Private Sub OnValueBoxEnter(sender As Object, e As EventArgs)
-        Dim MyComboBox As DataField = TryCast(sender.Tag, DataField)
-        Dim index As Integer = MyComboBox.Index
+        Dim field As DataField = TryCast(sender.Tag, DataField)
+        Dim index As Integer = field.Index
         Try
             ' 目标字段的文本框为空 不显示下拉框 
             If _valueBoxes.Count = 0 Then

@@ -97,7 +97,7 @@ Namespace GalviNor.GarviLia
                 Dim sizeFont As System.Drawing.Font = New System.Drawing.Font(Me.LabelTitleRow.Font.FontFamily, 26, Me.LabelTitleRow.Font.Style)
                 Dim i As Integer
                 Dim field As DataField
-                Dim ButtonInputBox As Button
+                Dim pickerButton As Button
                 For i = 0 To AddinState.Session.SheetSettings.Columns.Count - 1
                     field = New DataField
                     field.Index = i
@@ -108,8 +108,8 @@ Namespace GalviNor.GarviLia
                     field.Group = Math.Ceiling((i + 1) / 20) - 1
                     field.GroupRow = i Mod 20
 
-                    Dim TextInput As New Label
-                    With TextInput
+                    Dim captionLabel As New Label
+                    With captionLabel
                         .Visible = True
                         .Parent = GroupBoxInputColumns
                         .Width = _labelWidth
@@ -123,17 +123,17 @@ Namespace GalviNor.GarviLia
                         .Top = 15 + field.GroupRow * 27
                         .Tag = field
                     End With
-                    AddHandler TextInput.Click, AddressOf HideCalendarOnLeave
+                    AddHandler captionLabel.Click, AddressOf HideCalendarOnLeave
 
-                    Dim InputBox As New RichTextBox
+                    Dim valueBox As New RichTextBox
 
-                    With InputBox
+                    With valueBox
                         .Visible = True
                         .Parent = GroupBoxInputColumns
                         .Width = _textBoxWidth
                         .Height = 25
-                        .Left = TextInput.Left + 4 + TextInput.Width + 4
-                        .Top = TextInput.Top
+                        .Left = captionLabel.Left + 4 + captionLabel.Width + 4
+                        .Top = captionLabel.Top
                         .Tag = field
                         .TabStop = True
                         ' Tab order follows field order across all groups.
@@ -141,29 +141,29 @@ Namespace GalviNor.GarviLia
                         .ScrollBars = RichTextBoxScrollBars.None
                         .Multiline = True
                     End With
-                    AddHandler InputBox.Click, AddressOf OnFieldCellSelect
-                    AddHandler InputBox.Enter, AddressOf OnValueBoxEnter
-                    AddHandler InputBox.KeyDown, AddressOf OnGridKeyDown
-                    AddHandler InputBox.Leave, AddressOf OnCellEnter
-                    AddHandler InputBox.MouseWheel, AddressOf InputBox_MouseWheel
-                    ButtonInputBox = New Button
-                    ButtonInputBox.Text = ""
-                    With ButtonInputBox
+                    AddHandler valueBox.Click, AddressOf OnFieldCellSelect
+                    AddHandler valueBox.Enter, AddressOf OnValueBoxEnter
+                    AddHandler valueBox.KeyDown, AddressOf OnGridKeyDown
+                    AddHandler valueBox.Leave, AddressOf OnCellEnter
+                    AddHandler valueBox.MouseWheel, AddressOf InputBox_MouseWheel
+                    pickerButton = New Button
+                    pickerButton.Text = ""
+                    With pickerButton
                         .Visible = True
                         .Parent = GroupBoxInputColumns
                         .Width = 12
                         .Height = 25
-                        .Left = InputBox.Left + InputBox.Width
-                        .Top = InputBox.Top
+                        .Left = valueBox.Left + valueBox.Width
+                        .Top = valueBox.Top
                         .Text = ""
                         .Tag = field
                         .TabStop = False
                     End With
-                    AddHandler ButtonInputBox.Click, AddressOf OnPickerClicked
+                    AddHandler pickerButton.Click, AddressOf OnPickerClicked
 
-                    _labelList.Add(TextInput)
-                    _valueBoxes.Add(InputBox)
-                    _buttonList.Add(ButtonInputBox)
+                    _labelList.Add(captionLabel)
+                    _valueBoxes.Add(valueBox)
+                    _buttonList.Add(pickerButton)
                 Next
 
                 Dim r As Integer

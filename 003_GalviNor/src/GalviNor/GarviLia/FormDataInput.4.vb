@@ -133,7 +133,7 @@ Partial Public Class FormDataInput
 
     Private Sub OnMappingSheetChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboMappingSheetName.SelectedIndexChanged
         Try
-            Dim z As Object
+            Dim mappingSheet As Object
             Dim i As Integer
 
             If ComboMappingSheetName.Text = "" Then
@@ -145,11 +145,11 @@ Partial Public Class FormDataInput
                 Exit Sub
             End If
 
-            z = _workbook.Sheets(ComboMappingSheetName.Text)
+            mappingSheet = _workbook.Sheets(ComboMappingSheetName.Text)
 
             ' A1 must equal "@Code" and B1 "FieldName" exactly. Otherwise nothing changes, not
             ' even the stored mapping sheet name.
-            If GRID_RangeSetting_Row.Equals(z.Cells(1, 1).Text) = False Or GRID_RangeSetting_Column.Equals(z.Cells(1, 2).Text) = False Then
+            If GRID_RangeSetting_Row.Equals(mappingSheet.Cells(1, 1).Text) = False Or GRID_RangeSetting_Column.Equals(mappingSheet.Cells(1, 2).Text) = False Then
 
                 '如果没有找到必须的字段，则不改变当前工作表
                 MessageBox.Show(Me, "所选工作表没找到""@Code, FieldName""结构", "错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -158,7 +158,7 @@ Partial Public Class FormDataInput
 
 
             If ComboMappingSheetName.Text <> "" Then
-                z = _workbook.Sheets(ComboMappingSheetName.Text)
+                mappingSheet = _workbook.Sheets(ComboMappingSheetName.Text)
                 If OptionDataInput.Checked = False Then
                     For i = 0 To AddinState.Session.SheetSettings.Columns.Count - 1
                         ' Every box is cleared first, so fields with no row on the mapping sheet
@@ -169,10 +169,10 @@ Partial Public Class FormDataInput
                         ' Row 1 is the header. Column A minus the offset gives the box index, e.g.
                         ' offset 1 and code 3 fill box 2. Results not below Columns.Count are
                         ' skipped.
-                        If Not z.Cells(i, 1).Value Is Nothing AndAlso z.Cells(i, 1).Text <> "" _
-                            AndAlso IsNumeric(z.Cells(i, 1).Text) _
-                            AndAlso z.Cells(i, 1).Value - AddinState.Session.SheetSettings.StartColumn < AddinState.Session.SheetSettings.Columns.Count Then
-                            _valueBoxes(CInt(z.Cells(i, 1).Value - AddinState.Session.SheetSettings.StartColumn)).Text = CStr(z.Cells(i, 2).Value)
+                        If Not mappingSheet.Cells(i, 1).Value Is Nothing AndAlso mappingSheet.Cells(i, 1).Text <> "" _
+                            AndAlso IsNumeric(mappingSheet.Cells(i, 1).Text) _
+                            AndAlso mappingSheet.Cells(i, 1).Value - AddinState.Session.SheetSettings.StartColumn < AddinState.Session.SheetSettings.Columns.Count Then
+                            _valueBoxes(CInt(mappingSheet.Cells(i, 1).Value - AddinState.Session.SheetSettings.StartColumn)).Text = CStr(mappingSheet.Cells(i, 2).Value)
                         End If
                     Next
                 End If

@@ -13,7 +13,7 @@ Partial Public Class FormDataInput
     ''' </summary>
     Private Sub ImportButton_Click(sender As System.Object, e As System.EventArgs) Handles CommandDataImport.Click
 
-        Dim gridArrayExtendExcel As AddinState.Session.MappingRow
+        Dim mappingRow As AddinState.Session.MappingRow
 
         Try
 
@@ -156,7 +156,7 @@ Partial Public Class FormDataInput
                                     '  Setep.1-4 Add ColID extend Excel to array
                                     '
 
-                                    With gridArrayExtendExcel
+                                    With mappingRow
                                         .intInColumn = CInt(wksMapping.Cells(I, 1).Text)
                                         .strOutSheet = wksMapping.Cells(I, 2).Text
                                         .intCurrentRow = oSheetGetRange.Row
@@ -179,7 +179,7 @@ Partial Public Class FormDataInput
                                         If intImportRows > .intOutColumnCount Then
                                             .intOutColumnCount = intImportRows
                                         End If
-                                        AddinState.Session.AddDataColumn(gridArrayExtendExcel)
+                                        AddinState.Session.AddDataColumn(mappingRow)
                                     End With
                                 End If
                             End If
@@ -231,10 +231,10 @@ Partial Public Class FormDataInput
                     ComboBoxImportDataSheet.Focus()
                     Exit Sub
                 End If
-                Dim Source As Worksheet
-                Source = _workbook.Worksheets(ComboBoxImportDataSheet.Text)
+                Dim sourceSheet As Worksheet
+                sourceSheet = _workbook.Worksheets(ComboBoxImportDataSheet.Text)
 
-                WriteSheetEntries(Source, lngRowCount, True)
+                WriteSheetEntries(sourceSheet, lngRowCount, True)
             Else
 
                 Dim fso As Object

@@ -7,7 +7,7 @@ Namespace GalviNor.GarviLia
 
         Private Sub RunMapping_Click(sender As Object, e As EventArgs) Handles CommandDataOutput.Click
             Try
-                Dim recTemp As AddinState.Session.MappingRow
+                Dim mappingRow As AddinState.Session.MappingRow
                 Dim outColumnNumber As Integer
                 Dim dataIn As Object
                 Dim dataSheetIn As Object
@@ -125,19 +125,19 @@ Namespace GalviNor.GarviLia
                                         AddinState.Session.CellTargets(UBound(AddinState.Session.CellTargets)).intInColumn = dataSheetIn.Cells(I, 1).Value
                                         AddinState.Session.CellTargets(UBound(AddinState.Session.CellTargets)).strOutColumn = strTempCategory
                                     Else
-                                        recTemp.intInColumn = dataSheetIn.Cells(I, 1).Value
+                                        mappingRow.intInColumn = dataSheetIn.Cells(I, 1).Value
                                         ' This stores the whole column-B text, including any "//"
                                         ' field suffix. strOutColumn for single cells stores only
                                         ' the part before "//".
-                                        recTemp.strOutSheet = dataSheetIn.Cells(I, 2).Value
-                                        recTemp.intCurrentRow = dataIn.Row
-                                        recTemp.intCurrentColumn = dataIn.Column
+                                        mappingRow.strOutSheet = dataSheetIn.Cells(I, 2).Value
+                                        mappingRow.intCurrentRow = dataIn.Row
+                                        mappingRow.intCurrentColumn = dataIn.Column
                                         ' The last row and column are inclusive. For example, a
                                         ' range starting at row 4 with 3 rows ends at row 6.
-                                        recTemp.intMaxRow = dataIn.Row + dataIn.Rows.Count - 1
-                                        recTemp.intMaxColumn = dataIn.Column + dataIn.Columns.Count - 1
-                                        recTemp.intRowCount = dataIn.Rows.Count
-                                        recTemp.intColumnCount = dataIn.Columns.Count
+                                        mappingRow.intMaxRow = dataIn.Row + dataIn.Rows.Count - 1
+                                        mappingRow.intMaxColumn = dataIn.Column + dataIn.Columns.Count - 1
+                                        mappingRow.intRowCount = dataIn.Rows.Count
+                                        mappingRow.intColumnCount = dataIn.Columns.Count
 
                                         ' The "$" signs are stripped so that an absolute form such
                                         ' as "$3" gives 3. With no field suffix, strTempField is
@@ -147,15 +147,15 @@ Namespace GalviNor.GarviLia
                                         Else
                                             outColumnNumber = 0
                                         End If
-                                        recTemp.intOutColumnNumber = outColumnNumber
-                                        ' recTemp is declared once, outside the loop, so any field
+                                        mappingRow.intOutColumnNumber = outColumnNumber
+                                        ' mappingRow is declared once, outside the loop, so any field
                                         ' not assigned above carries over from earlier rows.
                                         ' intOutColumnCount therefore holds the largest field
                                         ' number seen so far, not just this row's.
-                                        If outColumnNumber > recTemp.intOutColumnCount Then
-                                            recTemp.intOutColumnCount = outColumnNumber
+                                        If outColumnNumber > mappingRow.intOutColumnCount Then
+                                            mappingRow.intOutColumnCount = outColumnNumber
                                         End If
-                                        AddinState.Session.AddDataColumn(recTemp)
+                                        AddinState.Session.AddDataColumn(mappingRow)
                                     End If
                                 End If
                             End If
