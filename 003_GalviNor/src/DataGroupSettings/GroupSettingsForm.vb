@@ -48,13 +48,13 @@ Partial Class GroupSettingsForm
     Private Sub OKButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKButton.Click
         On Error Resume Next
 
-        Dim nPtr1 As Short
-        Dim nPtr2 As Short
+        Dim dataGroups As Short
+        Dim boxWidth As Short
 
         ' A blank field is not checked and its saved value is left unchanged.
         If Len(Trim(TextBoxDataGroups.Text)) Then
             If IsNumeric(TextBoxDataGroups.Text) Then
-                nPtr1 = CShort(TextBoxDataGroups.Text)
+                dataGroups = CShort(TextBoxDataGroups.Text)
             Else
                 MessageBox.Show(Me, "OPTION_DATA_GROUP_INVALID", APPNAME, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.TextBoxDataGroups.Focus()
@@ -62,20 +62,20 @@ Partial Class GroupSettingsForm
             End If
 
             ' The range is 2 to 10 inclusive. Failing it stops before anything later is saved.
-            If nPtr1 > 10 Or nPtr1 < 2 Then
+            If dataGroups > 10 Or dataGroups < 2 Then
                 MessageBox.Show(Me, "OPTION_DATA_GROUP_RANGE_INVALID",
                                 APPNAME, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.TextBoxDataGroups.Focus()
                 Exit Sub
             Else
                 SaveSetting(APPNAME, "OPTION",
-                            "DataGroups", CStr(nPtr1))
+                            "DataGroups", CStr(dataGroups))
             End If
         End If
 
         If Len(Trim(TextBoxLabelWidth.Text)) Then
             If IsNumeric(TextBoxLabelWidth.Text) Then
-                nPtr2 = CShort(TextBoxLabelWidth.Text)
+                boxWidth = CShort(TextBoxLabelWidth.Text)
             Else
                 MessageBox.Show(Me, "OPTION_DATA_GROUP_INVALID", APPNAME, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.TextBoxLabelWidth.Focus()
@@ -83,37 +83,37 @@ Partial Class GroupSettingsForm
             End If
 
             ' The range is 50 to 300 inclusive. A failure here leaves DataGroups already saved.
-            If nPtr2 > 300 Or nPtr2 < 50 Then
+            If boxWidth > 300 Or boxWidth < 50 Then
                 MessageBox.Show(Me, "OPTION_WIDTH_RANGE_INVALID",
                                 APPNAME, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.TextBoxLabelWidth.Focus()
                 Exit Sub
             Else
                 SaveSetting(APPNAME, "OPTION",
-                            "LabelWidth", CStr(nPtr2))
+                            "LabelWidth", CStr(boxWidth))
             End If
         End If
 
         If Len(Trim(TextBoxTextBoxWidth.Text)) Then
             ' Cleared first, so a number too large for Short (skipped by Resume Next) fails the
             ' range check instead of keeping the label width.
-            nPtr2 = 0
+            boxWidth = 0
             If IsNumeric(TextBoxTextBoxWidth.Text) Then
-                nPtr2 = CShort(TextBoxTextBoxWidth.Text)
+                boxWidth = CShort(TextBoxTextBoxWidth.Text)
             Else
                 MessageBox.Show(Me, "OPTION_DATA_GROUP_INVALID", APPNAME, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.TextBoxTextBoxWidth.Focus()
                 Exit Sub
             End If
 
-            If nPtr2 > 300 Or nPtr2 < 50 Then
+            If boxWidth > 300 Or boxWidth < 50 Then
                 MessageBox.Show(Me, "OPTION_WIDTH_RANGE_INVALID",
                                 APPNAME, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.TextBoxTextBoxWidth.Focus()
                 Exit Sub
             Else
                 SaveSetting(APPNAME, "OPTION",
-                            "TextBoxWidth", CStr(nPtr2))
+                            "TextBoxWidth", CStr(boxWidth))
             End If
         End If
 

@@ -4,7 +4,7 @@ Namespace GalviNor.GarviLia
 Public Class FormImportSheetsFromWorkbooks
     Dim mFile_All As Long
 
-    Private Sub CommandCancel_Click_1(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CommandCancel.Click
+    Private Sub CommandCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CommandCancel.Click
         Globle.IsCanceled = False
         Me.Close()
     End Sub
@@ -15,7 +15,7 @@ Public Class FormImportSheetsFromWorkbooks
         Dim SourceBook As NetOffice.ExcelApi.Workbook
         Dim xlsFiles As List(Of String)
         Dim ActiveBookName As String
-        Dim TragetSheet As Object
+        Dim sourceSheet As Object
         Dim sheetName As String
 
         Dim ScreenUpdating As Boolean
@@ -101,16 +101,16 @@ Public Class FormImportSheetsFromWorkbooks
                     ' A missing book ends the whole loop, not just this file.
                     If SourceBook Is Nothing Or TargetBook Is Nothing Then Exit For
 
-                    For Each TragetSheet In SourceBook.Worksheets
+                    For Each sourceSheet In SourceBook.Worksheets
                         If Me.TextBoxSheetName.Text = "" _
-                            Or TragetSheet.Name Like Me.TextBoxSheetName.Text Then
+                            Or sourceSheet.Name Like Me.TextBoxSheetName.Text Then
                             ' The active workbook may also be in the folder; its sheets are left
                             ' where they are.
                             If SourceBook.Name.Equals(ActiveBookName) = False Then
                                 SourceBook.Activate() '操作対象をアクティブに
                                 ' Each sheet is copied after the current last worksheet, so imported
                                 ' sheets keep their source order and the source book keeps its own.
-                                SourceBook.Sheets(TragetSheet.Name).Copy(After:=TargetBook.Sheets(TargetBook.Worksheets.Count))
+                                SourceBook.Sheets(sourceSheet.Name).Copy(After:=TargetBook.Sheets(TargetBook.Worksheets.Count))
                             End If
                         End If
                     Next

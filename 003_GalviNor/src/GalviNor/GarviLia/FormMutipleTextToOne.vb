@@ -92,13 +92,13 @@ Public Class FormMutipleTextToOne
                 ' message is shown.
                 If Me.SaveFileDialogCsv.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Return
                 csvFile = Me.SaveFileDialogCsv.FileName
-                Dim sastrtRow As Integer
+                Dim startRow As Integer
                 ' An unparsable start row appends files 2..n whole, headers included.
-                If Integer.TryParse(Me.TextBoxStartRow.Text, sastrtRow) Then
+                If Integer.TryParse(Me.TextBoxStartRow.Text, startRow) Then
                     ' The start row is 1-based, so subtracting one gives the number of leading
                     ' lines to drop from every file after the first. For example, start row 2
                     ' skips 1 line, the header, and file 1 is still copied whole.
-                    MutipleTextFileToOneFileKeepHead(TargetFiles.ToArray(), csvFile, sastrtRow - 1)
+                    MutipleTextFileToOneFileKeepHead(TargetFiles.ToArray(), csvFile, startRow - 1)
                 Else
                     MutipleTextFileToOneFileKeepHead(TargetFiles.ToArray(), csvFile, 0)
                 End If

@@ -12,10 +12,10 @@ Public Class FormSplitWorkbookToSheets
     End Sub
 
     Private Sub CommandOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CommandOK.Click
-        Dim LngPtrSU As Boolean
-        Dim LngPtrSE As Boolean
-        Dim LngPtrDA As Boolean
-        Dim LngPtrCA As Integer
+        Dim oldScreenUpdating As Boolean
+        Dim oldEnableEvents As Boolean
+        Dim oldDisplayAlerts As Boolean
+        Dim oldCalculation As Integer
         Try
             Globle.IsCanceled = False
             If Globle.ExcelApp Is Nothing Then
@@ -24,10 +24,10 @@ Public Class FormSplitWorkbookToSheets
             ' Excel's settings are read before anything can exit, so the Finally block always has
             ' values to restore.
             With Globle.ExcelApp
-                LngPtrSU = .ScreenUpdating
-                LngPtrCA = .Calculation
-                LngPtrSE = .EnableEvents
-                LngPtrDA = .DisplayAlerts
+                oldScreenUpdating = .ScreenUpdating
+                oldCalculation = .Calculation
+                oldEnableEvents = .EnableEvents
+                oldDisplayAlerts = .DisplayAlerts
             End With
             ' This is checked before saving settings, so a folder path that does not exist is
             ' never stored.
@@ -111,15 +111,15 @@ Public Class FormSplitWorkbookToSheets
                     ' Copy with no arguments creates a new workbook holding only this sheet and
                     ' makes it active. The next line relies on that.
                     objSheet.Copy()
-                    Dim objWb2 As NetOffice.ExcelApi.Workbook
-                    objWb2 = Globle.ExcelApp.ActiveWorkbook
+                    Dim splitWorkbook As NetOffice.ExcelApi.Workbook
+                    splitWorkbook = Globle.ExcelApp.ActiveWorkbook
                     Dim strFilePath As String = System.IO.Path.Combine(Me.TextBoxFolderPath.Text, objSheet.Name & ".xlsx")
                     If (File.Exists(strFilePath) = True) Then
                         If (Me.optUwagaki.Checked = True) Then
                             ' 上書き
                             File.Delete(strFilePath)
-                            objWb2.SaveAs(strFilePath)
-                            objWb2.Close(False)
+                            splitWorkbook.SaveAs(strFilePath)
+                            splitWorkbook.Close(False)
                         ElseIf (Me.optError.Checked = True) Then
                             ' 確認
                             Dim resp As Integer
@@ -129,18 +129,18 @@ Public Class FormSplitWorkbookToSheets
                             ' so this comparison works.
                             If (resp = MsgBoxResult.Yes) Then
                                 File.Delete(strFilePath)
-                                objWb2.SaveAs(strFilePath)
-                                objWb2.Close(False)
+                                splitWorkbook.SaveAs(strFilePath)
+                                splitWorkbook.Close(False)
                             ElseIf (resp = MsgBoxResult.Cancel) Then
                                 Globle.IsCanceled = True
                                 Exit For
                             Else
-                                objWb2.Close(False)
+                                splitWorkbook.Close(False)
                             End If
                         End If
                     Else
-                        objWb2.SaveAs(strFilePath)
-                        objWb2.Close(False)
+                        splitWorkbook.SaveAs(strFilePath)
+                        splitWorkbook.Close(False)
                     End If
                     ToolStripProgressBarProcessing.Value = ToolStripProgressBarProcessing.Value + 1
                     ' This lets the progress bar repaint and queued clicks run between sheets.
@@ -156,10 +156,10 @@ Public Class FormSplitWorkbookToSheets
             If Not Globle.ExcelApp Is Nothing Then
                 ' Excelの動作を復帰
                 With Globle.ExcelApp
-                    .ScreenUpdating = LngPtrSU
-                    .Calculation = LngPtrCA
-                    .EnableEvents = LngPtrSE
-                    .DisplayAlerts = LngPtrDA
+                    .ScreenUpdating = oldScreenUpdating
+                    .Calculation = oldCalculation
+                    .EnableEvents = oldEnableEvents
+                    .DisplayAlerts = oldDisplayAlerts
                 End With
             End If
         End Try
