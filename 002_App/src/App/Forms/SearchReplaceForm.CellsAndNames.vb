@@ -193,7 +193,7 @@ Partial Friend Class SearchReplaceForm
             ' A multi-cell Value is a 1-based 2-D array, and a single cell gives a scalar.
             ' Matching and cell values below use this snapshot, so replacements made during the
             ' walk do not change what is tested later.
-            Dim obj As Object = CType(rng.Value, Object)
+            Dim obj As Object = rng.Value
             ' A single cell's value is put in a 1-based 1x1 array, so its comment, formula and
             ' cell options are applied as for any other range.
             If Not TypeOf (obj) Is System.Array Then

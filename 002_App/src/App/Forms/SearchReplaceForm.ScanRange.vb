@@ -10,18 +10,18 @@ Partial Friend Class SearchReplaceForm
     '* FUNCTIONS
     '******************************************************************************
     'Get maximum range in the worksheet (Nothing where the limits leave no cell)
-    Private Function GetScanRange(ByVal o As Excel.Worksheet) As Excel.Range
+    Private Function GetScanRange(ByVal sheet As Excel.Worksheet) As Excel.Range
         Try
-            Dim rr As Excel.Range = o.UsedRange
+            Dim usedRange As Excel.Range = sheet.UsedRange
             ' Rows and columns start at 1, not at the used area's first cell, so a used area of
             ' C5:F20 gives a scan of A1:F20 unless a later filter raises the start.
             Dim sr As Long = 1
             Dim sc As Integer = 1
-            Dim er As Long = rr.Rows.Item(rr.Rows.Count).Row
-            Dim ec As Integer = rr.Columns.Item(rr.Columns.Count).Column
-            rr = Nothing
+            Dim er As Long = usedRange.Rows.Item(usedRange.Rows.Count).Row
+            Dim ec As Integer = usedRange.Columns.Item(usedRange.Columns.Count).Column
+            usedRange = Nothing
 
-            With o
+            With sheet
                 ' A single selected cell does not narrow the scan; only a multi-cell selection
                 ' does, and only for the first two target choices.
                 If (cmbTarget.SelectedIndex = 0 Or cmbTarget.SelectedIndex = 1) AndAlso (.Application.Selection.Rows.Count > 1 Or .Application.Selection.Columns.Count > 1) Then
@@ -35,15 +35,15 @@ Partial Friend Class SearchReplaceForm
             End With
 
             If ckbSearchPrintAreaOnly.Checked Then
-                If o.PageSetup.PrintArea <> "" Then
-                    Dim pr As Object = o.Application.Range(o.PageSetup.PrintArea)
-                    If Not pr Is Nothing Then
-                        If sr < pr.Row Then sr = pr.Row
-                        If sc < pr.Column Then sc = pr.Column
+                If sheet.PageSetup.PrintArea <> "" Then
+                    Dim printRange As Object = sheet.Application.Range(sheet.PageSetup.PrintArea)
+                    If Not printRange Is Nothing Then
+                        If sr < printRange.Row Then sr = printRange.Row
+                        If sc < printRange.Column Then sc = printRange.Column
                         ' The last row is the first row plus count minus one, so print area B2:D10
                         ' gives 2 + 9 - 1 = 10.
-                        If er > pr.Row + pr.Rows.Count - 1 Then er = pr.Row + pr.Rows.Count - 1
-                        If ec > pr.Column + pr.Columns.Count - 1 Then ec = pr.Column + pr.Columns.Count - 1
+                        If er > printRange.Row + printRange.Rows.Count - 1 Then er = printRange.Row + printRange.Rows.Count - 1
+                        If ec > printRange.Column + printRange.Columns.Count - 1 Then ec = printRange.Column + printRange.Columns.Count - 1
                     End If
                 End If
             End If
@@ -60,8 +60,8 @@ Partial Friend Class SearchReplaceForm
 
             ' Limits that do not overlap leave nothing to scan.
             If sr > er Or sc > ec Then Return Nothing
-            With o
-                GetScanRange = .Range(.Cells(CType(sr, Object), CType(sc, Object)), .Cells(CType(er, Object), CType(ec, Object)))
+            With sheet
+                GetScanRange = .Range(.Cells(sr, sc), .Cells(er, ec))
             End With
 
         Catch ex As Exception
