@@ -1,8 +1,6 @@
 Namespace GalviNor.GarviLia
 Partial Public Class FormDataInput
 
-    ' The value box's helpers that the other pieces call.
-
     ''' <summary>The wheel moves to the previous (up) or next (down) record.</summary>
     Private Sub InputBox_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs)
         If e.Delta > 0 Then ShowPreviousRow(sender, e) Else ShowNextRow(sender, e)

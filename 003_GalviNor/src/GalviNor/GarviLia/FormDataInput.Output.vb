@@ -199,7 +199,7 @@ Namespace GalviNor.GarviLia
                 ' throws in CLng and is caught below.
                 If err_row = System.Windows.Forms.DialogResult.Yes Then
                     _outputWorkbook = _workbook.Application.Workbooks.Add()
-                    If ImportSheetData(dataSheetIn, dataSheetOut, CInt(CLng(Me.TextCurrentRow.Text)), _outputWorkbook) = False Then
+                    If ImportSheetData(dataSheetIn, dataSheetOut, CInt(Me.TextCurrentRow.Text), _outputWorkbook) = False Then
                         Exit Sub
                     End If
                 ElseIf err_row = System.Windows.Forms.DialogResult.No Then
