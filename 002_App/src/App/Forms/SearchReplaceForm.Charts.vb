@@ -49,19 +49,19 @@ Partial Friend Class SearchReplaceForm
                     End If
                 End If
 
-                For Each defind In chartObj.Chart.SeriesCollection()
+                For Each series In chartObj.Chart.SeriesCollection()
                     If chkRegExp.Checked Then
-                        If regexObject.IsMatch(defind.Name) Then
-                            AddResult(sheet, 1, 1, JoinMatches(regexObject, pattern, defind.Name), chartObj.Name, replaceText, "SeriesName", "")
+                        If regexObject.IsMatch(series.Name) Then
+                            AddResult(sheet, 1, 1, JoinMatches(regexObject, pattern, series.Name), chartObj.Name, replaceText, "SeriesName", "")
                             If RadioButtonReplace.Checked Then
-                                defind.Name = regexObject.Replace(defind.Name, replaceText)
+                                series.Name = regexObject.Replace(series.Name, replaceText)
                             End If
                         End If
                     Else
-                        If defind.Name.IndexOf(pattern, 0, defind.Name.Length, _stringComparison) >= 0 Then
-                            AddResult(sheet, 1, 1, defind.Name, chartObj.Name, replaceText, "SeriesName", "")
+                        If series.Name.IndexOf(pattern, 0, series.Name.Length, _stringComparison) >= 0 Then
+                            AddResult(sheet, 1, 1, series.Name, chartObj.Name, replaceText, "SeriesName", "")
                             If RadioButtonReplace.Checked Then
-                                defind.Name = Replace(defind.Name, pattern, replaceText, 1, -1, _compareMode)
+                                series.Name = Replace(series.Name, pattern, replaceText, 1, -1, _compareMode)
                             End If
                         End If
                     End If

@@ -108,21 +108,21 @@ Partial Friend Class SearchReplaceForm
 
             If Globle.IsCanceled Then Return False
 
-            For Each th As String In System.IO.Directory.GetFiles(folderPath)
+            For Each filePath As String In System.IO.Directory.GetFiles(folderPath)
 
                 ' Only .xls and .xlsx files are taken, in any case. Names starting with "~$" are
                 ' Office lock files, not workbooks.
-                If (th.ToLower.EndsWith(".xls") Or th.ToLower.EndsWith(".xlsx")) And Not System.IO.Path.GetFileName(th).StartsWith("~$") Then
+                If (filePath.ToLower.EndsWith(".xls") Or filePath.ToLower.EndsWith(".xlsx")) And Not System.IO.Path.GetFileName(filePath).StartsWith("~$") Then
                     ' A blank filter accepts every file. Otherwise the Like pattern is tested
                     ' against the whole lower-cased path, so it must also cover the folder part,
                     ' e.g. "*report*.xls".
-                    If txtFileFilter.Text.Trim = "" Or th.ToLower Like txtFileFilter.Text.ToLower Then
-                        If Globle.IsBookOpened(th) Then
-                            wkb = excelApp.Workbooks.Item(th)
+                    If txtFileFilter.Text.Trim = "" Or filePath.ToLower Like txtFileFilter.Text.ToLower Then
+                        If Globle.IsBookOpened(filePath) Then
+                            wkb = excelApp.Workbooks.Item(filePath)
                         Else
                             ' Opened read-only without updating links. The result is only ever
                             ' written with SaveAs to the output folder.
-                            wkb = excelApp.Workbooks.Open(th, False, True, Nothing, txtPassword.Text)
+                            wkb = excelApp.Workbooks.Open(filePath, False, True, Nothing, txtPassword.Text)
                         End If
 
                         With excelApp
@@ -150,7 +150,7 @@ Partial Friend Class SearchReplaceForm
                                 ' are added to _totalHits below.
                                 _resultCount = 0
 
-                                Me.ToolStripStatusLabelSearch.Text = String.Format(My.Resources.I18, th, ws.Name, fileCount)
+                                Me.ToolStripStatusLabelSearch.Text = String.Format(My.Resources.I18, filePath, ws.Name, fileCount)
                                 'イベントループ
                                 System.Windows.Forms.Application.DoEvents()
 
@@ -192,7 +192,7 @@ Partial Friend Class SearchReplaceForm
                             ' This holds the output directory, not a file name. A copy keeps the
                             ' book's subfolder below the searched folder, so books with the same
                             ' name in two subfolders land on two paths.
-                            Dim relativePath As String = th.Substring(txtDirectory.Text.Length).TrimStart("\"c, "/"c)
+                            Dim relativePath As String = filePath.Substring(txtDirectory.Text.Length).TrimStart("\"c, "/"c)
                             sOldFileName = System.IO.Path.GetDirectoryName(IO.Path.Combine(txtFileSaveFolder.Text, relativePath))
                             If Not IO.Directory.Exists(sOldFileName) Then IO.Directory.CreateDirectory(sOldFileName)
 
@@ -221,10 +221,10 @@ Partial Friend Class SearchReplaceForm
             Next
 
             If Me.ckbSubDir.Checked Then
-                For Each th As String In IO.Directory.GetDirectories(folderPath)
+                For Each subFolder As String In IO.Directory.GetDirectories(folderPath)
                     If Globle.IsCanceled Then Continue For
                     ' A False return anywhere below stops the whole walk.
-                    If Not SearchDirectory(excelApp, th, searchTexts, replaceTexts, commentTexts, fileCount, options) Then
+                    If Not SearchDirectory(excelApp, subFolder, searchTexts, replaceTexts, commentTexts, fileCount, options) Then
                         Return False
                     End If
                 Next
@@ -253,18 +253,18 @@ Partial Friend Class SearchReplaceForm
 
             If Globle.IsCanceled Then Exit Sub
 
-            For Each th As String In System.IO.Directory.GetFiles(folderPath)
+            For Each filePath As String In System.IO.Directory.GetFiles(folderPath)
 
-                If (th.ToLower.EndsWith(".xls") Or th.ToLower.EndsWith(".xlsx")) And Not System.IO.Path.GetFileName(th).StartsWith("~$") Then
-                    If txtFileFilter.Text.Trim = "" Or th.ToLower Like txtFileFilter.Text.ToLower Then
+                If (filePath.ToLower.EndsWith(".xls") Or filePath.ToLower.EndsWith(".xlsx")) And Not System.IO.Path.GetFileName(filePath).StartsWith("~$") Then
+                    If txtFileFilter.Text.Trim = "" Or filePath.ToLower Like txtFileFilter.Text.ToLower Then
                         fileCount = fileCount + 1
                     End If
                 End If
             Next
             If Me.ckbSubDir.Checked Then
-                For Each th As String In IO.Directory.GetDirectories(folderPath)
+                For Each subFolder As String In IO.Directory.GetDirectories(folderPath)
                     If Globle.IsCanceled Then Continue For
-                    CountMatchingFiles(th, searchTexts, replaceTexts, commentTexts, fileCount)
+                    CountMatchingFiles(subFolder, searchTexts, replaceTexts, commentTexts, fileCount)
                 Next
             End If
 
