@@ -93,7 +93,7 @@ Friend Class SheetSelectionForm
         End Try
     End Sub
 	
-	Private Sub frmOperationArray_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+	Private Sub SheetSelectionForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		If OneWorkBook.Application.Selection IsNot Nothing Then
 			oSelectResult = OneWorkBook.Application.Selection
             TextSheetNameRange.Text = oSelectResult.Address

@@ -9,8 +9,8 @@ Public Class ColumnNumberConverter
         Dim result As New List(Of Integer)
         Dim parts As String() = columns.Split("-"c)
         If parts.Length > 2 Then Return result
-        Dim first As Integer = ExcelUtils.gfGetColIndexString1(parts(0))
-        Dim last As Integer = ExcelUtils.gfGetColIndexString1(parts(parts.Length - 1))
+        Dim first As Integer = ExcelUtils.gfGetColIndexFromString(parts(0))
+        Dim last As Integer = ExcelUtils.gfGetColIndexFromString(parts(parts.Length - 1))
         If first = 0 Or last = 0 Then Return result
         For col As Integer = first To last Step If(first <= last, 1, -1)
             result.Add(col)

@@ -5,7 +5,7 @@ Public Module ExcelUtils
     ''' Column letters to the column number ("A" gives 1, "AB" gives 28); 0 when the text is not one to
     ''' three letters. Common.gfGetColIndexString is its inverse.
     ''' </summary>
-    Public Function gfGetColIndexString1(colString As String) As Integer
+    Public Function gfGetColIndexFromString(colString As String) As Integer
         If Not System.Text.RegularExpressions.Regex.IsMatch(colString, "^[A-Za-z]{1,3}$") Then Return 0
         Dim result As Integer = 0
         For Each ch As Char In colString.ToUpper()

@@ -60,7 +60,7 @@ Public Class Globle
             End If
         Else
             Dim colIndex As Integer
-            colIndex = ExcelUtils.gfGetColIndexString1(sCol)
+            colIndex = ExcelUtils.gfGetColIndexFromString(sCol)
             If colIndex <= 0 Or colIndex > maxColumns Then
                 Return False
             End If
