@@ -68,20 +68,11 @@ namespace GalviNor.EnhancedFunction
             // back to its text.
             if (!isDoubleCondValue)
             {
-                try
+                if (cond_excel_reference != null && CondValue is Object[,] cond_arr_value)
                 {
-                    ExcelReference temp_cond_excel_reference = (ExcelReference)conditionRange;
-                    if (CondValue.GetType().IsArray)
-                    {
-                        Object[,] cond_arr_value = (Object[,])(temp_cond_excel_reference.GetValue());
-                        cond_string_value = String.Join(",", cond_arr_value.Cast<object>());
-                    }
-                    else
-                    {
-                        cond_string_value = CondValue.ToString();
-                    }
+                    cond_string_value = String.Join(",", cond_arr_value.Cast<object>());
                 }
-                catch (Exception)
+                else
                 {
                     cond_string_value = CondValue.ToString();
                 }
