@@ -197,8 +197,9 @@ Partial Friend Class SearchReplaceForm
             ' A single cell's value is put in a 1-based 1x1 array, so its comment, formula and
             ' cell options are applied as for any other range.
             If Not TypeOf (obj) Is System.Array Then
+                Dim cellValue As Object = obj
                 obj = System.Array.CreateInstance(GetType(Object), {1, 1}, {1, 1})
-                obj(1, 1) = rng.Value
+                obj(1, 1) = cellValue
             End If
             For arrayRow As Long = 1 To rng.Rows.Count
                 ' arrayRow and arrayColumn index the array, while sheetRow and sheetColumn are sheet coordinates. For a
