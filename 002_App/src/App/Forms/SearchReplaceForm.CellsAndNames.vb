@@ -10,10 +10,10 @@ Partial Friend Class SearchReplaceForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Searches range rng on the sheet for searchText and, when Replace is selected, writes replaceText in place of each
-    ''' hit. Plain mode uses Excel's Find once per enabled kind (values, comments, formulas). Regex
-    ''' mode walks the cells itself and matches with matcher. Every hit goes to AddResult and is marked
-    ''' with ApplyOutputFormat.
+    ''' Searches range rng on the sheet for searchText and, when Replace is selected, writes
+    ''' replaceText in place of each hit. Plain mode uses Excel's Find once per enabled kind (values,
+    ''' comments, formulas). Regex mode walks the cells itself and matches with matcher. Every hit
+    ''' goes to AddResult and is marked with ApplyOutputFormat.
     ''' </summary>
     Private Sub Range検索(sheet As Worksheet, rng As Range, searchText As String, replaceText As String, commentText As String, matcher As Text.RegularExpressions.Regex)
         Dim sheetColumn As Long
@@ -123,8 +123,8 @@ Partial Friend Class SearchReplaceForm
                             Return
                         End If
 
-                        ' xlComments only finds cells that carry a comment, so foundComment.Comment is set
-                        ' here.
+                        ' xlComments only finds cells that carry a comment, so foundComment.Comment
+                        ' is set here.
                         AddResult(sheet, foundComment.Row, foundComment.Column, foundComment.Comment.Text(), commentText, replaceText, _
                             StringResource.UI_HitKindComment, _
                             "")
@@ -202,8 +202,8 @@ Partial Friend Class SearchReplaceForm
                 obj(1, 1) = cellValue
             End If
             For arrayRow As Long = 1 To rng.Rows.Count
-                ' arrayRow and arrayColumn index the array, while sheetRow and sheetColumn are sheet coordinates. For a
-                ' range starting at row 5, arrayRow = 1 gives sheetRow = 5.
+                ' arrayRow and arrayColumn index the array, while sheetRow and sheetColumn are sheet
+                ' coordinates. For a range starting at row 5, arrayRow = 1 gives sheetRow = 5.
                 sheetRow = arrayRow + rng.Row - 1
 
                 For arrayColumn As Long = 1 To rng.Columns.Count
@@ -283,8 +283,8 @@ Partial Friend Class SearchReplaceForm
     End Sub
 
     ''' <summary>
-    ''' Searches the names of the sheet and the sheet's own name for searchText. The plain and regex branches
-    ''' exclude each other through chkRegExp, so each object is handled at most once.
+    ''' Searches the names of the sheet and the sheet's own name for searchText. The plain and regex
+    ''' branches exclude each other through chkRegExp, so each object is handled at most once.
     ''' </summary>
     Private Sub SearchNamesAndSheets(sheet As Worksheet, rng As Range, searchText As String, replaceText As String, commentText As String, matcher As Text.RegularExpressions.Regex)
         '名前

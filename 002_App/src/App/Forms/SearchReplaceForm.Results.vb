@@ -132,8 +132,8 @@ Partial Friend Class SearchReplaceForm
     Private Sub AddResult(ByVal sheet As Worksheet, ByVal row As Long, ByVal column As Long, ByVal cellValue As String, ByVal formula As String, ByVal replaceText As String, ByVal remark As String, Optional ByVal sourceText As String = "")
         Dim index As Long
         ' The workbook is recorded by its full name, which the result's link opens. When several
-        ' columns match on one row, they are merged into one entry keyed by workbook, sheet and row. Column numbers, values and non-empty replacements are appended with
-        ' commas.
+        ' columns match on one row, they are merged into one entry keyed by workbook, sheet and
+        ' row. Column numbers, values and non-empty replacements are appended with commas.
         If remark = "Ret也" And Me.Check3D.Checked = True Then
             index = FindResultIndex(CStr(sheet.Parent.FullName), sheet.Name, row)
             If index >= 0 Then

@@ -4,7 +4,6 @@ Namespace GalviNor.GarviLia
 Partial Public Class FormDataInput
     Inherits Form
 
-
     Private Sub ApplyCurrentRow(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextCurrentRow.TextChanged
         Try
             ' This runs on every keystroke, so empty or non-numeric text exits quietly and leaves
@@ -31,8 +30,8 @@ Partial Public Class FormDataInput
 
                 Dim sheet As Object = Me._workbook.Sheets(AddinState.Session.SheetSettings.SheetIndex)
 
-                ' Hidden rows are refused only when _showOnlyVisible is 1; otherwise hidden rows load like
-                ' any other.
+                ' Hidden rows are refused only when _showOnlyVisible is 1; otherwise hidden rows load
+                ' like any other.
                 If Me._showOnlyVisible = 1 And sheet.Rows(AddinState.Session.SheetSettings.CurrentRow).Hidden Then
                     Me.ToolStripStatusLabelInout.Text = "第 " & AddinState.Session.SheetSettings.CurrentRow & " 行在表格中被隐藏，无法进行编辑 "
 

@@ -11,8 +11,8 @@ Partial Public Class FormDataInput
     Private _showOnlyVisible As Integer
 
     ''' <summary>
-    ''' Moves one row down, skipping hidden rows when _showOnlyVisible is 1, and selects that row in the active
-    ''' cell's column.
+    ''' Moves one row down, skipping hidden rows when _showOnlyVisible is 1, and selects that row in
+    ''' the active cell's column.
     ''' </summary>
     Private Sub ShowNextRow(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommandNext.Click
         Dim iRow As Integer

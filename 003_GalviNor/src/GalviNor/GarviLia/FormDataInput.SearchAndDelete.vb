@@ -19,9 +19,9 @@ Partial Public Class FormDataInput
     ''' <summary>
     ''' 满足条件的下一条
     ''' </summary>
-    ''' <param name="ogsheet">发送者</param>
-    ''' <param name="tfsheet">事件参数</param>
-    ''' <param name="wbOut">附加参数</param>
+    ''' <param name="ogsheet">映射表</param>
+    ''' <param name="tfsheet">输出模板表</param>
+    ''' <param name="wbOut">输出工作簿</param>
     ''' <remarks></remarks>
     Private Function SearchNextMatch(ByVal ogsheet As Object, ByVal tfsheet As Object, ByVal wbOut As Object) As Boolean
         Try
